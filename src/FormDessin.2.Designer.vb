@@ -1,0 +1,59 @@
+Partial Class FormDessin
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents MenuItem23 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem25 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem24 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem26 As System.Windows.Forms.MenuItem
+	Friend WithEvents PAN_OBLONG As System.Windows.Forms.Panel
+	Friend WithEvents tool_86_Rayon_Oblong As System.Windows.Forms.NumericUpDown
+	Friend WithEvents Label40 As System.Windows.Forms.Label
+	Friend WithEvents tool_86_Rayon As System.Windows.Forms.NumericUpDown
+	Friend WithEvents Label41 As System.Windows.Forms.Label
+	Friend WithEvents Label43 As System.Windows.Forms.Label
+	Friend WithEvents Tool86_Valid As System.Windows.Forms.Button
+	Friend WithEvents Label44 As System.Windows.Forms.Label
+	Friend WithEvents Close_PAN_OBLONG As System.Windows.Forms.Button
+	Friend WithEvents Label42 As System.Windows.Forms.Label
+	Friend WithEvents MenuItem22 As System.Windows.Forms.MenuItem
+	Friend WithEvents PAN_PERCAGE_RESEAU As System.Windows.Forms.Panel
+	Friend WithEvents Label39 As System.Windows.Forms.Label
+	Friend WithEvents tool85_Rayon As System.Windows.Forms.NumericUpDown
+	Friend WithEvents Label38 As System.Windows.Forms.Label
+	Friend WithEvents tool85_NBelements As System.Windows.Forms.NumericUpDown
+	Friend WithEvents Label37 As System.Windows.Forms.Label
+	Friend WithEvents Label36 As System.Windows.Forms.Label
+	Friend WithEvents Tool85_Valid As System.Windows.Forms.Button
+	Friend WithEvents Label35 As System.Windows.Forms.Label
+	Friend WithEvents Close_PAN_PERCAGE_RESEAU As System.Windows.Forms.Button
+	Friend WithEvents MenuItem21 As System.Windows.Forms.MenuItem
+	Friend WithEvents EditObjet As System.Windows.Forms.Panel
+	Friend WithEvents BtnDuplique As System.Windows.Forms.Button
+	Friend WithEvents EditApplique As System.Windows.Forms.Button
+	Friend WithEvents ID_EDIT As System.Windows.Forms.Label
+	Friend WithEvents EditObjetLabel As System.Windows.Forms.Label
+	Friend WithEvents Label26 As System.Windows.Forms.Label
+	Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem13 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem14 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem15 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem16 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem17 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem18 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem19 As System.Windows.Forms.MenuItem
+	Friend WithEvents MenuItem20 As System.Windows.Forms.MenuItem
+	Friend WithEvents ButtonCancel11 As System.Windows.Forms.Button
+	Friend WithEvents ButtonValid12 As System.Windows.Forms.Button
+	Friend WithEvents MenuItem27 As System.Windows.Forms.MenuItem
+	Friend WithEvents contextevis As System.Windows.Forms.ContextMenu
+	Friend WithEvents Label27 As System.Windows.Forms.Label
+	Friend WithEvents Numericvaleur As System.Windows.Forms.NumericUpDown
+	Friend WithEvents Context_Ctexte As System.Windows.Forms.ContextMenuStrip
+	Friend WithEvents Ctexte_Supp As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents accrotempo As System.Windows.Forms.PictureBox
+	Friend WithEvents Valeurbox As System.Windows.Forms.Panel
+	Friend WithEvents TimerLatence As System.Windows.Forms.Timer
+	Friend WithEvents NTexteTaille As System.Windows.Forms.NumericUpDown
+
+End Class

@@ -1,0 +1,6 @@
+Partial Public Class FormPrincipale
+   Inherits System.Windows.Forms.Form
+
+
+
+End Class

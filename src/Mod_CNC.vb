@@ -1,0 +1,77 @@
+Module Mod_CNC
+    ''' <summary>
+    ''' Same argument types as Genere_Descente_Elicoidale, which differs only by the accent. Here
+    ''' the last argument is a depth added to profdep; there it is the end depth.
+    ''' </summary>
+    Function génère_descente_elicoidale(ByVal pcentre As PointF, ByVal profdep As Single, ByVal rayonfraise As Single, ByVal propasse As Single) As String
+        Dim cpy As String = ""
+        Dim retour As String = vbNewLine
+        ' petit soucis crée une petite marque d'outil sur le plan
+        ' descente en helice dans la matière
+        Dim newrayonfraise As Single = Math.Round(rayonfraise * 0.8, 2)
+
+        ' Numbers are written with the current culture, so its decimal separator appears in the
+        ' output.
+        cpy = "G1 G40 X" & pcentre.X & "  Y" & pcentre.Y & " Z" & profdep & retour
+
+        ' This puts the tool on the circle so the first arc starts there. The G3 moves then
+        ' alternate between opposite ends of one diameter.
+        cpy += "G1 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & profdep & retour
+        ' Z steps through 1/6, 1/5, 1/4, 1/3, 1/2, 1/1.75, 1/1.5, 1/1.25, 1/1.15 and 1/1.1 of the
+        ' pass. With profdep 0 and pass -3 this gives -0.5, -0.6, -0.75, -1, -1.5, -1.71, -2,
+        ' -2.4, -2.61 and -2.73.
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + propasse / 6, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + propasse / 5, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + propasse / 4, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + propasse / 3, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + propasse / 2, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + propasse / 1.75, 2) & " R" & newrayonfraise & retour
+
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + propasse / 1.5, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + propasse / 1.25, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + propasse / 1.15, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + propasse / 1.1, 2) & " R" & newrayonfraise & retour
+
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + propasse, 2) & " R" & newrayonfraise & retour
+        ' This arc keeps the previous Z, so this half-turn stays level at the final depth.
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + propasse, 2) & " R" & newrayonfraise & retour
+
+        cpy += "G1 X" & pcentre.X & "  Y" & pcentre.Y & " Z" & profdep + propasse & retour
+
+        Return cpy
+    End Function
+
+    Function Genere_Descente_Elicoidale(ByVal pcentre As PointF, ByVal profdep As Single, ByVal rayonfraise As Single, ByVal ProfEnd As Single) As String
+
+        Dim cpy As String = ""
+        Dim retour As String = vbNewLine
+        ' The pass comes from the end depth so the same fractions apply. With profdep -2 and
+        ' ProfEnd -5 it is -3, and the last arcs land on ProfEnd.
+        Dim profondeur As Single = ProfEnd - profdep
+        ' petit soucis crée une petite marque d'outil sur le plan
+        ' descente en helice dans la matière
+        Dim newrayonfraise As Single = Math.Round(rayonfraise * 0.8, 2)
+
+        cpy = "G1 G40 X" & pcentre.X & "  Y" & pcentre.Y & " Z" & profdep & retour
+        cpy += "G1 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & profdep & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + profondeur / 6, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + profondeur / 5, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + profondeur / 4, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + profondeur / 3, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + profondeur / 2, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + profondeur / 1.75, 2) & " R" & newrayonfraise & retour
+
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + profondeur / 1.5, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + profondeur / 1.25, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(profdep + profondeur / 1.15, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(profdep + profondeur / 1.1, 2) & " R" & newrayonfraise & retour
+
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y + newrayonfraise & " Z" & Math.Round(ProfEnd, 2) & " R" & newrayonfraise & retour
+        cpy += "G3 X" & pcentre.X & "  Y" & pcentre.Y - newrayonfraise & " Z" & Math.Round(ProfEnd, 2) & " R" & newrayonfraise & retour
+
+        cpy += "G1 X" & pcentre.X & "  Y" & pcentre.Y & " Z" & ProfEnd & retour
+
+        Return cpy
+    End Function
+
+End Module

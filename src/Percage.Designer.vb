@@ -1,0 +1,243 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Percage
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Percage))
+        Me.PZonePoint = New System.Windows.Forms.TextBox
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.LabelDescription = New System.Windows.Forms.Label
+        Me.btnchoixliste = New System.Windows.Forms.Button
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.BtnValide = New System.Windows.Forms.Button
+        Me.depprof = New System.Windows.Forms.NumericUpDown
+        Me.Label23 = New System.Windows.Forms.Label
+        Me.Label25 = New System.Windows.Forms.Label
+        Me.finprof = New System.Windows.Forms.NumericUpDown
+        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel
+        Me.Labeltaraud = New System.Windows.Forms.Label
+        Me.pastaraud = New System.Windows.Forms.NumericUpDown
+        Me.Infosoutil1 = New LANROVEL.infosoutil
+        CType(Me.depprof, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.finprof, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pastaraud, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'PZonePoint
+        '
+        Me.PZonePoint.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PZonePoint.ForeColor = System.Drawing.Color.Blue
+        Me.PZonePoint.Location = New System.Drawing.Point(11, 178)
+        Me.PZonePoint.Multiline = True
+        Me.PZonePoint.Name = "PZonePoint"
+        Me.PZonePoint.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.PZonePoint.Size = New System.Drawing.Size(239, 170)
+        Me.PZonePoint.TabIndex = 37
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(12, 159)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(51, 16)
+        Me.Label1.TabIndex = 38
+        Me.Label1.Text = "Points"
+        '
+        'LabelDescription
+        '
+        Me.LabelDescription.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.LabelDescription.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.LabelDescription.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LabelDescription.Location = New System.Drawing.Point(12, 9)
+        Me.LabelDescription.Name = "LabelDescription"
+        Me.LabelDescription.Size = New System.Drawing.Size(238, 23)
+        Me.LabelDescription.TabIndex = 39
+        Me.LabelDescription.Text = "Perçage"
+        Me.LabelDescription.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'btnchoixliste
+        '
+        Me.btnchoixliste.AutoSize = True
+        Me.btnchoixliste.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnchoixliste.Location = New System.Drawing.Point(188, 37)
+        Me.btnchoixliste.Name = "btnchoixliste"
+        Me.btnchoixliste.Size = New System.Drawing.Size(62, 23)
+        Me.btnchoixliste.TabIndex = 40
+        Me.btnchoixliste.Text = "liste outils"
+        Me.btnchoixliste.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.btnchoixliste.UseVisualStyleBackColor = True
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(12, 37)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(51, 18)
+        Me.Label2.TabIndex = 41
+        Me.Label2.Text = "Outil : "
+        '
+        'BtnValide
+        '
+        Me.BtnValide.Location = New System.Drawing.Point(128, 376)
+        Me.BtnValide.Name = "BtnValide"
+        Me.BtnValide.Size = New System.Drawing.Size(122, 22)
+        Me.BtnValide.TabIndex = 42
+        Me.BtnValide.Text = "Valider l'opération"
+        Me.BtnValide.UseVisualStyleBackColor = True
+        '
+        'depprof
+        '
+        Me.depprof.DecimalPlaces = 2
+        Me.depprof.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.depprof.Increment = New Decimal(New Integer() {5, 0, 0, 65536})
+        Me.depprof.Location = New System.Drawing.Point(119, 73)
+        Me.depprof.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.depprof.Minimum = New Decimal(New Integer() {200, 0, 0, -2147483648})
+        Me.depprof.Name = "depprof"
+        Me.depprof.Size = New System.Drawing.Size(72, 22)
+        Me.depprof.TabIndex = 46
+        Me.depprof.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label23
+        '
+        Me.Label23.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.Label23.Location = New System.Drawing.Point(12, 73)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(88, 22)
+        Me.Label23.TabIndex = 45
+        Me.Label23.Text = "Départ Z"
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Label25
+        '
+        Me.Label25.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.Label25.Location = New System.Drawing.Point(12, 99)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(101, 22)
+        Me.Label25.TabIndex = 44
+        Me.Label25.Text = "Profondeur Z"
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'finprof
+        '
+        Me.finprof.DecimalPlaces = 1
+        Me.finprof.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.finprof.Increment = New Decimal(New Integer() {5, 0, 0, 65536})
+        Me.finprof.Location = New System.Drawing.Point(119, 99)
+        Me.finprof.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.finprof.Minimum = New Decimal(New Integer() {200, 0, 0, -2147483648})
+        Me.finprof.Name = "finprof"
+        Me.finprof.Size = New System.Drawing.Size(72, 22)
+        Me.finprof.TabIndex = 43
+        Me.finprof.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.finprof.Value = New Decimal(New Integer() {1, 0, 0, -2147483648})
+        '
+        'LinkLabel1
+        '
+        Me.LinkLabel1.AutoSize = True
+        Me.LinkLabel1.Location = New System.Drawing.Point(12, 351)
+        Me.LinkLabel1.Name = "LinkLabel1"
+        Me.LinkLabel1.Size = New System.Drawing.Size(227, 13)
+        Me.LinkLabel1.TabIndex = 47
+        Me.LinkLabel1.TabStop = True
+        Me.LinkLabel1.Text = "Récupérer les points de l'opération précédente"
+        '
+        'Labeltaraud
+        '
+        Me.Labeltaraud.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
+        Me.Labeltaraud.Location = New System.Drawing.Point(12, 127)
+        Me.Labeltaraud.Name = "Labeltaraud"
+        Me.Labeltaraud.Size = New System.Drawing.Size(101, 22)
+        Me.Labeltaraud.TabIndex = 48
+        Me.Labeltaraud.Text = "Pas taraud"
+        Me.Labeltaraud.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Labeltaraud.Visible = False
+        '
+        'pastaraud
+        '
+        Me.pastaraud.DecimalPlaces = 2
+        Me.pastaraud.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.pastaraud.Increment = New Decimal(New Integer() {1, 0, 0, 65536})
+        Me.pastaraud.Location = New System.Drawing.Point(119, 127)
+        Me.pastaraud.Maximum = New Decimal(New Integer() {200, 0, 0, 0})
+        Me.pastaraud.Name = "pastaraud"
+        Me.pastaraud.Size = New System.Drawing.Size(72, 22)
+        Me.pastaraud.TabIndex = 49
+        Me.pastaraud.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.pastaraud.Value = New Decimal(New Integer() {3, 0, 0, 65536})
+        Me.pastaraud.Visible = False
+        '
+        'Infosoutil1
+        '
+        Me.Infosoutil1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Infosoutil1.Location = New System.Drawing.Point(57, 37)
+        Me.Infosoutil1.Name = "Infosoutil1"
+        Me.Infosoutil1.Size = New System.Drawing.Size(125, 33)
+        Me.Infosoutil1.TabIndex = 50
+        '
+        'Percage
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(262, 404)
+        Me.Controls.Add(Me.Infosoutil1)
+        Me.Controls.Add(Me.pastaraud)
+        Me.Controls.Add(Me.Labeltaraud)
+        Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.depprof)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Label25)
+        Me.Controls.Add(Me.finprof)
+        Me.Controls.Add(Me.BtnValide)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.btnchoixliste)
+        Me.Controls.Add(Me.LabelDescription)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.PZonePoint)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Percage"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "Percage"
+        Me.TopMost = True
+        CType(Me.depprof, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.finprof, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pastaraud, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents PZonePoint As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents LabelDescription As System.Windows.Forms.Label
+    Friend WithEvents btnchoixliste As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents BtnValide As System.Windows.Forms.Button
+    Friend WithEvents depprof As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents finprof As System.Windows.Forms.NumericUpDown
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents Labeltaraud As System.Windows.Forms.Label
+    Friend WithEvents pastaraud As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Infosoutil1 As LANROVEL.infosoutil
+End Class
