@@ -29,6 +29,10 @@ Public Class FormCP
 
     Private e_row As Integer
     Private mouse_row As System.Drawing.Point
+
+    Private Sub GridCp_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+        mouse_row = e.Location
+    End Sub
     Private str_row As String()
     Private PRINT_ID_PHASE As String
     '''''NOM TEMPORAIRE DU CONTRAT DE PHASE (DONNEE TEMPORAIRE SAUVEGARDEE)
@@ -810,18 +814,6 @@ Public Class FormCP
         fd.Dispose()
     End Function
 
-    Public Function Nomfichier(ByVal nomcomplet As String) As String
-        ' Dir returns "" for a missing file. Otherwise the text after the last backslash is the
-        ' bare name.
-        If Dir(nomcomplet) <> "" Then
-            Dim Vformes() As String
-            Vformes = Split(nomcomplet, "\", , CompareMethod.Text)
-            Return Vformes(UBound(Vformes))
-        Else
-            MsgBox("Le fichier n'existe pas : " & nomcomplet)
-            Return ""
-        End If
-    End Function
     Private Sub BtnAddImage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddImage.Click
         AddImage()
 

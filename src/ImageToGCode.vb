@@ -34,6 +34,12 @@ Class ImageToGCode
         AddHandler Tool3.Click, AddressOf Tool3_Click
     End Sub
 
+    Private Sub ecran_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    End Sub
+
+    Private Sub Tool3_Click(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
     Private Sub TrouveProfil_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
      
         geometriesIB = New CGeometriesIB()

@@ -16,6 +16,14 @@ Public Class Lumiere
     Dim ConcatLumiere As String
     Dim CountLumiere As Integer
 
+    Public Sub New(ByVal FormDess As FormDessin, ByVal IDaction As Integer)
+        ForDes = FormDess
+        IDbloc = IDaction
+        InitializeComponent()
+        'les clics faooutil 60 ajoutent les lumières à ce bloc
+        BlocCncLumiere = Me
+    End Sub
+
 
     Private Sub btnchoixliste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnchoixliste.Click
         Dim frm As New Liste_outils(Me, ForDes, False)
@@ -24,7 +32,7 @@ Public Class Lumiere
         frm.Show()
     End Sub
 
-    Private Sub Lumiere_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Lumiere_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         faooutil = 0
     End Sub
 

@@ -74,4 +74,15 @@ Module Mod_CNC
         Return cpy
     End Function
 
+    Public Function Genere_Surfacage(ByVal diametreOutil As Single, ByVal centre As PointF, ByVal largeur As Single, ByVal hauteur As Single, ByVal z As Single, ByVal angleAttaque As Integer, ByVal zDepart As Single) As String
+        Return ""
+    End Function
+
+    Public Function genere_escargot(ByVal centre As PointF, ByVal rayonOutil As Single, ByVal rayonPoche As Single, ByVal surepaisseur As Single) As String
+        Return ""
+    End Function
+
+    Public Function GénèrePasseCarré(ByVal rayonFraise As Single, ByVal centre As PointF, ByVal longueurX As Single, ByVal longueurY As Single) As String
+        Return ""
+    End Function
 End Module

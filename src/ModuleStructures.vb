@@ -144,4 +144,10 @@ Module ModuleStructures
     Friend MouseXY As PointF
     Public formok As FormDessin 'On rappelle l' instance de FormDessin
     Public ORI_CP As Point
+    'codes de type des entités, identiques à ceux de tableaudessin(1, i)
+    Public Enum TypeGeo
+        Droite = 1
+        Cercle = 2
+        Arc = 3
+    End Enum
 End Module

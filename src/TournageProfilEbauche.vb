@@ -24,6 +24,14 @@ Public Class TournageProfilEbauche
 
     Friend Out_CNC_finition() As String
 
+    Public Sub New(ByVal FormDess As FormDessin, ByVal IDaction As Integer)
+        ForDes = FormDess
+        IDbloc = IDaction
+        ReDim TableauPasse(10001), TableauPasseX1(10001), TableauPasseX2(10001), TableauTouche(10001)
+        ReDim Out_CNC_finition(5)
+        InitializeComponent()
+    End Sub
+
 
     Private Sub btnchoixliste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnchoixliste.Click
         Dim ListOutils As New Liste_outils(Me, ForDes, True)
@@ -32,11 +40,11 @@ Public Class TournageProfilEbauche
         ListOutils.Show()
     End Sub
 
-    Private Sub EbaucheTournage_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub EbaucheTournage_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         faooutil = 0
     End Sub
 
-    Private Sub EbaucheTournage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EbaucheTournage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Height = 440
         indexfao = 0
         videprofilfao()
@@ -653,6 +661,9 @@ Public Class TournageProfilEbauche
         Loop
         Return NP
     End Function
+
+    Private Sub CalculPassesSimple()
+    End Sub
 
     Private Sub videTableauPasse()
         Dim i As Integer

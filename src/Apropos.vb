@@ -1,0 +1,3 @@
+Public Class Apropos
+    Inherits System.Windows.Forms.Form
+End Class

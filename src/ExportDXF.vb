@@ -1,0 +1,5 @@
+Public Class ExportDXF
+    Public Function Rendu(ByVal entites As CEntitys) As String
+        Return ""
+    End Function
+End Class

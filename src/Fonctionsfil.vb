@@ -1,0 +1,3 @@
+Public Class Fonctionsfil
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class licensequest
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,3 @@
+Public Class obtlic
+    Inherits System.Windows.Forms.Form
+End Class
