@@ -1,0 +1,66 @@
+Imports System.IO
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Démarre la fenêtre principale une seule fois, sur un fil d'interface unique, comme le fait
+''' My.Application ; chaque test y exécute son code par Ui(...).
+''' </summary>
+Public Module Programme
+    Private fil As Thread
+    Private hote As Form
+    Private principale As FormPrincipale
+    Public ReadOnly Dossier As String = Path.Combine(Path.GetTempPath(), "lanrovel-tests")
+
+    Public Sub Ui(ByVal action As Action)
+        Demarre()
+        Dim erreur As Exception = Nothing
+        hote.Invoke(New MethodInvoker(Sub()
+                                          Try
+                                              action()
+                                          Catch ex As Exception
+                                              erreur = ex
+                                          End Try
+                                      End Sub))
+        If erreur IsNot Nothing Then Throw New Exception(erreur.Message, erreur)
+    End Sub
+
+    Public Function Fp() As FormPrincipale
+        Demarre()
+        Return principale
+    End Function
+
+    ''' <summary>Laisse passer les messages en attente (peinture, minuteries).</summary>
+    Public Sub Pompe()
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+        Next
+    End Sub
+
+    Private Sub Demarre()
+        If fil IsNot Nothing Then Return
+        Dim pret As New ManualResetEvent(False)
+        Directory.CreateDirectory(Dossier)
+        If Environment.GetEnvironmentVariable("ALLUSERSPROFILE") Is Nothing Then
+            Environment.SetEnvironmentVariable("ALLUSERSPROFILE", Path.Combine(Dossier, "allusers"))
+        End If
+        Directory.CreateDirectory(Environment.GetEnvironmentVariable("ALLUSERSPROFILE"))
+        ' lang.txe est lu dans le dossier courant au démarrage (2 = français)
+        File.WriteAllText(Path.Combine(Dossier, "lang.txe"), "2" & vbCrLf)
+        Environment.CurrentDirectory = Dossier
+        fil = New Thread(Sub()
+                             hote = New Form()
+                             Dim h = hote.Handle
+                             principale = Global.LANROVEL.My.MyProject.Forms.FormPrincipale
+                             principale.Show()
+                             Pompe()
+                             pret.Set()
+                             Application.Run()
+                         End Sub)
+        fil.IsBackground = True
+        fil.SetApartmentState(ApartmentState.STA)
+        fil.Start()
+        pret.WaitOne()
+    End Sub
+End Module
