@@ -71,7 +71,7 @@ Module AquisitionImage
     Sub SimplifieImageByCopie(ByVal imageOrigine As String, ByVal imageDestination As String)
         'preparations pour chargment des images
 
-        Dim objImage As Image = Image.FromFile(imageOrigine)
+        Dim objImage As Image = Image.FromFile(imageOrigine.Replace("\", "/"))
         ' Only images larger than 960x720 are resized and re-encoded. Smaller ones are copied
         ' unchanged.
         If objImage.Width > 960 Or objImage.Height > 720 Then
@@ -103,7 +103,7 @@ Module AquisitionImage
             ' JPEG quality 80 out of 100. Output is always JPEG, whatever the name's extension.
             myEncoderParameters.Param(0) = New EncoderParameter(Encoder.Quality, 80&)
             Dim myImageCodecInfo As ImageCodecInfo = GetEncoderInfo("image/jpeg")
-            bmPhoto.Save(imageDestination, myImageCodecInfo, myEncoderParameters)
+            bmPhoto.Save(imageDestination.Replace("\", "/"), myImageCodecInfo, myEncoderParameters)
             bmPhoto.Dispose()
 
 

@@ -220,7 +220,7 @@ Public Class CIllustration
         g.RotateTransform(_Rotation)
         ' The file is reloaded on every paint from a path relative to the user folder. A missing
         ' file makes FromFile throw.
-        g.DrawImage(Image.FromFile(InitialisePathUserMod.UserFolder & _image), ra)
+        g.DrawImage(Image.FromFile((InitialisePathUserMod.UserFolder & _image).Replace("\", "/")), ra)
         g.RotateTransform(-_Rotation)
         g.TranslateTransform(p.X * -1, p.Y * -1)
         If _isSelect Then

@@ -60,7 +60,7 @@ Public Class CcmIllustration
         FormP.PanelDataImages.Controls.Clear()
 
         For Each indexFile In files
-            Dim img As Image = Image.FromFile(UserFolder & url & indexFile)
+            Dim img As Image = Image.FromFile((UserFolder & url & indexFile).Replace("\", "/"))
             Dim p As PictureBox = New PictureBox
             p.Text = ""
             p.SizeMode = PictureBoxSizeMode.StretchImage

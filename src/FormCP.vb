@@ -20,7 +20,7 @@ Public Class FormCP
             ' Directory.Delete without the recursive flag only removes an empty folder. If the
             ' folder still holds data.xml or images, it throws, the Catch swallows the error, and
             ' the folder stays on disk.
-            System.IO.Directory.Delete(InitialisePathUserMod.UserFolder & "\TempCP\" & name_folder)
+            System.IO.Directory.Delete(InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder)
 
         Catch ex As Exception
 
@@ -73,16 +73,15 @@ Public Class FormCP
     End Sub
 
     ''' <summary>
-    ''' "TempCp" and "TempCP" are both used for this path. Windows paths ignore case, so they name
-    ''' the same folder. Every other temp path in this class builds on the folder created here.
+    ''' Every other temp path in this class builds on the "TempCp" folder created here.
     ''' </summary>
     Private Sub createFolder()
         Dim repC As String = InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder & "\"
-        If Not System.IO.Directory.Exists(InitialisePathUserMod.UserFolder & "\TempCP") Then
-            System.IO.Directory.CreateDirectory(InitialisePathUserMod.UserFolder & "\TempCP")
+        If Not System.IO.Directory.Exists(InitialisePathUserMod.UserFolder & "\TempCp") Then
+            System.IO.Directory.CreateDirectory(InitialisePathUserMod.UserFolder & "\TempCp")
         End If
-        If Not System.IO.Directory.Exists(InitialisePathUserMod.UserFolder & "\TempCP\" & name_folder) Then
-            System.IO.Directory.CreateDirectory(InitialisePathUserMod.UserFolder & "\TempCP\" & name_folder)
+        If Not System.IO.Directory.Exists(InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder) Then
+            System.IO.Directory.CreateDirectory(InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder)
         End If
     End Sub
 
@@ -713,7 +712,7 @@ Public Class FormCP
         Try
             ' The folder is removed only if it is empty (see FormClosed). Extraction then writes
             ' into the same folder name.
-            System.IO.Directory.Delete(InitialisePathUserMod.UserFolder & "\TempCP\" & name_folder)
+            System.IO.Directory.Delete(InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder)
         Catch ex As Exception
         End Try
         createFolder()

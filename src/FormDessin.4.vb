@@ -517,7 +517,7 @@ Partial Public Class FormDessin
 
                     ' The file is reopened on every paint and released by Using, so it is not held
                     ' open between paints.
-                    Using img As System.Drawing.Image = System.Drawing.Image.FromFile(fileimage)
+                    Using img As System.Drawing.Image = System.Drawing.Image.FromFile(fileimage.Replace("\", "/"))
                         ' The image is drawn upward from origine because drawing Y grows upward on
                         ' screen. Its bottom-left corner sits at origine plus locationimage.
                         e.Graphics.DrawImage(img, _

@@ -614,7 +614,7 @@ Partial Public Class FormPrincipale
         Img = CreateImageByEcranForCP(fd)
         ' The file is written before IMAGENAME is set, so if Save throws the phase keeps its
         ' previous image name.
-        Img.Save(pathImg)
+        Img.Save(pathImg.Replace("\", "/"))
         fd_cp.actualPhase.IMAGENAME = name & ".bmp"
         fd_cp.chargeImage(fd_cp.actualPhase.IMAGENAME)
         ' The drawing form is closed only after the phase has loaded the new image.

@@ -71,8 +71,8 @@ Partial Public Class FormPrincipale
         ' An empty path leaves the current background file and size untouched.
         If k <> "" Then
             fd.fileimage = k
-            fd.sizeimage.X = System.Drawing.Image.FromFile(k).Width
-            fd.sizeimage.Y = System.Drawing.Image.FromFile(k).Height
+            fd.sizeimage.X = System.Drawing.Image.FromFile(k.Replace("\", "/")).Width
+            fd.sizeimage.Y = System.Drawing.Image.FromFile(k.Replace("\", "/")).Height
         End If
     End Sub
 End Class

@@ -99,7 +99,7 @@ Public Class FormationEcran
         PictureEcran.Image = Nothing
 
         Try
-            PictureEcran.Image = Image.FromFile(Application.StartupPath + "\formationdata\" + imageformation(IDTuto))
+            PictureEcran.Image = Image.FromFile(Application.StartupPath + "/formationdata/" + imageformation(IDTuto))
         Catch ex As Exception
             PictureEcran.Image = Nothing
         End Try

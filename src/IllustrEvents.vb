@@ -6,7 +6,7 @@ Module IllustrEvents
             Dim p As PictureBox = CType(sender, PictureBox)
             Dim UrlIll As String = CStr(p.Tag)
 
-            Dim img As Image = Image.FromFile(UserFolder & UrlIll)
+            Dim img As Image = Image.FromFile((UserFolder & UrlIll).Replace("\", "/"))
             Dim illu As New CIllustration(0)
             illu.imageUrl = UrlIll
             illu.X = 50

@@ -66,44 +66,44 @@ Module Module_FAO_global
         Select Case IDaction
 
             Case 0
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\pointage.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/pointage.gif")
 
             Case 1
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\percage.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/percage.gif")
 
             Case 2
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\taraudage g84.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/taraudage g84.gif")
 
             Case 3
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\lamage.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/lamage.gif")
 
             Case 4
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\trajectoire.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/trajectoire.gif")
 
             Case 5
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\poche rectangulaire.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/poche rectangulaire.gif")
             Case 6
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\gravure.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/gravure.gif")
 
             Case 7
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\polyligne.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/polyligne.gif")
             Case 8
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\lumieres.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/lumieres.gif")
             Case 9
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\Surfacage.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/Surfacage.gif")
             Case 10
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\profilturn.jpg")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/profilturn.jpg")
             Case 11
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\trajectturn.jpg")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/trajectturn.jpg")
 
             ' Uses the same file as case 5.
             Case 20
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\poche rectangulaire.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/poche rectangulaire.gif")
 
             Case 21
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\poche circulaire.gif")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/poche circulaire.gif")
             Case 12
-                trouveimageCNC = Image.FromFile(Application.StartupPath & "\imagesactioncnc\gcode.jpg")
+                trouveimageCNC = Image.FromFile(Application.StartupPath & "/imagesactioncnc/gcode.jpg")
         End Select
 
 
