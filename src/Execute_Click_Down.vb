@@ -576,12 +576,12 @@ Partial Module Execute_Click_Down
                                 clickoutil = 1
                         End Select
 
-                    Case 37
+                    Case 36, 37
                         Select Case clickoutil
                             Case 0
                                 XYCORDO(0, 1) = XT
                                 XYCORDO(0, 2) = YT
-                                .RPanel.Visible = True
+                                If outil = 36 Then .RectPanel.Visible = True Else .RPanel.Visible = True
                                 clickoutil = 1
                         End Select
                     Case 41 'deplacement origine

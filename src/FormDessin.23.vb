@@ -234,7 +234,7 @@ Partial Public Class FormDessin
 
             Me.ResaeuR_pro(Nxr.Value, Nyr.Value, EXR.Value, EYR.Value)
 
-            RPanel.Visible = False
+            RectPanel.Visible = False
 
             outil = 0
             clickoutil = 0

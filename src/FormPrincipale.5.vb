@@ -344,6 +344,7 @@ Partial Public Class FormPrincipale
 
         outil = 40  ' texte
         clickoutil = 0
+        fd.anotation.Visible = True
     End Sub
 
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click

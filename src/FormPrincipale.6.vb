@@ -208,6 +208,7 @@ Partial Public Class FormPrincipale
         End If
         fd.end_outil()
         outil = 7
+        fd.Valeurbox.Visible = True
     End Sub
 
     Private Sub BtnRotation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRotation.Click
@@ -289,6 +290,7 @@ Partial Public Class FormPrincipale
         End If
         fd.end_outil()
         outil = 13
+        fd.Valeurbox.Visible = True
     End Sub
 
     Private Sub BtnOrigine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOrigine.Click
