@@ -96,7 +96,7 @@ Module RenvoiTProfilEntity
 
                 ' Extrem1 and Extrem2 give the arc ends, replacing the angle arithmetic used in
                 ' RenvoiProfil.
-                tEnt1 = ConvertToEntity(fd, ta)
+                tEnt1 = ConvertToEntity(fd, CInt(ta))
 
                 '== TROUVE LE 1ER EXTREMITE DE L'ARC ==
                 EntitePrincipale = Fao_Trouve_Entitee_Rapide(tEnt1.Extrem1.X, tEnt1.Extrem1.Y, CShort(ta), fd, histo)
