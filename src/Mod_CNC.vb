@@ -74,15 +74,69 @@ Module Mod_CNC
         Return cpy
     End Function
 
+    ''' <summary>
+    ''' Une passe de surfaçage à la profondeur z : allers-retours en X, départ hors matière à côté
+    ''' du coin angleAttaque (1 +X+Y, 2 -X+Y, 3 +X-Y, 4 -X-Y, comme l'aperçu DESSINEsurface),
+    ''' avancée en Y de 0.7 diamètre jusqu'au bord opposé, puis remontée rapide à zDepart.
+    ''' </summary>
     Public Function Genere_Surfacage(ByVal diametreOutil As Single, ByVal centre As PointF, ByVal largeur As Single, ByVal hauteur As Single, ByVal z As Single, ByVal angleAttaque As Integer, ByVal zDepart As Single) As String
-        Return ""
+        Dim r As Single = diametreOutil / 2
+        Dim sx As Integer = If(angleAttaque = 1 Or angleAttaque = 3, 1, -1)
+        Dim sy As Integer = If(angleAttaque = 1 Or angleAttaque = 2, 1, -1)
+        Dim x As Single = centre.X + sx * (largeur / 2 + r)
+        Dim y As Single = centre.Y + sy * (hauteur / 2 - r)
+        Dim yfin As Single = centre.Y - sy * (hauteur / 2 - r)
+        Dim cpy As String = "G0 X" & Math.Round(x, 3) & " Y" & Math.Round(y, 3) & sl
+        cpy &= "G1 Z" & Math.Round(z, 3) & sl
+        Do
+            x = 2 * centre.X - x
+            cpy &= "G1 X" & Math.Round(x, 3) & sl
+            If sy * (y - yfin) <= 0 Then Exit Do
+            y -= sy * diametreOutil * 0.7
+            If sy * (y - yfin) < 0 Then y = yfin
+            cpy &= "G1 Y" & Math.Round(y, 3) & sl
+        Loop
+        cpy &= "G0 Z" & Math.Round(zDepart, 3) & sl
+        Return cpy
     End Function
 
+    ''' <summary>
+    ''' Escargot : cercles concentriques autour du centre, pas = rayon d'outil, jusqu'à
+    ''' rayonPoche - rayonOutil - surepaisseur, puis retour au centre. XY seulement.
+    ''' </summary>
     Public Function genere_escargot(ByVal centre As PointF, ByVal rayonOutil As Single, ByVal rayonPoche As Single, ByVal surepaisseur As Single) As String
-        Return ""
+        Dim cpy As String = ""
+        Dim rmax As Single = rayonPoche - rayonOutil - surepaisseur
+        If rayonOutil <= 0 Or rmax <= 0 Then Return ""
+        Dim rc As Single = 0
+        Do While rc < rmax
+            rc = Math.Min(rc + rayonOutil, rmax)
+            cpy &= "G1 X" & Math.Round(centre.X + rc, 3) & " Y" & Math.Round(centre.Y, 3) & sl
+            cpy &= "G3 X" & Math.Round(centre.X - rc, 3) & " Y" & Math.Round(centre.Y, 3) & " R" & Math.Round(rc, 3) & sl
+            cpy &= "G3 X" & Math.Round(centre.X + rc, 3) & " Y" & Math.Round(centre.Y, 3) & " R" & Math.Round(rc, 3) & sl
+        Loop
+        cpy &= "G1 X" & Math.Round(centre.X, 3) & " Y" & Math.Round(centre.Y, 3) & sl
+        Return cpy
     End Function
 
+    ''' <summary>
+    ''' Rectangles concentriques autour du centre (le G1 au centre est déjà écrit par l'appelant),
+    ''' pas = rayon de fraise, le dernier ayant les côtés longueurX x longueurY.
+    ''' </summary>
     Public Function GénèrePasseCarré(ByVal rayonFraise As Single, ByVal centre As PointF, ByVal longueurX As Single, ByVal longueurY As Single) As String
-        Return ""
+        Dim cpy As String = ""
+        Dim hx As Single = longueurX / 2, hy As Single = longueurY / 2
+        If rayonFraise <= 0 Then Return ""
+        Dim d As Single = 0
+        Do While d < Math.Max(hx, hy)
+            d = Math.Min(d + rayonFraise, Math.Max(hx, hy))
+            Dim ax As Single = Math.Min(d, hx), ay As Single = Math.Min(d, hy)
+            cpy &= "G1 X" & Math.Round(centre.X + ax, 3) & " Y" & Math.Round(centre.Y + ay, 3) & sl
+            cpy &= "G1 X" & Math.Round(centre.X - ax, 3) & sl
+            cpy &= "G1 Y" & Math.Round(centre.Y - ay, 3) & sl
+            cpy &= "G1 X" & Math.Round(centre.X + ax, 3) & sl
+            cpy &= "G1 Y" & Math.Round(centre.Y + ay, 3) & sl
+        Loop
+        Return cpy
     End Function
 End Module
