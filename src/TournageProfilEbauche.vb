@@ -662,8 +662,62 @@ Public Class TournageProfilEbauche
         Return NP
     End Function
 
+    ''' <summary>
+    ''' Passes d'ébauche horizontales, de PointStart.Y vers le bas par profpasse : chacune part de
+    ''' PointStart.X vers -X et s'arrête au premier contact avec DEC4Profil (ou au bout gauche du
+    ''' profil). G-code de tournage (Z = X, X = 2*Y) dans Out_CNC_finition(1).
+    ''' </summary>
     Private Sub CalculPassesSimple()
+        If WProfil Is Nothing Or DEC4Profil Is Nothing Then Exit Sub
+        videTableauPasse()
+        Dim t As Integer
+        Dim prof As Single = profpasse.Value
+        Dim s As String = ""
+        Dim Y As Single = PointStart.Y - prof
+        Do While Y > DEC4Profil.Entitys.MinY(0) And t < 10000 And prof > 0
+            Dim x2 As Single = WProfil.Entitys.MinX(0)
+            For i As Integer = 0 To DEC4Profil.Entitys.Count - 1
+                For Each xc As Single In CoupeHorizontale(DEC4Profil.Entitys(i), Y)
+                    If xc <= PointStart.X And xc > x2 Then x2 = xc
+                Next
+            Next
+            If x2 < PointStart.X Then
+                TableauPasse(t) = True
+                TableauPasseX1(t) = New PointF(PointStart.X, Y)
+                TableauPasseX2(t) = New PointF(x2, Y)
+                s &= "G0 Z" & Math.Round(PointStart.X, 3) & " X" & Math.Round(Y * 2, 3) & sl
+                s &= "G1 Z" & Math.Round(x2, 3) & sl
+                s &= "G0 X" & Math.Round((Y + prof / 2) * 2, 3) & sl
+                t += 1
+            End If
+            Y -= prof
+        Loop
+        If s <> "" Then s &= "G0 Z" & Math.Round(PointStart.X, 3) & " X" & Math.Round(PointStart.Y * 2, 3) & sl
+        Out_CNC_finition(1) = s
+        ecran.Refresh()
     End Sub
+
+    'abscisses où l'entité coupe l'horizontale Y
+    Private Function CoupeHorizontale(ByVal c As CEntity, ByVal Y As Single) As List(Of Single)
+        Dim l As New List(Of Single)
+        If c.TypeGeo = 1 Then
+            If c.Y = c.Y1 Then
+                If c.Y = Y Then l.Add(Math.Max(c.X, c.X1))
+            ElseIf (c.Y - Y) * (c.Y1 - Y) <= 0 Then
+                l.Add(c.X + (Y - c.Y) * (c.X1 - c.X) / (c.Y1 - c.Y))
+            End If
+        ElseIf c.TypeGeo = 3 And Math.Abs(Y - c.Y) <= c.RAYON Then
+            Dim dx As Single = Math.Sqrt(c.RAYON * c.RAYON - (Y - c.Y) * (Y - c.Y))
+            For Each x As Single In {c.X - dx, c.X + dx}
+                'angle écran (sens GDI+) du point, comparé au balayage de l'arc
+                Dim a As Double = (360 - Math.Atan2(Y - c.Y, x - c.X) * 180 / Math.PI) Mod 360
+                Dim d As Double = ((a - c.AngelDep) Mod 360 + 360) Mod 360
+                If c.AngelEcart < 0 Then d = d - 360
+                If Math.Abs(d) <= Math.Abs(c.AngelEcart) + 0.01 Or Math.Abs(d) < 0.01 Or Math.Abs(d) > 359.99 Then l.Add(x)
+            Next
+        End If
+        Return l
+    End Function
 
     Private Sub videTableauPasse()
         Dim i As Integer
