@@ -195,8 +195,8 @@ Public Class CProfilEntity
         Dim r As RectangleF = RectDessin
         Dim pas As Single = Math.Min(rayonOutil / 4, 0.5)
         Dim sens As Boolean = True
-        Dim y As Single = r.Y + rayonOutil
-        Do While y <= r.Bottom - rayonOutil
+        Dim y As Single = r.Y + rayonOutil, ymax As Single = r.Bottom - rayonOutil
+        Do While y <= ymax
             'tronçons valides de la rangée
             Dim tr As New List(Of PointF)
             Dim x As Single = r.X, debut As Single = 0, dedans As Boolean = False
@@ -216,7 +216,8 @@ Public Class CProfilEntity
                 End If
             Next
             If tr.Count > 0 Then sens = Not sens
-            y += rayonOutil
+            'dernière rangée au ras du bord haut
+            If y < ymax And y + rayonOutil > ymax Then y = ymax Else y += rayonOutil
         Loop
         PointTraject = pts.ToArray
     End Sub
@@ -231,7 +232,7 @@ Public Class CProfilEntity
     End Function
 
     Private Function Valide(ByVal p As PointF, ByVal r As Single, ByVal segs As List(Of PointF())) As Boolean
-        Return EstDedans(p, segs) AndAlso DistanceBord(p, segs) >= r
+        Return EstDedans(p, segs) AndAlso DistanceBord(p, segs) >= r - 0.001
     End Function
 
     Public Function TransformeToTrajectoire() As String
