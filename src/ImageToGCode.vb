@@ -34,13 +34,53 @@ Class ImageToGCode
         AddHandler Tool3.Click, AddressOf Tool3_Click
     End Sub
 
+    ''' <summary>
+    ''' outilIB 1: the click (snapped by r5) is where nouveauDepart starts looking for the first
+    ''' dark pixel, to the right then upward; the trace starts there with a plunge. outilIB 2: each
+    ''' click after the first adds a cut segment from PointA (kept in screen pixels) to the click.
+    ''' </summary>
     Private Sub ecran_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+        If outilIB = 1 Then
+            lastNvDepart = New Point(r5(e.X), r5(e.Y))
+            Dim ptDepart As Point = nouveauDepart()
+            If ptDepart.X = -1 Then Return
+            lastNvDepart = ptDepart
+            MSG_Global = ""
+            ProgressGlobal2.Maximum = workImage.Height
+            ProgressGlobal.Visible = True
+            ProgressGlobal2.Visible = True
+            addPointDescente(ptDepart)
+            trouveProfilR(ptDepart)
+        ElseIf outilIB = 2 Then
+            If clickOutilIB = 1 Then
+                tempGeometrieIB = New CGeometrieIB(1)
+                tempGeometrieIB.X = r5(PointA.X)
+                tempGeometrieIB.Y = r5(PointA.Y)
+                tempGeometrieIB.X1 = r5(e.X)
+                tempGeometrieIB.Y1 = r5(e.Y)
+                tempGeometrieIB.ZEND = -1
+                geometriesIB.Add(tempGeometrieIB)
+            End If
+            PointA = New PointF(e.X, e.Y)
+            clickOutilIB = 1
+            ecran.Refresh()
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Grayscale mode: the sweep starts at the left of the bottom row and goes up row by row.
+    ''' </summary>
     Private Sub Tool3_Click(ByVal sender As Object, ByVal e As EventArgs)
+        PanelChoseTool.Visible = False
+        outilIB = 3
+        ProgressGlobal2.Maximum = workImage.Height
+        ptBalayFoto = New Point(0, workImage.Height - 1)
+        ProgressGlobal.Visible = True
+        ProgressGlobal2.Visible = True
+        trouveProfilRPhoto()
     End Sub
 
-    Private Sub TrouveProfil_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TrouveProfil_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
      
         geometriesIB = New CGeometriesIB()
 
@@ -53,7 +93,7 @@ Class ImageToGCode
 
     End Sub
 
-    Private Sub TrouveProfil_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TrouveProfil_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         BtnChargerImage.Left = PanelContain.Width / 2 - BtnChargerImage.Width / 2
         BtnChargerImage.Top = PanelContain.Height / 2 - BtnChargerImage.Height / 2
