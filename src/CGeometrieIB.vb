@@ -75,12 +75,14 @@ Public Class CGeometrieIB
     End Function
 
     ''' <summary>
-    ''' M en pixels de l'image. Le test est celui de CEntity.MouseOnLine, avec une tolérance de 4
-    ''' pixels d'écran ramenée à l'image par le zoom (au moins 1 pixel).
+    ''' M en pixels de l'image : vrai à moins de 4 pixels d'écran (4 / zoom pixels de l'image) du
+    ''' segment, bouts compris.
     ''' </summary>
     Public Function MouseOnLine(ByVal M As PointF, ByVal zoom As Single) As Boolean
-        Dim snap As Integer = Math.Max(1, CInt(4 / zoom))
-        Return Entite().MouseOnLine(M, Math.Max(1, snap \ 2), snap)
+        Dim L2 As Single = (X1 - X) ^ 2 + (Y1 - Y) ^ 2
+        Dim t As Single = 0
+        If L2 > 0 Then t = Math.Max(0, Math.Min(1, ((M.X - X) * (X1 - X) + (M.Y - Y) * (Y1 - Y)) / L2))
+        Return distancepyta(X + t * (X1 - X), Y + t * (Y1 - Y), M.X, M.Y) < 4 / zoom
     End Function
     ''' <summary>
     ''' Aucun angle n'est gardé : l'arc se teste comme son cercle.

@@ -1,0 +1,123 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+
+Public Class ImageToGCodeTests
+    Private Const Prive As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Private Shared Function Appel(ByVal f As Object, ByVal nom As String, ByVal ParamArray args() As Object) As Object
+        Return f.GetType().GetMethod(nom, Prive).Invoke(f, args)
+    End Function
+
+    ''' <summary>Image faite ici, ouverte comme BtnChargerImage_Click une fois le fichier choisi (zoom 1).</summary>
+    Private Shared Function Ouvre(ByVal dessin As Action(Of Graphics), ByVal nom As String) As ImageToGCode
+        Dim fichier = Path.Combine(Dossier, nom)
+        Using img As New Bitmap(64, 48), g = Graphics.FromImage(img)
+            g.Clear(Color.White)
+            dessin(g)
+            img.Save(fichier, Imaging.ImageFormat.Png)
+        End Using
+        Dim f As New ImageToGCode()
+        f.Show()
+        f.fileImage = fichier
+        GetType(ImageToGCode).GetField("zoomIB", Prive).SetValue(f, 1.0F)
+        Appel(f, "paintImage")
+        Appel(f, "StartTools")
+        Return f
+    End Function
+
+    Private Shared Sub Clic(ByVal f As ImageToGCode, ByVal x As Integer, ByVal y As Integer)
+        Appel(f.ecran, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+    End Sub
+
+    ''' <summary>Laisse tourner les minuteries de relance jusqu'au panneau G-code.</summary>
+    Private Shared Sub AttendFin(ByVal f As ImageToGCode)
+        Dim limite = Now.AddSeconds(60)
+        While Not f.PanelGCode.Visible And Now < limite
+            Application.DoEvents()
+        End While
+        Assert.True(f.PanelGCode.Visible)
+    End Sub
+
+    ''' <summary>Largeur 50 mm, Z départ 1, Z profondeur -2 ; enregistre et relit les mouvements (X, Y, Z, ligne).</summary>
+    Private Shared Function Enregistre(ByVal f As ImageToGCode, ByVal nom As String) As List(Of Tuple(Of Single, Single, Single, String))
+        f.RealWidth.Value = 50
+        f.ZDepart.Value = 1
+        f.ZEnd.Value = -2
+        Dim fichier = Path.Combine(Dossier, nom)
+        Appel(f, "saveProg", fichier)
+        Dim lignes = File.ReadAllLines(fichier).Where(Function(l) l.Trim() <> "").ToList()
+        Assert.Equal("M02", lignes.Last())
+        Dim mvts As New List(Of Tuple(Of Single, Single, Single, String))
+        For Each l In lignes
+            Dim m = Regex.Match(l, "X(\S+) Y(\S+) Z(\S+)")
+            If m.Success Then mvts.Add(Tuple.Create(CSng(m.Groups(1).Value), CSng(m.Groups(2).Value), CSng(m.Groups(3).Value), l))
+        Next
+        For Each v In mvts
+            Assert.InRange(v.Item1, 0, 50) : Assert.InRange(v.Item2, 0, 50 * 48 / 64) : Assert.InRange(v.Item3, -2, 1)
+        Next
+        Return mvts
+    End Function
+
+    <Fact>
+    Public Sub TraceNoirBlancProfilALaMainEtNiveauxDeGris()
+        Ui(Sub()
+               Const s As Single = 50 / 64 ' mm par pixel
+               ' Noir / blanc : rectangles noirs x 16..39 y 12..31 et x 46..55 y 4..7 ; clic sous le premier
+               Dim f = Ouvre(Sub(g)
+                                 g.FillRectangle(Brushes.Black, 16, 12, 24, 20)
+                                 g.FillRectangle(Brushes.Black, 46, 4, 10, 4)
+                             End Sub, "rect.png")
+               Assert.False(f.PanelGCode.Visible) ' refus : pas de panneau d'enregistrement avant un parcours
+               Appel(f, "saveProg", Path.Combine(Dossier, "vide.nc"))
+               Assert.Equal("", File.ReadAllText(Path.Combine(Dossier, "vide.nc")))
+               Appel(f.Tool1, "OnClick", EventArgs.Empty)
+               Clic(f, 20, 40)
+               AttendFin(f)
+               Dim bw = Enregistre(f, "rect.nc")
+               ' départ : premier pixel noir en remontant depuis le clic, coin bas gauche du grand rectangle
+               Assert.Equal(16 * s, bw(0).Item1, 2) : Assert.Equal((48 - 31) * s, bw(0).Item2, 2)
+               ' une passe s'arrête au premier pixel blanc, d'où un pixel de plus de chaque côté
+               Dim dansRect = Function(x As Single, y As Single, x0 As Integer, x1 As Integer, y0 As Integer, y1 As Integer) _
+                   x >= (x0 - 1) * s - 0.01 And x <= (x1 + 1) * s + 0.01 And y >= (48 - y1) * s - 0.01 And y <= (48 - y0) * s + 0.01
+               Dim coupes = bw.Where(Function(v) v.Item3 = -2 And Not v.Item4.Contains("(D)")).ToList()
+               Assert.All(coupes, Sub(v) Assert.True(dansRect(v.Item1, v.Item2, 16, 39, 12, 31) Or dansRect(v.Item1, v.Item2, 46, 55, 4, 7), v.Item4))
+               ' chaque rangée des deux rectangles est coupée une fois, sur toute sa largeur
+               Assert.Equal(24, coupes.Select(Function(v) v.Item2).Distinct().Count())
+               Assert.Equal(40 * s, coupes.Where(Function(v) v.Item1 < 41 * s).Max(Function(v) v.Item1), 2)
+               Assert.Equal(56 * s, coupes.Max(Function(v) v.Item1), 2)
+               ' on passe au petit rectangle en rapide à Z départ, par son coin bas gauche
+               Assert.Contains(bw, Function(v) v.Item4.EndsWith("(R)") And Math.Abs(v.Item1 - 46 * s) < 0.01 And Math.Abs(v.Item2 - (48 - 7) * s) < 0.01 And v.Item3 = 1)
+               f.Close()
+
+               ' Profil tracé à la main : trois clics (écran = image au zoom 1), deux segments coupés
+               f = Ouvre(Sub(g) g.FillRectangle(Brushes.Black, 16, 12, 24, 20), "main.png")
+               Appel(f, "ProfilManuel_Click", Nothing, EventArgs.Empty)
+               Clic(f, 8, 8) : Clic(f, 40, 8) : Clic(f, 40, 32)
+               Dim pm = Enregistre(f, "main.nc").Where(Function(v) v.Item4.StartsWith("G1")).Select(Function(v) New PointF(v.Item1 / s, 48 - v.Item2 / s)).ToList()
+               Assert.Equal({New PointF(8, 8), New PointF(40, 8), New PointF(40, 8), New PointF(40, 32)}, pm)
+               f.Close()
+
+               ' Niveaux de gris : six bandes de 0 (noir) à 250 ; Z va de Z profondeur (noir) à Z départ (blanc)
+               f = Ouvre(Sub(g)
+                             For b As Integer = 0 To 5
+                                 Using br As New SolidBrush(Color.FromArgb(b * 50, b * 50, b * 50))
+                                     g.FillRectangle(br, b * 10, 0, 10, 48)
+                                 End Using
+                             Next
+                         End Sub, "gris.png")
+               Appel(f.Tool3, "OnClick", EventArgs.Empty)
+               AttendFin(f)
+               Dim gr = Enregistre(f, "gris.nc").Where(Function(v) v.Item4.StartsWith("G1")).ToList()
+               For Each v In gr.Where(Function(w) w.Item1 < 9 * s)
+                   Assert.Equal(-2, v.Item3, 2)
+               Next
+               Dim zs = gr.Select(Function(v) v.Item3).Distinct().OrderBy(Function(z) z).ToList()
+               Assert.Equal(7, zs.Count) ' six bandes et le fond blanc (x 60..63), qui reste à Z départ
+               Assert.Equal(1, zs(6), 2)
+               Assert.Equal(Math.Round((1 - Color.FromArgb(250, 250, 250).GetBrightness()) * -3 + 1, 2), zs(5), 2)
+               Assert.Equal(47, gr.Select(Function(v) v.Item2).Distinct().Count()) ' rangées 47 à 1
+               f.Close()
+           End Sub)
+    End Sub
+End Class
