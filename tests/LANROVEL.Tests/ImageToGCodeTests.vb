@@ -84,6 +84,7 @@ Public Class ImageToGCodeTests
                Assert.All(coupes, Sub(v) Assert.True(dansRect(v.Item1, v.Item2, 16, 39, 12, 31) Or dansRect(v.Item1, v.Item2, 46, 55, 4, 7), v.Item4))
                ' chaque rangée des deux rectangles est coupée une fois, sur toute sa largeur
                Assert.Equal(24, coupes.Select(Function(v) v.Item2).Distinct().Count())
+               Assert.Equal(2 * 24, coupes.Count) ' printParcours a effacé ce qui était tracé : rien n'est repris
                Assert.Equal(40 * s, coupes.Where(Function(v) v.Item1 < 41 * s).Max(Function(v) v.Item1), 2)
                Assert.Equal(56 * s, coupes.Max(Function(v) v.Item1), 2)
                ' on passe au petit rectangle en rapide à Z départ, par son coin bas gauche
@@ -119,5 +120,50 @@ Public Class ImageToGCodeTests
                Assert.Equal(47, gr.Select(Function(v) v.Item2).Distinct().Count()) ' rangées 47 à 1
                f.Close()
            End Sub)
+    End Sub
+    <Fact>
+    Public Sub GeometrieIBPixelsYVersLeBasToucheBornesEtCle()
+        Dim l As New CGeometrieIB(1) With {.X = 10, .Y = 20, .X1 = 30, .Y1 = 5}
+        Dim h As New CGeometrieIB(1) With {.X = 5, .Y = 10, .X1 = 30, .Y1 = 10}
+        Dim v As New CGeometrieIB(1) With {.X = 10, .Y = 0, .X1 = 10, .Y1 = 40}
+        Dim c As New CGeometrieIB(CGeometrieIB.GeometrieType.Cercle) With {.X = 50, .Y = 40, .RAYON = 10}
+        Dim a As New CGeometrieIB(CGeometrieIB.GeometrieType.Annotation) With {.X = 5, .Y = 5}
+        ' Paint : Origine + (X,Y) * zoom sans inverser Y, trait de 2 px qui efface la rangée tracée
+        Using img As New Bitmap(80, 60), g = Graphics.FromImage(img)
+            g.Clear(Color.Black)
+            h.Paint(g, New PointF(0, 0), 1, Color.White)
+            For x = 6 To 29
+                Assert.Equal(255, img.GetPixel(x, 10).R)
+            Next
+            Assert.Equal(0, img.GetPixel(15, 12).R) : Assert.Equal(0, img.GetPixel(15, 8).R) : Assert.Equal(0, img.GetPixel(3, 10).R)
+            h.Paint(g, New PointF(10, 20), 2, Color.White)
+            Assert.Equal(255, img.GetPixel(10 + 2 * 20, 20 + 2 * 10).R)
+        End Using
+        ' MouseOnLine : 4 pixels d'écran autour du segment, ramenés à l'image par le zoom
+        Assert.True(h.MouseOnLine(New PointF(20, 13), 1)) : Assert.False(h.MouseOnLine(New PointF(20, 13), 2))
+        Assert.True(h.MouseOnLine(New PointF(33, 10), 1)) : Assert.False(h.MouseOnLine(New PointF(36, 10), 1))
+        Assert.True(v.MouseOnLine(New PointF(12, 20), 1)) : Assert.False(v.MouseOnLine(New PointF(15, 20), 1))
+        Assert.True(l.MouseOnLine(New PointF(20, 12.5), 4)) : Assert.False(l.MouseOnLine(New PointF(20, 18), 1))
+        ' cercle (et arc, sans angles gardés) : |distance au centre - RAYON| < snap ; annotation : ±4 px
+        Assert.True(c.MouseOnCercle(New PointF(65, 40), 6)) : Assert.False(c.MouseOnCercle(New PointF(65, 40), 4))
+        Assert.False(c.MouseOnCercle(New PointF(50, 40), 6)) : Assert.True(c.MouseOnArc(New PointF(50, 31), 2))
+        Assert.True(a.MouseOnAnnotation(New PointF(8, 9))) : Assert.False(a.MouseOnAnnotation(New PointF(10, 5)))
+        ' bornes en pixels de l'image, élargies de dec
+        Assert.Equal({10.0F, 5.0F, 30.0F, 20.0F}, {l.MinX, l.MinY, l.MaxX, l.MaxY})
+        Assert.Equal({8.0F, 3.0F, 32.0F, 22.0F}, {l.MinX(2), l.MinY(2), l.MaxX(2), l.MaxY(2)})
+        Assert.Equal({40.0F, 30.0F, 60.0F, 50.0F}, {c.MinX, c.MinY, c.MaxX, c.MaxY})
+        Assert.Equal({5.0F, 5.0F, 5.0F, 5.0F}, {a.MinX, a.MinY, a.MaxX, a.MaxY})
+        Dim geos As New CGeometriesIB()
+        For Each e In {l, h, c, a}
+            geos.Add(e)
+        Next
+        Assert.Equal({5.0F, 5.0F, 60.0F, 50.0F}, {geos.MinX, geos.MinY, geos.MaxX, geos.MaxY})
+        ' clé tirée de la géométrie : Remove et getByID la retrouvent, EntityClickDown sélectionne
+        Assert.Equal(New CGeometrieIB(1) With {.X = 10, .Y = 20, .X1 = 30, .Y1 = 5}.ID, l.ID)
+        Assert.NotEqual(h.ID, l.ID)
+        Assert.Same(c, geos.getByID(c.ID))
+        Assert.True(geos.EntityClickDown(New PointF(60, 41), 1)) : Assert.True(c.isSelect) : Assert.Equal(c.ID, geos.LastIntTouch)
+        geos.Remove(h.ID)
+        Assert.Equal(3, geos.Count) : Assert.Null(geos.getByID(h.ID))
     End Sub
 End Class
