@@ -86,7 +86,7 @@ Partial Public Class FormDessin
 
     End Sub
 
-    Private Sub Formdessin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Formdessin_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' When Fd_Cp is set, closing returns to that form and never offers to save.
         If Not fd_cp Is Nothing Then
             FormP.PanneauIllustration.Visible = False
@@ -111,7 +111,7 @@ Partial Public Class FormDessin
         End If
     End Sub
 
-    Private Sub Formdessin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Formdessin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Any exception stops the rest of the setup, so objects created after the failing step
         ' stay Nothing.
         Try
@@ -152,7 +152,7 @@ Partial Public Class FormDessin
         End Try
     End Sub
 
-    Private Sub Formdessin_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Formdessin_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         Try
             Dim pointzmolette As Point
 
@@ -299,7 +299,7 @@ Partial Public Class FormDessin
         clickoutil = 0
     End Sub
 
-    Private Sub Formdessin_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Formdessin_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         FormResize()
     End Sub
 
