@@ -38,8 +38,15 @@ Public Module Programme
         Next
     End Sub
 
+    ' Sous Mono, Application.StartupPath vient de argv[0] : on le pointe sur LANROVEL.exe, à côté
+    ' duquel la construction copie les données, comme si le programme avait été lancé lui-même.
+    <Runtime.InteropServices.DllImport("__Internal")>
+    Private Function mono_runtime_set_main_args(ByVal argc As Integer, ByVal argv As String()) As Integer
+    End Function
+
     Private Sub Demarre()
         If fil IsNot Nothing Then Return
+        mono_runtime_set_main_args(1, {Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LANROVEL.exe")})
         Dim pret As New ManualResetEvent(False)
         Directory.CreateDirectory(Dossier)
         If Environment.GetEnvironmentVariable("ALLUSERSPROFILE") Is Nothing Then
