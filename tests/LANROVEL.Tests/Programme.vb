@@ -12,6 +12,9 @@ Public Module Programme
     Private hote As Form
     Private principale As FormPrincipale
     Public ReadOnly Dossier As String = Path.Combine(Path.GetTempPath(), "lanrovel-tests")
+    ''' <summary>Textes des boîtes de message fermées par le fil d'interface, dans l'ordre.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    Private WithEvents fermeBoites As System.Windows.Forms.Timer
 
     Public Sub Ui(ByVal action As Action)
         Demarre()
@@ -38,6 +41,16 @@ Public Module Programme
         Next
     End Sub
 
+    ' Une boîte de message modale bloquerait le test : son texte est noté, puis elle est fermée.
+    Private Sub fermeBoites_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles fermeBoites.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.Close()
+            End If
+        Next
+    End Sub
+
     ' Sous Mono, Application.StartupPath vient de argv[0] : on le pointe sur LANROVEL.exe, à côté
     ' duquel la construction copie les données, comme si le programme avait été lancé lui-même.
     <Runtime.InteropServices.DllImport("__Internal")>
@@ -59,6 +72,7 @@ Public Module Programme
         fil = New Thread(Sub()
                              hote = New Form()
                              Dim h = hote.Handle
+                             fermeBoites = New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
                              principale = Global.LANROVEL.My.MyProject.Forms.FormPrincipale
                              principale.Show()
                              Pompe()
