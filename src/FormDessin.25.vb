@@ -18,7 +18,7 @@ Partial Class FormDessin
         ReDim FonctionFao(1001, 20), FonctionFaoString(1001, 20), oldFonctionFao(1001, 20), oldFonctionFaoString(1001, 20)
         ReDim fichierfao(10000), fichiergrille(100, 100), fichiertangent(6, 3), EntityTangent(1, 3)
         ReDim cotfonc(3, 2), cotn(3), PXYcotation(11), memfonction(5), fichierimprime(8)
-        ReDim fichierfonction(10, 2), taraudval(1), texteprovisoire(7), fichiercartouche(8), PoigneEdit(1)
+        ReDim fichierfonction(10, 2), taraudval(1), fichiercartouche(8), PoigneEdit(1)
         SuperEdition = -1
         CotationID = -1
         zoom = 1

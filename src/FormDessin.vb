@@ -171,7 +171,7 @@ Partial Public Class FormDessin
     Friend ModeInterpolation As Int32
 
     'declaration des variables et tableaux
-    Friend texteprovisoire() As String
+    Friend texteprovisoire(7) As String
     Friend zoom As Single
     ''' <summary>
     ''' These four Public fields are visible outside the assembly, unlike the Friend fields around
