@@ -24,6 +24,8 @@ Partial Class FormDessin
         zoom = 1
         'calque 0 : défini, visible, actif
         fichiercalque(1, 0) = 1 : fichiercalque(2, 0) = 1 : fichiercalque(3, 0) = 1
+        ' liste des calques de FormP : le calque courant (index 0) lu par enregistre_type
+        ModuleCalques.Calque_Chargement(Me)
         InitTool85()
         InitTool86()
     End Sub
