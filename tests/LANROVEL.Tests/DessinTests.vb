@@ -1,29 +1,45 @@
 ''' <summary>
 ''' Fenêtre de dessin : clics, mouvement, accrochage, zoom et peinture par calque.
-''' Chaque test ouvre un document neuf par FormPrincipale.NEWdessin (donc Formdessin_Load et
-''' InitVariables), puis le met au zoom 2, origine écran (100, 400).
+''' FormPrincipale et FormDessin sont construits directement, sur leur propre fil STA : le Load de
+''' FormDessin ne peut pas tourner ici, TheCursor lisant ses .cur dans Application.StartupPath, qui
+''' est le dossier de l'hôte de test. Le test fait donc à la main ce que fait Formdessin_Load
+''' (InitVariables, Textes, Illustrations). Document neuf : zoom 2, origine écran (100, 400).
 ''' </summary>
 Public Class DessinTests
     Private Shared Sub SurDessin(ByVal action As Action(Of FormDessin))
-        Ui(Sub()
-               Dim fp = Programme.Fp()
-               fp.NEWdessin()
-               Dim fd = fp.fd
-               Try
-                   Assert.Equal(-1, fd.SuperEdition)
-                   Assert.Equal(-1, fd.CotationID)
-                   fd.zoom = 2
-                   fd.origine.Left = 100
-                   fd.origine.Top = 400
-                   outil = 0 : clickoutil = 0
-                   action(fd)
-               Finally
-                   outil = 0 : clickoutil = 0
-                   fp.Accrochebutton.Pushed = True
-                   fd.MemSave = True
-                   fd.Close()
-               End Try
-           End Sub)
+        Dim erreur As Exception = Nothing
+        Dim fil As New Threading.Thread(
+            Sub()
+                Dim ancien = FormP
+                Try
+                    If Environment.GetEnvironmentVariable("ALLUSERSPROFILE") Is Nothing Then
+                        Environment.SetEnvironmentVariable("ALLUSERSPROFILE", IO.Path.Combine(IO.Path.GetTempPath(), "lanrovel-tests", "allusers"))
+                    End If
+                    IO.Directory.CreateDirectory(Environment.GetEnvironmentVariable("ALLUSERSPROFILE"))
+                    InitialisePathUserMod.InitialisePathUser()
+                    ' comme FormPrincipale_Load
+                    radians = 0.017453292516666667# : degrées = 57.29577952383886
+                    FormP = New FormPrincipale()
+                    Dim fd As New FormDessin()
+                    FormP.fd = fd
+                    fd.InitVariables()
+                    fd.Textes = New CTextes()
+                    fd.Illustrations = New CIllustrations()
+                    fd.zoom = 2
+                    fd.origine.Left = 100
+                    fd.origine.Top = 400
+                    outil = 0 : clickoutil = 0
+                    action(fd)
+                Catch ex As Exception
+                    erreur = ex
+                Finally
+                    FormP = ancien
+                End Try
+            End Sub)
+        fil.SetApartmentState(Threading.ApartmentState.STA)
+        fil.Start()
+        fil.Join()
+        If erreur IsNot Nothing Then Throw New Exception(erreur.Message, erreur)
     End Sub
 
     ' point du dessin (x, y) vers la souris
@@ -44,6 +60,8 @@ Public Class DessinTests
     <Fact>
     Public Sub UneLigneParDeuxClicsArriveDansLeTableau()
         SurDessin(Sub(fd)
+               Assert.Equal(-1, fd.SuperEdition)
+               Assert.Equal(-1, fd.CotationID)
                FormP.Accrochebutton.Pushed = False
                TraceLigne(fd)
                Assert.Equal(40.0F, XT) : Assert.Equal(10.0F, YT)
