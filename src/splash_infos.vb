@@ -146,7 +146,8 @@ Public NotInheritable Class splash_infos
     End Sub
 
     Private Sub LinkClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkClose.Click
-        Me.Close()
+        ' fermé après le clic : le lien finit de traiter la souris avant que la fenêtre ne le libère
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
     End Sub
 
     Private Sub NewADF1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewADF1.Click
