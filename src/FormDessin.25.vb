@@ -22,6 +22,8 @@ Partial Class FormDessin
         SuperEdition = -1
         CotationID = -1
         zoom = 1
+        'zoom de l'image de fond lu sur sa réglette (relu à l'ouverture, qui refuse 0)
+        zoomimage = TrackBarZoomImage.Value / 30
         'calque 0 : défini, visible, actif
         fichiercalque(1, 0) = 1 : fichiercalque(2, 0) = 1 : fichiercalque(3, 0) = 1
         InitTool85()

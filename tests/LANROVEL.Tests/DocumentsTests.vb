@@ -1,0 +1,103 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' Documents : enregistrer, ouvrir, récents, retour arrière, notes, bibliothèque, imports,
+''' impression et contrats de phase, par le code du programme (les routines derrière la licence
+''' sont appelées directement).
+''' </summary>
+Public Class DocumentsTests
+
+    Private Shared Function Fichier(ByVal ext As String) As String
+        Dim d As String = Path.Combine(Programme.Dossier, "documents")
+        Directory.CreateDirectory(d)
+        Return Path.Combine(d, Guid.NewGuid().ToString("N").Substring(0, 8) & ext)
+    End Function
+
+    Private Shared Function Appelle(ByVal o As Object, ByVal nom As String, ParamArray args As Object()) As Object
+        Return o.GetType().GetMethod(nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, args)
+    End Function
+
+    Private Shared Function Ent(ByVal t As Integer, ByVal x As Single, ByVal y As Single, ByVal a As Single, ByVal b As Single, Optional ByVal c As Single = 0) As CEntity
+        Dim e As New CEntity(t)
+        e.X = x : e.Y = y
+        If t = 1 Then e.X1 = a : e.Y1 = b Else e.RAYON = a : e.AngelDep = b : e.AngelEcart = c
+        Return e
+    End Function
+
+    ' Lignes de la table du dessin (type, calque, colonnes 3 à 7), jusqu'à la première vide.
+    Private Shared Function Lignes(ByVal fd As FormDessin) As List(Of String)
+        Dim l As New List(Of String)
+        Dim j As Integer = 0
+        While fd.tableaudessin(1, j) <> 0
+            l.Add(String.Join(";", Enumerable.Range(1, 7).Select(Function(k) Math.Round(fd.tableaudessin(k, j), 3).ToString())))
+            j += 1
+        End While
+        Return l
+    End Function
+
+    ' Un nouveau dessin (F1) : calque "percages", ligne, cercle, arc, cote, texte, opération, outil, notes.
+    Private Shared Function NouveauDessin() As FormDessin
+        Dim fp = Programme.Fp()
+        fp.NEWdessin()
+        Dim fd As FormDessin = fp.fd
+        Assert.Same(fd, fp.ActiveMdiChild)
+        ModuleCalques.Add_Calque("percages", fd)
+        ModuleCalques.Calque_Chargement(fd)
+        fp.Combocalque.SelectedIndex = 1
+        fd.enregistre_type(Ent(1, 0, 0, 40.5, 0))
+        fd.enregistre_type(Ent(2, 20, 10, 6.25, 0))
+        fp.Combocalque.SelectedIndex = 0
+        fd.enregistre_type(Ent(3, 40, 10, 10, 270, 180))
+        fd.PXYcotation(3) = 0 : fd.PXYcotation(4) = 0 : fd.PXYcotation(5) = 40.5 : fd.PXYcotation(6) = 0
+        fd.PXYcotation(7) = -10 : fd.PXYcotation(8) = -10 : fd.PXYcotation(9) = 20 : fd.PXYcotation(10) = -12
+        fd.texteprovisoire(3) = "3"
+        fd.enregistrecotation(1, "40,5")
+        Dim t As New CTexte
+        t.ID = "T1" : t.X = 5 : t.Y = 25 : t.Texte = "Plaque d'appui" : t._Sizetexte = 4 : t.Calque = 1
+        fd.Textes.Add(t)
+        fd.AjoutAction(3)
+        fd.FonctionFaoString(0, 0) = "Contour extérieur"
+        fd.FonctionFao(0, 5) = 2.5
+        fd.MagOutils(1, 0) = "Fraise 2 tailles D6" : fd.MagOutils(1, 1) = "6"
+        fd.commentairesA = "Notes A" : fd.commentairesB = "Notes B"
+        Return fd
+    End Function
+
+    <Fact>
+    Public Sub DessinEnregistreOuvertRecentEtRetour()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               Dim fd As FormDessin = NouveauDessin()
+               Dim avant As List(Of String) = Lignes(fd)
+               Assert.Equal(3, avant.Count)
+               Dim f As String = Fichier(".adf")
+               ' F5 : enregistrer sous (après le dialogue) = récents + SauvegardeFichierXml
+               Save_recent.ajoutrecent(f)
+               Enregistrement_2010.SauvegardeFichierXml(f, fd, False)
+               fd.Close()
+               ' F3 : Fichier > Récents > 1
+               Appelle(fp, "ChargeRecent", 0)
+               Dim lu As FormDessin = fp.fd
+               Assert.Equal("", String.Join("/", Programme.Messages))
+               Assert.Equal(f, lu.Text)
+               Assert.Equal(avant, Lignes(lu))
+               Assert.Equal("percages", lu.calquenom(1))
+               Assert.Equal({"calque courant", "percages"}, fp.Combocalque.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+               Assert.Equal(1, CInt(lu.fichiercotation(1, 0)))
+               Assert.Equal(40.5F, lu.fichiercotation(5, 0))
+               Assert.Equal("40,5", lu.textcotation(0, 6))
+               Assert.Equal(1, lu.Textes.Count)
+               Assert.Equal("Plaque d'appui", lu.Textes.Item(0).Texte)
+               Assert.Equal(4, lu.Textes.Item(0)._Sizetexte)
+               Assert.Equal(3, CInt(lu.FonctionFao(0, 1)))
+               Assert.Equal(2.5F, lu.FonctionFao(0, 5))
+               Assert.Equal("Contour extérieur", lu.FonctionFaoString(0, 0))
+               Assert.Equal("Fraise 2 tailles D6", lu.MagOutils(1, 0))
+               Assert.Equal("Notes A", lu.commentairesA)
+               Assert.Equal("Notes B", lu.commentairesB)
+               lu.Close()
+           End Sub)
+    End Sub
+
+End Class
