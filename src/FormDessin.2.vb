@@ -286,6 +286,8 @@ Partial Public Class FormDessin
             fichiercotation(1, c) = 0
             c = c + 1
         End While
+        ' textes et illustrations sont relus avec l'état : sans cela le retour les doublerait
+        Textes = New CTextes() : Illustrations = New CIllustrations
 
     End Sub
 

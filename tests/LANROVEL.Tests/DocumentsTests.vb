@@ -100,4 +100,44 @@ Public Class DocumentsTests
            End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RetourDessinNotesEtFichiersRefuses()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               fp.NEWdessin()
+               Dim fd As FormDessin = fp.fd
+               fd.enregistre_type(Ent(1, 0, 0, 10, 0))
+               Dim t As New CTexte
+               t.ID = "T1" : t.Texte = "A" : fd.Textes.Add(t)
+               ' F6 : l'outil garde l'état (E<n>.ang) avant de modifier ; le retour le recharge
+               fd.Preserve_Tableau()
+               fd.enregistre_type(Ent(2, 5, 5, 2, 0))
+               Assert.Equal(2, Lignes(fd).Count)
+               fp.retourdessin.PerformClick()
+               Assert.Equal({"1;0;0;0;10;0;5"}, Lignes(fd).ToArray())
+               Assert.Equal(1, fd.Textes.Count)
+               ' F7 : notes du dessin
+               fp.CommentairesEdit.PerformClick()
+               Dim ed As Edit_Comments = Application.OpenForms.OfType(Of Edit_Comments).Single()
+               ed.CommentsA.Text = "Ebavurer" : ed.CommentsB.Text = "Tremper"
+               ed.Close()
+               Assert.Equal("Ebavurer", fd.commentairesA)
+               Assert.Equal("Tremper", fd.commentairesB)
+               ' fichiers refusés : un récent disparu, une adresse absente, un nom sans .adf
+               Programme.Messages.Clear()
+               Dim f As String = Fichier(".adf")
+               Save_recent.ajoutrecent(f)
+               Appelle(fp, "ChargeRecent", 0)
+               Appelle(fp, "OpenFileByUrl", f)
+               Assert.Equal({"Fichier introuvable", "Le fichier n'a pas été trouvé !"}, Programme.Messages.ToArray())
+               Dim txt As String = Fichier(".txt")
+               File.WriteAllText(txt, "<cad><geometrie><var0>0</var0><var1>1</var1></geometrie></cad>")
+               Appelle(fp, "OpenFileByUrl", txt)
+               Assert.Equal(txt, fp.ActiveMdiChild.Text)
+               Assert.Empty(Lignes(fp.ActiveMdiChild))
+               fp.ActiveMdiChild.Close()
+               fd.Close()
+           End Sub)
+    End Sub
+
 End Class
