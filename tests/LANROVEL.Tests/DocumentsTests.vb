@@ -140,4 +140,39 @@ Public Class DocumentsTests
            End Sub)
     End Sub
 
+    <Fact>
+    Public Sub BibliothequeEnregistreLaSelectionPuisLaDepose()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               fp.NEWdessin()
+               Dim fd As FormDessin = fp.fd
+               fd.enregistre_type(Ent(1, 0, 0, 30, 0))
+               fd.enregistre_type(Ent(2, 10, 5, 4, 0))
+               fd.enregistre_type(Ent(3, 0, 0, 8, 0, 90))
+               fd.tableaudessin(9, 1) = 1 : fd.tableaudessin(9, 2) = 1
+               ' B1 : Fichier > Exporter > Vers bibliothèque
+               fp.ToBibliotheque.PerformClick()
+               Dim b As Bibliotheque = Application.OpenForms.OfType(Of Bibliotheque).Single()
+               Dim titre As String = "Bride " & Guid.NewGuid().ToString("N").Substring(0, 6)
+               b.TextTitle.Text = titre : b.TextRubrique.Text = "Brides" : b.TextCommentaire.Text = "bride D8"
+               b.BtnSave.PerformClick()
+               Assert.True(b.IsDisposed)
+               fd.Close()
+               ' B2 : panneau de la bibliothèque d'un nouveau dessin, clic sur la vignette, clic de dépose
+               fp.NEWdessin()
+               fd = fp.fd
+               Appelle(fp, "ToolBibliotheque_Click", Nothing, EventArgs.Empty)
+               Dim vue As ViewBiblio = fd.UserBiblio.PanelControls.Controls.OfType(Of ViewBiblio).Single(Function(v) v.LabelDescription.Text = titre)
+               Assert.Contains("Brides", fd.UserBiblio.ComboType.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+               Assert.Equal(2, vue.entitys.Count)
+               Appelle(vue, "ecran_Click", Nothing, EventArgs.Empty)
+               Assert.Equal(87, CInt(outil))
+               Execute_Click_Down.Dessin_image_Click_Down(New MouseEventArgs(MouseButtons.Left, 1, fd.origine.Left + 100, fd.origine.Top - 50, 0))
+               Assert.Equal({"2;0;110;55;4;4;0", "3;0;100;50;8;0;90"}, Lignes(fd).ToArray())
+               outil = 0
+               Appelle(fp, "ToolBibliotheque_Click", Nothing, EventArgs.Empty)
+               fd.Close()
+           End Sub)
+    End Sub
+
 End Class
