@@ -17,10 +17,10 @@ Public Class ExportCB
                 Case ModuleStructures.TypeGeo.Cercle
                     sb.Append("<circle id=""" & id & """ c=""" & Point(o.X, o.Y) & """ d=""" & ExportDXF.Nombre(o.RAYON * 2) & """ />" & vbCrLf)
                 Case ModuleStructures.TypeGeo.Arc
-                    ' loadXML lit "s" comme angle de début et "w" comme angle de fin, en degrés dans
-                    ' le sens trigonométrique, comme les codes 50 et 51 du DXF.
+                    ' "s" : angle de début, en degrés dans le sens trigonométrique comme le code 50
+                    ' du DXF ; "w" : étendue de l'arc (CamBam), relue par loadXML comme fin = s + w.
                     Dim angles As Single() = ExportDXF.AnglesDXF(o)
-                    sb.Append("<arc id=""" & id & """ p=""" & Point(o.X, o.Y) & """ r=""" & ExportDXF.Nombre(o.RAYON) & """ s=""" & ExportDXF.Nombre(angles(0)) & """ w=""" & ExportDXF.Nombre(angles(1)) & """ />" & vbCrLf)
+                    sb.Append("<arc id=""" & id & """ p=""" & Point(o.X, o.Y) & """ r=""" & ExportDXF.Nombre(o.RAYON) & """ s=""" & ExportDXF.Nombre(angles(0)) & """ w=""" & ExportDXF.Nombre(Math.Abs(o.AngelEcart)) & """ />" & vbCrLf)
             End Select
         Next i
         Return sb.ToString()

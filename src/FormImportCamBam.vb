@@ -68,7 +68,8 @@ Public Class FormImportCamBam
                     ch = xn.Attributes("r").Value
                     Ligarc.RAYON = Enregistrement_2010.trouveval(ch)
                     Dim sAng As Single = Enregistrement_2010.trouveval(xn.Attributes("s").Value)
-                    Dim eAng As Single = Enregistrement_2010.trouveval(xn.Attributes("w").Value)
+                    ' "w" est l'étendue (sweep) de l'arc CamBam : l'angle de fin vaut s + w
+                    Dim eAng As Single = sAng + Enregistrement_2010.trouveval(xn.Attributes("w").Value)
                     Ligarc.AngelEcart = Me.calculAngleEcart(sAng, eAng)
                     Ligarc.AngelDep = Me.calculAngleDep(sAng, eAng, Ligarc.AngelEcart)
                     objetsDXF.Add(Ligarc)
@@ -236,7 +237,7 @@ Public Class FormImportCamBam
 
 
     ''' <summary>
-    ''' Uses only a7: the start angle is 360 minus the "w" value, e.g. w = 90 gives 270.
+    ''' Uses only a7: the start angle is 360 minus the end angle s + w, e.g. s = 0, w = 90 gives 270.
     ''' </summary>
     Private Function calculAngleDep(ByVal a6 As Single, ByVal a7 As Single, ByVal ecart As Single) As Single
         Dim dd As Single = 360 - a7

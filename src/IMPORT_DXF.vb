@@ -31,9 +31,10 @@ Public Class import_dxf
                 If stock(0) = "LINE" Then
                     stock(i) = Trim(lec)
                     i = i + 1
-                    ' Once five lines follow the keyword, the record is handled. Vide_Stock then
-                    ' blanks stock(0), which stops collecting until the next keyword.
-                    If i = 6 Then
+                    ' Once twelve lines follow the keyword (codes 8, 10, 20, 30, 11, 21 and their
+                    ' values), the record is handled. Vide_Stock then blanks stock(0), which stops
+                    ' collecting until the next keyword.
+                    If i = 13 Then
                         TraiteLigne()
                         i = 0
                     End If

@@ -175,4 +175,104 @@ Public Class DocumentsTests
            End Sub)
     End Sub
 
+    Private Shared Function Ecrit(ByVal ext As String, ByVal ParamArray lignes As String()) As String
+        Dim f As String = Fichier(ext)
+        File.WriteAllText(f, String.Join(vbCrLf, lignes) & vbCrLf)
+        Return f
+    End Function
+
+    ' DXF à deux calques : PIECE (ligne, cercle, arc 0 à 90, texte) et AXES (une ligne).
+    Private Shared Function DxfDeuxCalques() As String
+        Return Ecrit(".dxf", "  0", "SECTION", "  2", "TABLES", "  0", "TABLE", "  2", "LAYER",
+                     "  0", "LAYER", "  2", "PIECE", " 70", "0", "  0", "LAYER", "  2", "AXES", " 70", "0", "  0", "ENDTAB", "  0", "ENDSEC",
+                     "  0", "SECTION", "  2", "ENTITIES",
+                     "  0", "LINE", "  8", "PIECE", " 10", "0.0", " 20", "0.0", " 30", "0.0", " 11", "40.5", " 21", "0.0", " 31", "0.0",
+                     "  0", "CIRCLE", "  8", "PIECE", " 10", "20.0", " 20", "10.0", " 30", "0.0", " 40", "6.25",
+                     "  0", "ARC", "  8", "PIECE", " 10", "40.0", " 20", "10.0", " 30", "0.0", " 40", "10.0", " 50", "0.0", " 51", "90.0",
+                     "  0", "MTEXT", "  8", "PIECE", " 10", "5.0", " 20", "25.0", " 40", "3.5", " 41", "30.0", "  1", "Bride",
+                     "  0", "LINE", "  8", "AXES", " 10", "-5.0", " 20", "10.0", " 30", "0.0", " 11", "50.0", " 21", "10.0", " 31", "0.0",
+                     "  0", "ENDSEC", "  0", "EOF")
+    End Function
+
+    <Fact>
+    Public Sub ImportDxfDuCalqueChoisi()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               fp.NEWdessin()
+               Dim fd As FormDessin = fp.fd
+               ' I1 : Fichier > Importer > Fichier .dxf, puis ce que fait « Sélectionner le fichier dxf »
+               Dim imp As New FormImportDxf
+               imp.f_dessin = fd
+               imp.Show()
+               Dim f As String = DxfDeuxCalques()
+               GetType(FormImportDxf).GetField("chemindxf", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(imp, f)
+               Dim s As ConvertDxfToLanroVelFao = GetType(FormImportDxf).GetField("s", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(imp)
+               s.chargeFichier(f)
+               s.trouveCalques(imp.ListeCalques)
+               Appelle(imp, "ListeDesBlocks")
+               Assert.Equal({"Tous les calques", "PIECE", "AXES"}, imp.ListeCalques.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+               imp.ListeCalques.SelectedIndex = 1
+               imp.BtnImportCalque.PerformClick()
+               Assert.Equal({"1;0;0;0;40,5;0;20,25", "2;0;20;10;6,25;0;0", "3;0;40;10;10;270;90"}, Lignes(fd).ToArray())
+               Assert.Equal("Bride", fd.Textes.Item(0).Texte)
+               imp.Close()
+               fd.Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImportSvgEtCamBam()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               fp.NEWdessin()
+               Dim fd As FormDessin = fp.fd
+               ' I2 : Fichier > Importer > Fichier SVG
+               Dim svg As String = Ecrit(".svg", "<svg xmlns=""http://www.w3.org/2000/svg""><g>",
+                   "<polyline points=""0,0 10,0 10,5"" />", "<path d=""M20,0 30,0 30,10 Z"" />",
+                   "<circle cx=""50"" cy=""5"" r=""2.5"" /></g></svg>")
+               Dim imp As New FormImportSVG
+               imp.f_dessin = fd
+               imp.Show()
+               GetType(FormImportSVG).GetField("cheminXML", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(imp, svg)
+               Appelle(imp, "loadXML", svg)
+               imp.BtnImportFile.Enabled = True
+               imp.BtnImportFile.PerformClick()
+               Assert.Equal({"1;0;0;0;10;0;5", "1;0;10;0;10;5;10", "1;0;20;0;30;0;25", "1;0;30;0;30;10;30", "2;0;50;5;2,5;0;0"}, Lignes(fd).ToArray())
+               Assert.True(imp.IsDisposed)
+               ' I3 : Fichier > Importer > Fichier xml .cb (CamBam)
+               Dim cb As String = Ecrit(".cb", "<CADFile><layers><layer><objects>",
+                   "<line id=""1""><pts><p>0,-10,0</p><p>20,-10,0</p><p>20,-20,0</p></pts></line>",
+                   "<circle id=""2"" c=""5,-15,0"" d=""4"" />", "<arc id=""3"" p=""0,-30,0"" r=""5"" s=""0"" w=""90"" />",
+                   "</objects></layer></layers></CADFile>")
+               Dim icb As New FormImportCamBam
+               icb.f_dessin = fd
+               icb.Show()
+               GetType(FormImportCamBam).GetField("cheminXML", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(icb, cb)
+               Appelle(icb, "loadXML", cb)
+               icb.BtnImportFile.Enabled = True
+               icb.BtnImportFile.PerformClick()
+               Assert.Equal({"1;0;0;-10;20;-10;10", "1;0;20;-10;20;-20;20", "2;0;5;-15;2;0;0", "3;0;0;-30;5;270;90"}, Lignes(fd).Skip(5).ToArray())
+               fd.Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AncienLecteurDxf()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               ' I4 : Fichier > Importer > old dxf : nouveau dessin puis lecture du fichier choisi
+               Appelle(fp, "MenuItem50_Click", Nothing, EventArgs.Empty)
+               Dim fd As FormDessin = fp.fd
+               Dim imp As import_dxf = Application.OpenForms.OfType(Of import_dxf).Single()
+               Dim f As String = Ecrit(".dxf", "  0", "SECTION", "  2", "ENTITIES",
+                   "  0", "LINE", "  8", "0", " 10", "1.5", " 20", "2.0", " 30", "0.0", " 11", "41.5", " 21", "2.0", " 31", "0.0",
+                   "  0", "LINE", "  8", "0", " 10", "41.5", " 20", "2.0", " 30", "0.0", " 11", "41.5", " 21", "22.25", " 31", "0.0",
+                   "  0", "ENDSEC", "  0", "EOF")
+               Appelle(imp, "lecturefichierdxf", f)
+               Assert.Equal({"1;0;1,5;2;41,5;2;21,5", "1;0;41,5;2;41,5;22,25;41,5"}, Lignes(fd).ToArray())
+               imp.Close()
+               fd.Close()
+           End Sub)
+    End Sub
+
 End Class
