@@ -497,7 +497,7 @@ Public Class FormCP
         ' that reaches the table is painted over.
         If actualPhase.IMAGENAME <> "" Then
             Dim ImgName As String = InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder & "\" & actualPhase.IMAGENAME
-            g.DrawImage(Image.FromFile(ImgName), New Point(10, 250))
+            g.DrawImage(Image.FromFile(ImgName.Replace("\", "/")), New Point(10, 250))
         End If
 
         Dim CadreExt As New Rectangle(10, 10, 805, 1150)
@@ -846,7 +846,7 @@ Public Class FormCP
         Dim HauteurZone As Integer = CP_contain.Panel1.Height * 0.7
         If nameFile <> "" Then
             '''''Image
-            Dim pathing As String = InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder & "\" & actualPhase.IMAGENAME
+            Dim pathing As String = (InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder & "\" & actualPhase.IMAGENAME).Replace("\", "/")
             Dim InfoImage As Image = Image.FromFile(pathing)
             Dim LargeurI As Integer = InfoImage.Width
             Dim HauteurI As Integer = InfoImage.Height

@@ -275,4 +275,118 @@ Public Class DocumentsTests
            End Sub)
     End Sub
 
+    ' Pages qu'afficherait l'aperçu avant impression : (nombre, pixels non blancs de la 1re page).
+    Private Shared Function Apercu(ByVal doc As Printing.PrintDocument) As Tuple(Of Integer, Integer)
+        Dim pc As New Printing.PreviewPrintController
+        doc.PrintController = pc
+        doc.Print()
+        Dim pages = pc.GetPreviewPageInfo()
+        Dim bmp As New Bitmap(pages(0).Image)
+        Dim encre As Integer = 0
+        For x As Integer = 0 To bmp.Width - 1 Step 2
+            For y As Integer = 0 To bmp.Height - 1 Step 2
+                If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then encre += 1
+            Next
+        Next
+        Return Tuple.Create(pages.Length, encre)
+    End Function
+
+    <Fact>
+    Public Sub ImpressionDuDessinAvecCartouche()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               fp.NEWdessin()
+               Dim fd As FormDessin = fp.fd
+               fd.enregistre_type(Ent(1, 10, -10, 150, -10))
+               fd.enregistre_type(Ent(2, 80, -60, 25, 0))
+               ' PR1 : Fichier > imprimer (routine derrière la licence) puis « Charger les éléments du cartouche »
+               fd.imprimecall()
+               Dim f As imprimeform = Application.OpenForms.OfType(Of imprimeform).Single()
+               f.Textcart0.Text = "J. Martin" : f.Textcart2.Text = "Bride de serrage"
+               f.charge_m_e_p.PerformClick()
+               Dim textes = Enumerable.Range(0, fd.Textes.Count).Select(Function(i) fd.Textes.Item(i).Texte).ToList()
+               Assert.Contains("Bride de serrage", textes)
+               Assert.Contains("J. Martin", textes)
+               Assert.DoesNotContain("Piece_", textes)
+               Dim cartouche As Integer = ModuleCalques.ReturnIDCalqueByNom("_cartouche", fd)
+               Assert.True(cartouche > 0)
+               Assert.True(Enumerable.Range(0, Lignes(fd).Count).Count(Function(j) fd.tableaudessin(2, j) = cartouche) >= 5)
+               ' « Imprimer » : l'aperçu montre la page du dessin et de son cartouche
+               f.Close()
+               Dim a = Apercu(fd.Dessin_imprime)
+               Assert.Equal(1, a.Item1)
+               Assert.True(a.Item2 > 200, "page vide")
+               ' PR2 : Outils > Editer le format cartouche > A4 > Portrait ouvre le modèle comme un dessin
+               fp.A4_Portrait.PerformClick()
+               Dim modele As FormDessin = fp.ActiveMdiChild
+               Assert.EndsWith("A4_PORT.adf", modele.Text)
+               Assert.True(Lignes(modele).Count >= 5)
+               Assert.Contains("Piece_", Enumerable.Range(0, modele.Textes.Count).Select(Function(i) modele.Textes.Item(i).Texte))
+               modele.Close()
+               fd.Close()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ContratDePhaseEnregistreOuvertImprime()
+        Ui(Sub()
+               Dim fp = Programme.Fp()
+               ' CP1 : Fichier > Nouveau > Gamme d'usinage (routine derrière la licence)
+               fp.NewContratPhase()
+               Dim cp As FormCP = fp.fd_cp
+               Assert.Equal("PHASE N°100", cp.ComboPhases.Text)
+               ' CP2 : champs de la phase, lignes de la grille, deuxième phase
+               cp.pha_piece.Text = "Bride" : cp.pha_matiere.Text = "S235"
+               cp.BtnEnregistrer.PerformClick()
+               cp.GridCp.Rows.Add() : cp.GridCp.Rows.Add()
+               cp.GridCp.Item(1, 0).Value = "10" : cp.GridCp.Item(2, 0).Value = "Surfaçage" : cp.GridCp.Item(3, 0).Value = "120"
+               cp.GridCp.Item(1, 1).Value = "20" : cp.GridCp.Item(2, 1).Value = "Perçage D8"
+               cp.AjoutPhase.PerformClick()
+               cp.pha_nom.Text = "PHASE N°200" : cp.pha_piece.Text = "Bride"
+               cp.BtnAjout.PerformClick()
+               cp.GridCp.Rows.Add()
+               cp.GridCp.Item(2, 0).Value = "Ebavurage"
+               ' CP3 : « Editer l'illustration » ouvre un dessin lié, « Valider cette illustration »
+               cp.ComboPhases.SelectedIndex = 0
+               cp.BtnEditImage.PerformClick()
+               Dim ill As FormDessin = fp.fd
+               Assert.Same(cp, ill.Fd_Cp)
+               ill.enregistre_type(Ent(2, 0, 0, 20, 0))
+               fp.type_fd = 0
+               Appelle(fp, "BtnExportImageToCP_Click", Nothing, EventArgs.Empty)
+               Assert.True(ill.IsDisposed)
+               Assert.StartsWith("img_", cp.actualPhase.IMAGENAME)
+               Assert.NotNull(cp.Img_Phase.Image)
+               ' CP4 : enregistrer (routine derrière la licence, après le dialogue) puis rouvrir par les récents
+               Dim f As String = Fichier(".adfcp")
+               GetType(FormCP).GetField("name_file", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(cp, f)
+               cp.SaveCP()
+               Dim x As String = Fichier("")
+               Dim t3 As New T3DFiles(x)
+               t3.Extract(f, x)
+               Dim noms = Directory.GetFiles(x).Select(Function(n) Path.GetFileName(n)).ToList()
+               Assert.Contains("data.xml", noms)
+               Assert.Contains(cp.actualPhase.IMAGENAME, noms)
+               Assert.Contains(cp.actualPhase.ID_PHASE & ".adf", noms)
+               Save_recent.ajoutrecent(f)
+               Appelle(fp, "ChargeRecent", 0)
+               Dim lu As FormCP = fp.fd_cp
+               Assert.NotSame(cp, lu)
+               Assert.Equal({"PHASE N°100", "PHASE N°200"}, lu.ComboPhases.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
+               Assert.Equal("S235", lu.pha_matiere.Text)
+               Assert.Equal({"Surfaçage", "Perçage D8"}, lu.GridCp.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
+               Assert.NotNull(lu.Img_Phase.Image)
+               lu.ComboPhases.SelectedIndex = 1
+               Assert.Equal("Ebavurage", CStr(lu.GridCp.Item(2, 0).Value))
+               ' PR3 : Fichier > Imprimer de la fiche : l'aperçu montre la page de la phase
+               lu.ComboPhases.SelectedIndex = 0
+               Dim a = Apercu(lu.PrintCP)
+               Assert.Equal(1, a.Item1)
+               Assert.True(a.Item2 > 200, "page vide")
+               cp.Close() : lu.Close()
+               fp.type_fd = 0
+               fp.affecteFormChild()
+           End Sub)
+    End Sub
+
 End Class
