@@ -389,4 +389,41 @@ Public Class DocumentsTests
            End Sub)
     End Sub
 
+    Private Shared Function Blocs(ByVal l As CBlocDXFs) As String()
+        Return Enumerable.Range(0, l.Count).Select(Function(i) l(i)).Select(Function(b) String.Join(";", {b.TypeGeo, b.X, b.Y, b.X1, b.Y1, b.RAYON, b.AngelDep, b.AngelEcart}.Select(Function(v) Math.Round(CSng(v), 3).ToString()))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ReglesDesLecteurs()
+        ' DXF : codes de groupe alignés à droite, décimales à point lues en culture à virgule,
+        ' filtre par calque, arc 50/51 dans le sens trigonométrique passant par 0 (300 à 30)
+        Dim f As String = Ecrit(".dxf", "  0", "SECTION", "  2", "ENTITIES",
+            "  0", "ARC", "  8", "A", " 10", "0.5", " 20", "-2.25", " 40", "3.0", " 50", "300.0", " 51", "30.0",
+            "  0", "LINE", "  8", "B", " 10", "1.0", " 20", "2.0", " 11", "3.0", " 21", "4.0",
+            "  0", "ENDSEC", "  0", "EOF")
+        Dim s As New ConvertDxfToLanroVelFao
+        s.chargeFichier(f)
+        s.trouveCalques(New ListBox)
+        s.changeNumCalque(0)
+        s.chargeElements()
+        Assert.Equal({"1;1;2;3;4;0;0;0", "3;0,5;-2,25;0;0;3;330;90"}, Blocs(s.objetsDXF))
+        ' SVG : points « x,y » séparés par des espaces ; M et Z ôtés, sans segment de fermeture ;
+        ' un chemin avec L est laissé de côté
+        Dim svg As String = Ecrit(".svg", "<svg><g><path d=""M1.5,2 4,2 4,6.5 Z"" /><path d=""M0,0 L5,5"" />",
+                                  "<polyline points=""0,0 0,3"" /></g></svg>")
+        Dim imp As New FormImportSVG
+        imp.objetsDXF = New CBlocDXFs
+        Appelle(imp, "loadXML", svg)
+        Assert.Equal({"1;1,5;2;4;2;0;0;0", "1;4;2;4;6,5;0;0;0", "1;0;0;0;3;0;0;0"}, Blocs(imp.objetsDXF))
+        imp.Dispose()
+        ' CamBam : arc de centre p, rayon r, début s et étendue w (degrés, sens trigonométrique)
+        Dim cb As String = Ecrit(".cb", "<CADFile><objects>", "<arc p=""1,2,0"" r=""4"" s=""30"" w=""60"" />",
+                                 "<arc p=""0,0,0"" r=""2"" s=""300"" w=""90"" />", "<circle c=""3,4,0"" d=""5"" /></objects></CADFile>")
+        Dim icb As New FormImportCamBam
+        icb.objetsDXF = New CBlocDXFs
+        Appelle(icb, "loadXML", cb)
+        Assert.Equal({"3;1;2;0;0;4;270;60", "3;0;0;0;0;2;-30;90", "2;3;4;0;0;2,5;0;0"}, Blocs(icb.objetsDXF))
+        icb.Dispose()
+    End Sub
+
 End Class
