@@ -116,8 +116,6 @@ Partial Public Class FormDessin
         ' stay Nothing.
         Try
             InitVariables()
-            ' liste des calques du nouveau dessin (calque courant choisi) pour les outils et imports
-            ModuleCalques.Calque_Chargement(Me)
             ToolCursor = New TheCursor(Me)
 
             '***************************************************************'
