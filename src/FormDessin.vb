@@ -164,7 +164,7 @@ Partial Public Class FormDessin
     Friend oldFonctionFaoString(,) As String
     Friend MagOutils(,) As String
     Friend FinProg As String
-    Friend VitesseMax As Int32
+    Friend VitesseMax As Int32 = 10000
     Friend pointfao As ModuleStructures.CadPoint
     Friend pointfaoactuel As ModuleStructures.CadPoint
 

@@ -780,7 +780,7 @@ Public Class Genere_prog
             generesactions(True)
             Dim MyProcess As New System.Diagnostics.Process
             MyProcess.StartInfo.FileName = Adfichier
-            MyProcess.StartInfo.Arguments = UserFolder & "\data\prog_temp_adf.txt"
+            MyProcess.StartInfo.Arguments = """" & UserFolder & "\data\prog_temp_adf.txt"""
             MyProcess.Start()
             Me.Close()
 

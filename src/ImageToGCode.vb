@@ -1236,7 +1236,7 @@ Class ImageToGCode
             saveProg(InitialisePathUserMod.UserFolder & "\prog_temp_adf_pts_to_pts.txt")
             Dim myProcess As New Process
             myProcess.StartInfo.FileName = fileProgSimulCNC
-            myProcess.StartInfo.Arguments = InitialisePathUserMod.UserFolder & "\prog_temp_adf_pts_to_pts.txt"
+            myProcess.StartInfo.Arguments = """" & InitialisePathUserMod.UserFolder & "\prog_temp_adf_pts_to_pts.txt"""
             myProcess.Start()
 
             GoSimulCNC.Enabled = True
