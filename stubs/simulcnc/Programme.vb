@@ -1,7 +1,7 @@
 ' Stand-in for the separate SIMUL CNC simulator program, not the real simulator.
 ' LANROVEL starts it with the program file as its only argument (Genere_prog.GoSimulCNC_Click,
-' ImageToGCode.GoSimulCNC_Click). The path is not quoted there, so a path holding spaces arrives
-' split: the pieces are joined back. It appends "<file> : <n> lignes" to the log named by
+' ImageToGCode.GoSimulCNC_Click), quoted there; the pieces of an unquoted path holding spaces
+' would be joined back. It appends "<file> : <n> lignes" to the log named by
 ' SIMULCNC_LOG, or simulcnc.log in the temp folder, and prints the same line.
 Imports System.IO
 
