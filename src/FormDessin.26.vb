@@ -1,4 +1,4 @@
-Partial Class FormDessin
+﻿Partial Class FormDessin
     ''' <summary>
     ''' Clic gauche dans le dessin pendant une opération FAO : aiguillage sur faooutil. XT, YT
     ''' sont déjà remplacés par le point d'accroche quand il s'applique.
@@ -47,7 +47,9 @@ Partial Class FormDessin
                 If ent <> -1 Then BlocCncEbauche.WProfil = trouveTProfilEntity(ent, Me)
                 BlocCncEbauche.Refresh()
             Case 80 'Poche
-                BlocPoche.ProfilEnt = trouveCProfilEntity(New PointF(XT, YT), Me)
+                Dim prof As CProfilEntity = trouveCProfilEntity(New PointF(XT, YT), Me)
+                If prof.Entitys.Count = 0 Then Exit Select 'clic hors de tout contour : refusé
+                BlocPoche.ProfilEnt = prof
                 BlocPoche.CentreDessin()
                 BlocPoche.CreateDecalage()
             Case 81 'PochesCirculaires

@@ -1,4 +1,4 @@
-Module Mod_CNC
+﻿Module Mod_CNC
     ''' <summary>
     ''' Same argument types as Genere_Descente_Elicoidale, which differs only by the accent. Here
     ''' the last argument is a depth added to profdep; there it is the end depth.
@@ -81,6 +81,7 @@ Module Mod_CNC
     ''' </summary>
     Public Function Genere_Surfacage(ByVal diametreOutil As Single, ByVal centre As PointF, ByVal largeur As Single, ByVal hauteur As Single, ByVal z As Single, ByVal angleAttaque As Integer, ByVal zDepart As Single) As String
         Dim r As Single = diametreOutil / 2
+        If diametreOutil <= 0 Then Return "" 'sans outil, aucune passe (le pas serait nul)
         Dim sx As Integer = If(angleAttaque = 1 Or angleAttaque = 3, 1, -1)
         Dim sy As Integer = If(angleAttaque = 1 Or angleAttaque = 2, 1, -1)
         Dim x As Single = centre.X + sx * (largeur / 2 + r)

@@ -2,9 +2,9 @@ Imports System.Globalization
 Imports System.Runtime.Serialization
 
 ''' <summary>
-''' Opérations d'usinage. Les éditeurs (Poche, Percage, TournageProfilEbauche...) ne peuvent pas
-''' encore être construits ici sans leurs .resx : le dessin et l'ébauche sont créés sans
-''' constructeur et leurs tables allouées à la main, puis le code du programme est appelé.
+''' Opérations d'usinage : chaque éditeur est ouvert comme BlocCnc l'ouvre, sur le dessin actif,
+''' les clics passent par FormDessin.traiteFaoAction, puis sa validation range l'opération dans
+''' FonctionFao / FonctionFaoString. Puis la géométrie sur laquelle elles reposent.
 ''' </summary>
 Public Class OperationsTests
 
@@ -41,26 +41,227 @@ Public Class OperationsTests
         Return Single.Parse(s.Replace(",", "."), CultureInfo.InvariantCulture)
     End Function
 
+    '--- les éditeurs, ouverts comme BlocCnc les ouvre, sur le dessin actif ---
+
+    Private Shared ReadOnly Inst As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public
+
+    ' rectangle 40 x 20 (entités 0 à 3) et cercle R5 de centre (70,10) (entité 4)
+    Private Shared Sub DessinePiece(ByVal fd As FormDessin)
+        Array.Clear(fd.tableaudessin, 0, fd.tableaudessin.Length)
+        Entite(fd, 0, 1, 0, 0, 40, 0)
+        Entite(fd, 1, 1, 40, 0, 40, 20)
+        Entite(fd, 2, 1, 40, 20, 0, 20)
+        Entite(fd, 3, 1, 0, 20, 0, 0)
+        Entite(fd, 4, 2, 70, 10, 5, 0)
+    End Sub
+
+    ' ajoute l'opération au panneau CNC puis clique « Editer » de son bloc
+    Private Shared Function Ouvre(ByVal typ As Integer, ByRef ligne As Integer) As Form
+        Dim fd As FormDessin = FormP.fd
+        ligne = fd.TrouveOperationLibre()
+        fd.AjoutAction(typ)
+        Dim bloc As New BlocCnc(fd, ligne)
+        GetType(BlocCnc).GetMethod("edit_Click", Inst).Invoke(bloc, {Nothing, EventArgs.Empty})
+        Pompe()
+        Return Application.OpenForms(Application.OpenForms.Count - 1)
+    End Function
+
+    Private Shared Sub Valide(ByVal f As Form, Optional ByVal bouton As String = "BtnValide_Click")
+        f.GetType().GetMethod(bouton, Inst).Invoke(f, {Nothing, EventArgs.Empty})
+        Pompe()
+    End Sub
+
+    ' clic dans le dessin au point (x, y) ; accroche : sur le rond d'accroche, bouton d'accroche enfoncé
+    Private Shared Sub Clic(ByVal x As Single, ByVal y As Single, Optional ByVal accroche As Boolean = False)
+        Dim fd As FormDessin = FormP.fd
+        FormP.ToolBar1.Buttons(0).Pushed = accroche
+        XT = x : YT = y
+        Dim ex As Integer = If(accroche, fd.accrocherond.Left + 1, -1000)
+        Dim ey As Integer = If(accroche, fd.accrocherond.Top + 1, -1000)
+        fd.traiteFaoAction(New MouseEventArgs(MouseButtons.Left, 1, ex, ey, 0))
+    End Sub
+
+    Private Shared Sub Efface(ByVal ligne As Integer)
+        Dim fd As FormDessin = FormP.fd
+        For c As Integer = 0 To 20
+            fd.FonctionFao(ligne, c) = 0 : fd.FonctionFaoString(ligne, c) = ""
+        Next
+        FormP.ToolBar1.Buttons(0).Pushed = False
+        Array.Clear(fd.tableaudessin, 0, fd.tableaudessin.Length)
+    End Sub
+
     <Fact>
-    Public Sub ClicsFaoDansLeDessin()
-        Dim fd As FormDessin = DessinPoche()
-        Dim clic As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
-        ' perçage : Percage_Load fait pointer ZonePoint sur sa zone de points
-        faooutil = 14 : indexfao = 0
-        ZonePoint = New TextBox
-        XT = 12.5 : YT = -3
-        fd.traiteFaoAction(clic)
-        Assert.Equal("X12.5 Y-3" & vbCrLf, ZonePoint.Text)
-        Assert.Equal(12.5F, fd.fichierfao(indexfao).X)
-        ' lumières : compteur de clics
-        faooutil = 18 : nombrelum = 0
-        fd.traiteFaoAction(clic) : fd.traiteFaoAction(clic)
-        Assert.Equal(2, CInt(nombrelum))
-        ' gravure : point de départ
-        faooutil = 40 : XT = 7 : YT = 8
-        fd.traiteFaoAction(clic)
-        Assert.Equal(New PointF(7, 8), pointpublic)
-        faooutil = 0 : ZonePoint = Nothing
+    Public Sub PercagesPointsCliques()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               For typ As Integer = 0 To 3   'pointage, perçage, taraudage, lamage
+                   Dim l As Integer
+                   Dim f As Percage = CType(Ouvre(typ, l), Percage)
+                   Assert.Equal(14, CInt(faooutil))
+                   Clic(10, 5) : Clic(30.5, 15)
+                   f.finprof.Value = -3
+                   Valide(f)
+                   Assert.Equal(0, CInt(faooutil))
+                   Assert.Equal(typ, CInt(fd.FonctionFao(l, 1)))
+                   Assert.Equal(fonctionRenvoieXY(10, 5) & fonctionRenvoieXY(30.5, 15), fd.FonctionFaoString(l, 0))
+                   Assert.Equal(fonctionRenvoieXY(10, 5).Trim, fd.FonctionFaoString(l, 1))
+                   Assert.Equal(-3.0F, fd.FonctionFao(l, 3))
+                   Efface(l)
+               Next
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TrajectoiresPointsAccroches()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               DessinePiece(fd)
+               Dim l As Integer
+               Dim f As Form = Ouvre(4, l)
+               Clic(0, 0, True) : Clic(40, 0, True) : Clic(40, 20, True)
+               Valide(f)
+               Assert.Equal("G1 X0 Y0" & sl & "G1 X40 Y0" & sl & "G1 X40 Y20" & sl, fd.FonctionFaoString(l, 0))
+               Assert.Equal("X0 Y0", fd.FonctionFaoString(l, 1))
+               Efface(l)
+               ' tournage : X du dessin en Z, Y en diamètre
+               Dim t As Form = Ouvre(11, l)
+               Clic(60, 10, True) : Clic(40, 10, True)
+               Valide(t)
+               Assert.Equal("G1 Z60 X20" & sl & "G1 Z40 X20" & sl, fd.FonctionFaoString(l, 0))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GcodeLibre()
+        Ui(Sub()
+               Dim l As Integer
+               Dim f As Gcode = CType(Ouvre(12, l), Gcode)
+               f.PZoneProfil.Text = "G0 X10 Y10" & vbCrLf & "G1 Z-2"
+               Valide(f)
+               Assert.Equal("G0 X10 Y10" & vbCrLf & "G1 Z-2", FormP.fd.FonctionFaoString(l, 0))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SurfacageCentreClique()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               Dim l As Integer
+               OuvrirFichierXmlTool(InitialisePathUserMod.UserFolder & "\default.lto", fd)
+               Dim f As Surfacage = CType(Ouvre(9, l), Surfacage)
+               f.changetool(2)   'fraise D10
+               Clic(20, 10)
+               f.depprof.Value = 0 : f.finprof.Value = -2 : f.Profpasses.Value = 1
+               Valide(f)
+               Assert.Equal(20.0F, fd.FonctionFao(l, 8))
+               Assert.Equal(10.0F, fd.FonctionFao(l, 9))
+               Dim g As String = fd.FonctionFaoString(l, 0)
+               Assert.StartsWith("(SURFACAGE)", g)
+               Assert.Contains("G1 Z-1" & sl, g)
+               Assert.Contains("G1 Z-2" & sl, g)
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PocheCliqueeEtClicHorsContour()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               DessinePiece(fd)
+               Dim l As Integer
+               Dim f As Poche = CType(Ouvre(20, l), Poche)
+               Clic(200, 200)            'hors de tout contour : refusé, rien de choisi
+               Assert.Equal(0, f.ProfilEnt.Entitys.Count)
+               Clic(10, 10)
+               Assert.Equal(4, f.ProfilEnt.Entitys.Count)
+               Valide(f)
+               Dim relu As New CProfilEntity
+               relu.StringToObjet(fd.FonctionFaoString(l, 0))
+               Assert.Equal(4, relu.Entitys.Count)
+               Assert.Equal(relu.TransformeToProfil(True), fd.FonctionFaoString(l, 4))
+               Assert.StartsWith("G1 X", fd.FonctionFaoString(l, 8))   'évidement
+               Assert.NotEqual("", fd.FonctionFaoString(l, 9))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PochesCirculairesCercleClique()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               DessinePiece(fd)
+               Dim l As Integer
+               Dim f As PochesCirculaires = CType(Ouvre(21, l), PochesCirculaires)
+               Clic(200, 200)
+               Clic(71, 11)
+               Assert.Equal(1, f.ProfilEnt.Entitys.Count)
+               Valide(f)
+               Dim relu As New CProfilEntity
+               relu.StringToObjet(fd.FonctionFaoString(l, 0))
+               Assert.Equal(5.0F, relu.Entitys(0).RAYON)
+               Assert.Contains("G3", fd.FonctionFaoString(l, 2))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PocheQuelconqueCliquee()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               DessinePiece(fd)
+               Dim l As Integer
+               Dim f As PocheQuelconque = CType(Ouvre(5, l), PocheQuelconque)
+               Assert.Equal(50, CInt(faooutil))
+               OuvrirFichierXmlTool(InitialisePathUserMod.UserFolder & "\default.lto", fd)
+               f.changetool(1)
+               Messages.Clear()
+               Clic(10, 10)
+               Valide(f, "BtnValidOperation_Click")
+               Assert.Equal("", String.Join("|", Messages))
+               Assert.Equal("PocheQuelconque", fd.FonctionFaoString(l, 2))
+               Assert.Contains("G1", fd.FonctionFaoString(l, 0))
+               Assert.NotEqual("", fd.FonctionFaoString(l, 3))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GravurePointDeDepart()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               Dim l As Integer
+               Dim f As Form = Ouvre(6, l)
+               Assert.Equal(40, CInt(faooutil))
+               CType(f.GetType().GetField("_TextGrav", Inst).GetValue(f), TextBox).Text = "AB"
+               Clic(12.34, 5.66)
+               Valide(f)
+               Assert.Equal("AB", fd.FonctionFaoString(l, 0))
+               Assert.Equal(12.3F, fd.FonctionFao(l, 5))
+               Assert.Equal(5.7F, fd.FonctionFao(l, 6))
+               Assert.Contains("G1", fd.FonctionFaoString(l, 1))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ParcoursPolyligneCoche()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               Array.Clear(fd.tableaudessin, 0, fd.tableaudessin.Length)
+               fd.tableaudessin(1, 0) = 5
+               fd.TableauParams(0) = "0#0!10#0!10#5!"
+               Dim l As Integer
+               Dim f As ParcoursPolyligne = CType(Ouvre(7, l), ParcoursPolyligne)
+               Assert.Equal(1, f.CheckedPolyligne.Items.Count)
+               f.CheckedPolyligne.SetItemChecked(0, True)
+               Valide(f, "BtnOk_Click")
+               Valide(f)
+               Assert.Equal("G1 X10 Y0" & sl & "G1 X10 Y5" & sl, fd.FonctionFaoString(l, 0))
+               fd.TableauParams(0) = Nothing
+               Efface(l)
+           End Sub)
     End Sub
 
     <Fact>
@@ -104,11 +305,6 @@ Public Class OperationsTests
         Dim depuis40 As Boolean = lignes(ia - 1).EndsWith("X40 Y10")
         Assert.StartsWith(If(depuis40, "G3 X30 Y20", "G2 X40 Y10"), lignes(ia))
 
-        ' stockage dans la table des opérations, comme EnregistreDataBloc
-        fd.FonctionFaoString(1, 0) = ProfilEnt.ConcatToString
-        Dim relu As New CProfilEntity
-        relu.StringToObjet(fd.FonctionFaoString(1, 0))
-        Assert.Equal(ProfilEnt.TransformeToProfil(True), relu.TransformeToProfil(True))
     End Sub
 
     <Fact>
