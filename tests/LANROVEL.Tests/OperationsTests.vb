@@ -153,7 +153,11 @@ Public Class OperationsTests
                Dim f As Surfacage = CType(Ouvre(9, l), Surfacage)
                f.changetool(2)   'fraise D10
                Clic(20, 10)
-               f.depprof.Value = 0 : f.finprof.Value = -2 : f.Profpasses.Value = 1
+               f.depprof.Value = 0 : f.finprof.Value = -2
+               f.Profpasses.Text = "0"   'profondeur de passe 0 : refusée, ramenée au minimum
+               Valide(f)
+               Assert.Equal(CSng(f.Profpasses.Minimum), fd.FonctionFao(l, 4))
+               f.Profpasses.Value = 1
                Valide(f)
                Assert.Equal(20.0F, fd.FonctionFao(l, 8))
                Assert.Equal(10.0F, fd.FonctionFao(l, 9))
@@ -260,6 +264,83 @@ Public Class OperationsTests
                Valide(f)
                Assert.Equal("G1 X10 Y0" & sl & "G1 X10 Y5" & sl, fd.FonctionFaoString(l, 0))
                fd.TableauParams(0) = Nothing
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ListeOutilsChoixEditionEtFichierLto()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               OuvrirFichierXmlTool(InitialisePathUserMod.UserFolder & "\default.lto", fd)
+               Assert.Equal("Foret D8", fd.MagOutils(3, 0))
+               Dim l As Integer
+               Dim f As Percage = CType(Ouvre(1, l), Percage)
+               Dim lo As New Liste_outils(f, fd, False)
+               lo.Show() : Pompe()
+               Dim t3 As listetool = lo.PanelTool.Controls.OfType(Of listetool).First(Function(t) t.Numoutil.Text.Contains("3"))
+               t3.descriptionOutil.Text = "Foret D6" : t3.DiamOutil.Value = 6
+               GetType(listetool).GetMethod("Button1_Click", Inst).Invoke(t3, {Nothing, EventArgs.Empty})   'Choisir
+               lo.Close() : Pompe()
+               Valide(f)
+               Assert.Equal(3.0F, fd.FonctionFao(l, 20))
+               Assert.Equal("Foret D6", fd.MagOutils(3, 0))
+               ' enregistrer puis recharger la liste (.lto)
+               Dim fich As String = IO.Path.Combine(Dossier, "outils.lto")
+               SauvegardeFichierXmlTool(fich, fd)
+               fd.MagOutils(3, 0) = "" : fd.MagOutils(3, 1) = ""
+               OuvrirFichierXmlTool(fich, fd)
+               Assert.Equal("Foret D6", fd.MagOutils(3, 0))
+               Assert.Equal(6.0F, Val2(fd.MagOutils(3, 1)))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LumiereCliquee()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               Array.Clear(fd.tableaudessin, 0, fd.tableaudessin.Length)
+               ' lumière 30 x 10 : deux droites et deux demi-cercles R5
+               Entite(fd, 0, 1, 10, 0, 30, 0)
+               Entite(fd, 1, 1, 10, 10, 30, 10)
+               Entite(fd, 2, 3, 10, 5, 5, 90, 180)
+               Entite(fd, 3, 3, 30, 5, 5, -90, 180)
+               Dim l As Integer
+               Dim f As Lumiere = CType(Ouvre(8, l), Lumiere)
+               Assert.Same(f, BlocCncLumiere)
+               Clic(20, 5)
+               Assert.Equal(1, f.Lumieres.Count)
+               f.depprof.Value = 0 : f.finprof.Value = -2
+               Valide(f)
+               Assert.NotEqual("", fd.FonctionFaoString(l, 1))
+               Assert.Contains("G1", fd.FonctionFaoString(l, 0))
+               Efface(l)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TournageEbaucheProfilClique()
+        Ui(Sub()
+               Dim fd As FormDessin = FormP.fd
+               Array.Clear(fd.tableaudessin, 0, fd.tableaudessin.Length)
+               Entite(fd, 0, 1, 60, 10, 40, 10)
+               Entite(fd, 1, 3, 35, 10, 5, 0, 90)
+               Entite(fd, 2, 1, 35, 5, 0, 5)
+               Dim l As Integer
+               Dim f As TournageProfilEbauche = CType(Ouvre(10, l), TournageProfilEbauche)
+               Assert.Equal(70, CInt(faooutil))
+               Clic(50, 10)
+               Assert.Equal(3, f.WProfil.Entitys.Count)
+               f.Start = True : f.PointStart = New PointF(70, 20)   'coin du brut, glissé dans l'aperçu
+               GetType(TournageProfilEbauche).GetMethod("ButtonRefresh_Click", Inst).Invoke(f, {Nothing, EventArgs.Empty})   'Actualiser
+               GetType(TournageProfilEbauche).GetMethod("TimerChangePasse_Tick", Inst).Invoke(f, {Nothing, EventArgs.Empty})
+               Valide(f)
+               Dim relu As New CProfilEntity
+               relu.StringToObjet(fd.FonctionFaoString(l, 1))
+               Assert.Equal(3, relu.Entitys.Count)
+               Assert.StartsWith("G1 Z", fd.FonctionFaoString(l, 6))   'finition
+               Assert.StartsWith("G0 Z", fd.FonctionFaoString(l, 10))  'passes d'ébauche
                Efface(l)
            End Sub)
     End Sub
