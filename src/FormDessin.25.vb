@@ -21,6 +21,8 @@ Partial Class FormDessin
         ReDim fichierfonction(10, 2), taraudval(1), fichiercartouche(8), PoigneEdit(1)
         SuperEdition = -1
         CotationID = -1
+        'le dessin se peint dès qu'il est prêt (Dessin_image_Paint ne peint rien tant que nopaint = 0)
+        nopaint = 1
         zoom = 1
         'zoom de l'image de fond lu sur sa réglette (relu à l'ouverture, qui refuse 0)
         zoomimage = TrackBarZoomImage.Value / 30
