@@ -146,7 +146,8 @@ Public NotInheritable Class splash_infos
     End Sub
 
     Private Sub LinkClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkClose.Click
-        Me.Close()
+        ' Sous Mono, le lien se redessine après le clic : fermer tout de suite le ferait sur une fenêtre détruite.
+        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
     End Sub
 
     Private Sub NewADF1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewADF1.Click
