@@ -167,21 +167,21 @@ Public Class FormationEcran
         Dim formationweb As New FormationWeb("http://www.formation-cfao.example/tutoriels/rainure_de_clavette_en_erosion_fil.html")
 
         formationweb.Show()
-        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+        Me.Close()
     End Sub
 
     Private Sub LinkLabel4_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel4.LinkClicked
         Dim formationweb As New FormationWeb("http://www.formation-cfao.example/tutoriels/reglage_de_post_processeur.html")
 
         formationweb.Show()
-        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+        Me.Close()
     End Sub
 
     Private Sub LinkPhoto3DGCode_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkPhoto3DGCode.LinkClicked
         Dim formationweb As New FormationWeb("http://www.formation-cfao.example/tutoriels/realiser-un-programme-Gcode-a-partir-d-une-image.html")
 
         formationweb.Show()
-        Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+        Me.Close()
     End Sub
 
 End Class
