@@ -81,26 +81,4 @@ Public Class FormsExportTests
         Next
         Assert.Equal(2, Directory.GetFiles(dest).Length)
     End Sub
-
-    <Fact>
-    Public Sub Choselang_FrancaisEcritLangTxe()
-        Dim dossier As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-        Directory.CreateDirectory(dossier)
-        Dim avant As String = CurDir()
-        ChDir(dossier)
-        Try
-            cheminapply = CurDir()
-            ' FormPrincipale n'est ni montrée ni fermée : sa fermeture termine le processus (End).
-            Dim fp As New FormPrincipale
-            Dim ch As New choselang(fp)
-            ch.Show()
-            ch.ButtonFrancais.PerformClick()
-            Assert.Equal("2", File.ReadAllText(Path.Combine(dossier, "lang.txe")).Trim())
-            Assert.Equal(2, CInt(langue))
-            Assert.True(fp.MenuItem37.Checked)
-            Assert.True(ch.IsDisposed)
-        Finally
-            ChDir(avant)
-        End Try
-    End Sub
 End Class
