@@ -52,6 +52,21 @@ Public Class AideLicenceTests
            End Sub)
     End Sub
 
+    ' Sous Mono, le lien se redessine après son Click : la fenêtre doit encore exister à ce moment.
+    <Fact>
+    Public Sub FenetreDeDemarrageSeFermeParSonLien()
+        Ui(Sub()
+               Dim sp As New splash_infos
+               sp.Show()
+               Dim clic As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+               Appelle(sp.LinkClose, "OnMouseDown", clic)
+               Appelle(sp.LinkClose, "OnClick", EventArgs.Empty)
+               Appelle(sp.LinkClose, "OnMouseUp", clic)
+               Programme.Pompe()
+               Assert.True(sp.IsDisposed)
+           End Sub)
+    End Sub
+
     <Fact>
     Public Sub AideSommaireAppelleLaVisionneuse()
         Dim log As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".log")
