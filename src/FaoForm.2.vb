@@ -1009,6 +1009,14 @@ Partial Public Class faoform
         Profiltext.Text = "(PROFIL)" & sl & "M6 T1 D1" & sl & "M3 S1000" & sl
         tabcontrol1.SelectedTab = Profilecran
         faooutil = 20
+        ' Les clics du profil (ChargeProfilFAO20) réécrivent ZoneProfil ; l'en-tête reste devant.
+        entete = Profiltext.Text
+        ZoneProfil = zoneclics
+    End Sub
+    Private entete As String
+    Private WithEvents zoneclics As New TextBox
+    Private Sub zoneclics_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles zoneclics.TextChanged
+        Profiltext.Text = entete & zoneclics.Text
     End Sub
     Private Sub Button13_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         exitone()
