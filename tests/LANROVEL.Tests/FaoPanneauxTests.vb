@@ -85,4 +85,120 @@ Public Class FaoPanneauxTests
            End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Tournage_ProfilEbaucheEtFonctions()
+        Ui(Sub()
+               FichiersLivres()
+               ' comme MenuFaoTournage_Click
+               outil = 0 : videprofilfao()
+               Dim f As New faoturn
+               f.Show() : Fp().Turnfao = f : Fp().modefao = "turn"
+               ' « Réglage des fonctions .... » ouvre l'éditeur de fonctionsfil.txt (la liste des fonctions
+               ' est cachée dans ce panneau : son bouton Button1 a Visible = False)
+               f.Buttonvc.PerformClick()
+               Dim reg As Fonctionsfil = Application.OpenForms.OfType(Of Fonctionsfil)().Last()
+               Assert.Equal("G28 A1 (DEPOUILLE ANGLE CONSTANT)", reg.PanelFonctions.Controls.OfType(Of TextBox)().First().Text)
+               reg.Close()
+               f.vligeregl.PerformClick()              ' réglage gen : OK (lit fonctionsfil.txt)
+               ' profil extérieur (faooutil 30) : épaulement de Ø60 sur Z100..60, puis Ø100 jusqu'à Z10
+               f.Button2.PerformClick()
+               FormP.ToolBar1.Buttons(0).Pushed = False
+               Clic(100, 0) : Clic(100, 30) : Clic(60, 30) : Clic(60, 50) : Clic(10, 50)
+               Assert.Equal({"(PROFIL EROSION FIL)", "G1 Z100 X0", "G1 Z100 X60", "G1 Z60 X60", "G1 Z60 X100", "G1 Z10 X100"}, Lignes(f.Profiltext.Text))
+               Dim eb As New EbaucheTurn(f)
+               eb.Show()
+               eb.Button3.PerformClick()
+               f.Button15.PerformClick()
+               ' ébauche : départ au coin du brut (Z102, Ø104), passes de 2,5 au rayon arrêtées contre
+               ' l'épaulement Z60 (+ sur-épaisseur) au-dessus de Ø60, contre la face Z100 en dessous
+               Dim p As String() = Lignes(f.prog.Text)
+               Assert.Equal({"(EBAUCHE TOURNAGE)", "M6 T1", "M3 G96 S70", "G0 Z104 X108", "G1 F0.15 Z102 X104", "G1 Z102 X99"}, p.Take(6).ToArray())
+               Dim zs = p.TakeWhile(Function(l) l <> "G80").Where(Function(l) l.StartsWith("G1 Z") And l.Contains(" X")).Select(Function(l) Val(l.Substring(4)))
+               Assert.All(zs.Where(Function(z) z < 100), Sub(z) Assert.InRange(z, 61.0, 61.7))
+               Assert.Equal({"G0 Z104 X108", "G80", "(EXECUTION PROFIL)", "M6 T1", "M3 G96 S70", "(PROFIL EROSION FIL)", "G1 Z100 X0",
+                             "G1 Z100 X60", "G1 Z60 X60", "G1 Z60 X100", "G1 Z10 X100", "G40"}, p.Skip(p.Length - 12).Select(Function(l) l.Trim()).ToArray())
+               f.Close()
+               Assert.Equal(0, CInt(faooutil))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Fil_ReglageDesFonctionsProfilEtExport()
+        Ui(Sub()
+               FichiersLivres()
+               ' comme MenuItem51_Click
+               outil = 0 : videprofilfao()
+               Dim f As New filform
+               f.Show() : Fp().Filfao = f : Fp().modefao = "fil"
+               ' « Réglage des fonctions .... » : Fonctionsfil enregistre fonctionsfil.txt à la fermeture
+               f.Buttonvc.PerformClick()
+               Dim reg As Fonctionsfil = Application.OpenForms.OfType(Of Fonctionsfil)().Last()
+               Dim cases = reg.PanelFonctions.Controls.OfType(Of TextBox)().ToList()
+               Assert.Equal(14, cases.Count)
+               Assert.Equal("M00 (STOP INCONDITIONNEL)", cases(4).Text)
+               cases(4).Text = "M00 (ARRET)"
+               reg.Close()
+               Dim fichier As String() = File.ReadAllLines(Path.Combine(cheminapply, "fonctionsfil.txt"))
+               Assert.Equal({"FONCTIONS ISO", "M00 (ARRET)", "M86 (REMPLISSAGE DU BAC)"}, {fichier(0), fichier(5), fichier(14)})
+               ' OK relit le fichier ; la fonction choisie va dans le programme
+               f.vligeregl.PerformClick()
+               f.Button1.PerformClick()
+               f.ListBox1.SelectedIndex = 4
+               Assert.Equal("M00 (ARRET)", f.fonctext.Text)
+               f.Button3.PerformClick()
+               ' profil cliqué (faooutil 30) en X/Y
+               f.Button2.PerformClick()
+               FormP.ToolBar1.Buttons(0).Pushed = False
+               Clic(0, 0) : Clic(25.5, 0) : Clic(25.5, -10)
+               f.Button15.PerformClick()
+               Assert.Equal({"M00 (ARRET)", "(PROFIL EROSION FIL)", "G1 X0 Y0", "G1 X25.5 Y0", "G1 X25.5 Y-10", "G40"}, Lignes(f.prog.Text))
+               Assert.Equal(f.prog.Text, f.Label54.Text)
+               ' sans licence l'export est refusé ; derrière la porte, editprog reçoit le programme
+               Messages.Clear()
+               f.Button31.PerformClick()
+               Assert.Contains("n'est pas valable sans licence", Messages.Last())
+               Assert.True(f.Visible)
+               Dim ed As New editprog(f)
+               ed.Show() : ed.newprog(f.prog.Text, "")
+               Assert.StartsWith("%", ed.progtxt.Text)
+               Assert.Contains("M00 (ARRET)" & vbCrLf & "(PROFIL EROSION FIL)" & vbCrLf & "G1 X0 Y0", ed.progtxt.Text)
+               ed.Close()
+               f.Close()
+               FichiersLivres()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Gravure_TexteEnGCode()
+        Ui(Sub()
+               ' comme MenuItem52_Click : point de départ cliqué dans le dessin (faooutil 40)
+               outil = 0 : videprofilfao() : faooutil = 40
+               pointpublic.X = 0 : pointpublic.Y = 0
+               Dim g As New FaoGravure(FormP.fd.Dessin_image)
+               g.Show()
+               Clic(10, 20)
+               g.TextBox1.Text = "AB"
+               g.gravesize.Value = 8                  ' cellule de 2 mm, profondeur 0,5
+               Dim p As String() = Lignes(g.Label54.Text)
+               Assert.Equal({"M6 T1 D1", "G0 X10 Y24", "G1 Z-0.5", "G1 X10 Y30", "G2 X14 Y30 R2", "G1 X14 Y24", "G1 Z1",
+                             "G0 X10 Y28", "G1 Z-0.5", "G1 X14 Y28", "G0 Z1", "G0 X16 Y24", "G1 Z-0.5", "G1 X16 Y32"}, p.Take(14).ToArray())
+               Assert.Equal("G0 Z1", p.Last())
+               Assert.Equal(12.0F, largrav) : Assert.Equal(8.0F, hautgrav)
+               ' deux lignes : la seconde descend d'une cellule (6 × 2 mm)
+               g.TextBox1.Text = "A" & vbCrLf & "A"
+               g.gravesize.Value = 9 : g.gravesize.Value = 8
+               Assert.Contains("G0 X10 Y12" & vbCrLf & "G1 Z-0.5", g.Label54.Text.Replace(",", "."))
+               Assert.Equal(16.0F, hautgrav)
+               ' un caractère hors de la police (ç) ne grave rien : seulement la remontée
+               g.TextBox1.Text = "ç"
+               g.gravesize.Value = 9 : g.gravesize.Value = 8
+               Assert.Equal({"M6 T1 D1", "G0 Z1"}, Lignes(g.Label54.Text))
+               Messages.Clear()
+               g.Button31.PerformClick()
+               Assert.Contains("n'est pas valable sans licence", Messages.Last())
+               g.Close()
+               Assert.Equal(0, CInt(faooutil))
+           End Sub)
+    End Sub
+
 End Class
