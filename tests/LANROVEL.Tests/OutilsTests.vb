@@ -62,4 +62,71 @@ Friend Module Planche
 End Module
 
 Public Class OutilsTests
+    ' deux lignes en croix à l'origine : (0,0)-(40,0) et (0,0)-(0,40)
+    Private Shared Sub Equerre()
+        Avec(1, 0, 0, 40, 0) : Avec(1, 0, 0, 0, 40)
+        outil = 0 : clickoutil = 0
+    End Sub
+
+    <Fact>
+    Public Sub CerclesParCentrePar3PointsEtPar2Points()
+        Ui(Sub()
+               Neuf()
+               Avec(2, 10, 10, 15.7, 10)      ' centre (10,10), rayon tronqué à 5
+               Avec(53, 0, 0, 10, 0, 5, 5)     ' 3 points : centre (5,0), rayon 5
+               Avec(55, 20, 0, 30, 0)          ' diamètre : centre (25,0), rayon 5
+               Proche({2, 0, 10, 10, 5, 5, 0, 360}, Ent(0))
+               Proche({2, 0, 5, 0, 5, 5, 0, 360}, Ent(1))
+               Proche({2, 0, 25, 0, 5, 5, 0, 360}, Ent(2))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CercleTangentADeuxLignesEtRayon()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Equerre()
+               Avec(52, 20, 0.5, 0.5, 20)
+               Assert.True(fd.Valeurspanel.Visible)
+               fd.VALC.Value = 5
+               fd.BtnCongeValid.PerformClick()
+               Assert.Equal(3, CInt(clickoutil))
+               ' le candidat de centre (5,5) : clic sur son cercle
+               Clic(10, 5)
+               Assert.Equal(5, Nb())
+               Proche({2, 0, 5, 5, 5, 5, 0, 360}, Ent(2))
+               ' ses deux rayons vers les points de tangence (5,0) et (0,5)
+               Proche({5, 5, 5, 0}, Ent(3).Skip(2).Take(4).ToArray())
+               Proche({5, 5, 0, 5}, Ent(4).Skip(2).Take(4).ToArray())
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ArcsParCentreEtParDeuxPoints()
+        Ui(Sub()
+               Neuf()
+               Avec(3, 0, 0, 10, 0, 0, 10)
+               Avec(54, 20, 0, 30, 0, 25, 5)
+               Assert.Equal(2, Nb(3))
+               Dim a = Ent(0)
+               Proche({3, 0, 0, 0, 10}, a.Take(5).ToArray())
+               Dim b = Ent(1)
+               Proche({25, 0, 5}, b.Skip(2).Take(3).ToArray())
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RectanglePointPolyligne()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Avec(4, 0, 0, 23, 12)   ' pas de 5 : 20 x 10
+               Assert.Equal(4, Nb(1)) : Assert.Equal(1, Nb(6))
+               Proche({6, 0, 10, 5}, Ent(4).Take(4).ToArray())
+               Avec(14, 7, 8) : Avec(14, -3, 2)
+               Assert.Equal(3, Nb(6))
+               Avec(70, 0, 0, 10, 0, 10, 10, 0, 10)
+               Assert.Equal(1, Nb(5))
+               Assert.Equal(4, fd.TableauParams(7).Split("!"c).Length - 1)
+           End Sub)
+    End Sub
 End Class
