@@ -663,9 +663,9 @@ Partial Public Class FormDessin
             ' Comparing them picks which of the two tangents is taken.
             yb = tableaudessin(4, xent) - XYCORDO(0, 2)
             xb = agl2L(xb, yb)
-            xa = sx - XYCORDO(0, 1)
+            yy1 = sx - XYCORDO(0, 1)
             ya = sy - XYCORDO(0, 2)
-            ya = agl2L(xa, ya)
+            ya = agl2L(yy1, ya)
             'trouve point 2
             If ya > xb Then
                 'tan trouve justeverifié

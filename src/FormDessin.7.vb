@@ -488,12 +488,12 @@ Partial Public Class FormDessin
         Dim ch As String
         Prenvoie(x1, y1, x2, y2, x3, y3, Pt)
         ' The offset and the direction are snapped: the distance is truncated to whole units and
-        ' the angle is truncated toward zero to a multiple of 5°. Example: 12.68 at 47.3° gives 12
-        ' at 45°, labelled "écart : 12".
+        ' the angle is rounded to a multiple of 5°. Example: 12.68 at 47.3° gives 12
+        ' at 45°, labelled "écart : 12"; 89.99° gives 90°.
         lg = Fix(Math.Round(distancepyta(Pt.X, Pt.Y, x3, y3), 2))
         angl = distancerayon(x3, y3, Pt.X, Pt.Y, 0)
         angl = angl * degrées
-        angl = Fix(angl / 5) * 5
+        angl = Fix(angl / 5 + 0.5) * 5
         angl = angl * radians
         x4 = Pt.X + lg * Math.Cos(angl)
         y4 = Pt.Y + lg * Math.Sin(angl)
@@ -516,7 +516,7 @@ Partial Public Class FormDessin
             lg = Fix(Math.Round(distancepyta(Pt.X, Pt.Y, x3, y3), 2))
             angl = distancerayon(x3, y3, Pt.X, Pt.Y, 0)
             angl = angl * degrées
-            angl = Fix(angl / 5) * 5
+            angl = Fix(angl / 5 + 0.5) * 5
             angl = angl * radians
             x4 = Pt.X + lg * Math.Cos(angl)
             y4 = Pt.Y + lg * Math.Sin(angl)

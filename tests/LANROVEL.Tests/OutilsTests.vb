@@ -129,4 +129,112 @@ Public Class OutilsTests
                Assert.Equal(4, fd.TableauParams(7).Split("!"c).Length - 1)
            End Sub)
     End Sub
+    ' fenêtre non modale ouverte par un bouton : valeurs L1..Ln puis Valider
+    Private Shared Sub Rapide(ByVal bouton As ToolStripItem, ParamArray ByVal v() As Decimal)
+        bouton.PerformClick()
+        Dim f = Application.OpenForms.Cast(Of Form).Last()
+        For i = 0 To v.Length - 1
+            CType(f.Controls.Find("L" & (i + 1), True)(0), NumericUpDown).Value = v(i)
+        Next
+        CType(f.Controls.Find("ButtonValid", True)(0), Button).PerformClick()
+        Assert.False(f.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub LumiereTaraudagesEtVis()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Avec(6, 0, 0, 3.6, 0, 20, 0.4)   ' lumière Ø7 de (0,0) à (20,0)
+               Dim n = Nb()
+               Assert.True(n >= 4)
+               Avec(43, 50, 50, 53, 50)       ' taraudage seul : cercle + arc
+               Assert.Equal(n + 2, Nb())
+               Assert.Equal(1, Nb(2))
+               ' taraudage + projection : centre, taille, ligne de projection survolée, profondeur
+               Avec(1, 60, 0, 100, 0)
+               n = Nb()
+               Avec(11, 80, 20, 83, 20, 80, 0.5, 80, -10)
+               Assert.True(Nb() > n + 2)
+               n = Nb()
+               Avec(60, 0, -40) : Avec(61, 30, -40)
+               Assert.True(Nb() > n + 4)
+               fd.end_outil()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PercageEnReseauEtTrouOblong()
+        Ui(Sub()
+               Dim fd = Neuf()
+               FormP.ToolPercageReseaux.PerformClick()
+               Assert.True(fd.PAN_PERCAGE_RESEAU.Visible)
+               fd.tool_85_Centre1.PosX.Text = "10" : fd.tool_85_Centre1.PosY.Text = "20"
+               fd.tool85_Rayon.Value = 30 : fd.tool85_NBelements.Value = 6
+               fd.Tool85_Valid.PerformClick()
+               Assert.Equal(6, Nb(2)) : Assert.Equal(7, Nb(6))
+               ' premier trou au-dessus du centre, puis tous les 60°
+               Proche({2, 0, 10, 50, 2}, Ent(1).Take(5).ToArray())
+               Proche({10 + 30 * Math.Cos(Math.PI / 6), 20 + 30 * Math.Sin(Math.PI / 6)}, Ent(3).Skip(2).Take(2).ToArray())
+               Assert.False(fd.PAN_PERCAGE_RESEAU.Visible)
+               Neuf()
+               FormP.ToolOblong.PerformClick()
+               Assert.True(fd.PAN_OBLONG.Visible)
+               fd.tool_86_Rayon.Value = 50 : fd.tool_86_Rayon_Oblong.Value = 5
+               fd.Tool86_Valid.PerformClick()
+               ' deux demi-cercles R5 et deux arcs R45 et R55 autour du centre
+               Assert.Equal(4, Nb(3))
+               Proche({5, 5, 45, 55}, Enumerable.Range(0, 4).Select(Function(k) fd.tableaudessin(5, k)).ToArray())
+               Assert.False(fd.PAN_OBLONG.Visible)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ToileEtCubageRapides()
+        Ui(Sub()
+               Neuf()
+               Rapide(FormP.ToolToile, 30, 40, 50)
+               Assert.Equal(3, Nb(1))
+               Dim n = Nb()
+               Rapide(FormP.ButtonCubage, 100, 60, 20)
+               Assert.True(Nb() > n + 4)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GrillePerpendiculaireTangenteParallele()
+        Ui(Sub()
+               Dim fd = Neuf()
+               FormP.BtnGrille.PerformClick()
+               Assert.True(fd.Valeurbox.Visible)
+               fd.Numericvaleur.Value = 5
+               Clic(12, 13)
+               Proche({12 - 250, 13 - 250}, {fd.fichiergrille(0, 0).X, fd.fichiergrille(0, 0).Y})
+               Proche({17, 13}, {fd.fichiergrille(51, 50).X, fd.fichiergrille(51, 50).Y})
+               Assert.True(FormP.ToolBar1.Buttons(1).Pushed)
+               FormP.ToolBar1.Buttons(1).Pushed = False
+               ' perpendiculaire : ligne commencée en (10,30), outil 50, survol de (0,0)-(40,0)
+               Avec(1, 0, 0, 40, 0)
+               Avec(1, 10, 30) : outil = 50
+               Clic(20, 0.5)
+               Proche({1, 0, 10, 0, 10, 30}, Ent(1).Take(6).ToArray())
+               Assert.Equal(1, CInt(outil))
+               ' tangente à un cercle de centre (0,-40), rayon 10 depuis (30,-40)
+               Neuf()
+               Avec(2, 0, -40, 10, -40)
+               Avec(1, 30, -40) : outil = 51
+               Clic(5, -40 + Math.Sqrt(75))
+               Assert.Equal(2, Nb())
+               Dim t = Ent(1)
+               Dim d = Math.Sqrt(t(2) ^ 2 + (t(3) + 40) ^ 2)
+               Assert.True(Math.Abs(d - 10) < 0.05, String.Join(" ", t))
+               ' parallèle : la ligne puis le point de passage
+               Neuf()
+               Avec(1, 0, 0, 40, 0)
+               Avec(12, 20, 0.5, 5, -8)
+               Proche({1, 0, 0, -8, 40, -8}, Ent(1).Take(6).ToArray())
+               ' un clic hors ligne ne choisit rien
+               Avec(12, 20, 30)
+               Assert.Equal(0, CInt(clickoutil))
+           End Sub)
+    End Sub
 End Class
