@@ -43,6 +43,13 @@ Friend Module Planche
         Return Enumerable.Range(1, 8).Select(Function(r) FormP.fd.tableaudessin(r, i)).ToArray()
     End Function
 
+    ' extrémités de la ligne i, la plus petite (x puis y) d'abord
+    Friend Function Seg(ByVal i As Integer) As Single()
+        Dim e = Ent(i)
+        If e(2) > e(4) + 0.001 Or (Math.Abs(e(2) - e(4)) < 0.001 And e(3) > e(5)) Then Return {e(4), e(5), e(2), e(3)}
+        Return {e(2), e(3), e(4), e(5)}
+    End Function
+
     ' nombre d'entités du type donné (0 : toutes)
     Friend Function Nb(Optional ByVal t As Integer = 0) As Integer
         Dim n = 0, i = 0
@@ -52,6 +59,18 @@ Friend Module Planche
         End While
         Return n
     End Function
+
+    ' événement protégé d'un contrôle (OnMouseUp, OnDoubleClick...), comme le lève Windows Forms
+    Friend Sub Leve(ByVal c As Control, ByVal nom As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(nom, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ' sélection à la souris sans outil : appui en (x1, y1), relâché en (x2, y2)
+    Friend Sub Cadre(ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single)
+        outil = 0 : clickoutil = 0
+        Clic(x1, y1)
+        Leve(FormP.fd.Dessin_image, "OnMouseUp", Souris(x2, y2))
+    End Sub
 
     Friend Sub Proche(ByVal attendu As Single(), ByVal vu As Single(), Optional ByVal prec As Integer = 2)
         Assert.Equal(attendu.Length, vu.Length)
@@ -235,6 +254,94 @@ Public Class OutilsTests
                ' un clic hors ligne ne choisit rien
                Avec(12, 20, 30)
                Assert.Equal(0, CInt(clickoutil))
+           End Sub)
+    End Sub
+    <Fact>
+    Public Sub SelectionParClicEtCadreEffacement()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Equerre() : Avec(2, 30, 30, 35, 30)
+               Cadre(20, 0.5, 20, 0.5)          ' clic sur la ligne horizontale
+               Assert.Equal({1.0F, 0, 0}, {fd.tableaudessin(9, 0), fd.tableaudessin(9, 1), fd.tableaudessin(9, 2)})
+               fd.DE_Selectionne()
+               Cadre(-5, -5, 45, 10)            ' cadre : la ligne horizontale seule (l'autre dépasse)
+               Cadre(25, 25, 36, 36)            ' puis le cercle, par son centre
+               Assert.Equal({1.0F, 0, 1}, {fd.tableaudessin(9, 0), fd.tableaudessin(9, 1), fd.tableaudessin(9, 2)})
+               fd.Supprimer()                   ' touche Suppr
+               Assert.Equal(1, Nb())
+               Assert.Equal(255.0F, fd.tableaudessin(1, 0))
+               ' outil Effacer : la ligne verticale ; un clic dans le vide ne fait rien
+               FormP.ButtonEffacer.PerformClick()
+               Clic(20, 20) : Assert.Equal(1, Nb())
+               Clic(0, 20) : Assert.Equal(0, Nb())
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AjusterALIntersection()
+        Ui(Sub()
+               Dim fd = Neuf()
+               ' croix : (0,10)-(40,10) et (20,0)-(20,30) ; on coupe le bout droit de l'horizontale
+               Avec(1, 0, 10, 40, 10) : Avec(1, 20, 0, 20, 30)
+               FormP.BtnAjust.PerformClick()
+               Clic(30, 10.5)
+               Proche({0, 10, 20, 10}, Seg(0))
+               ' puis le haut de la verticale
+               Clic(20, 25)
+               Proche({20, 0, 20, 10}, Seg(1))
+               ' cercle coupé par une ligne : il devient un arc
+               Neuf()
+               Avec(2, 0, 0, 10, 0) : Avec(1, -20, 0, 20, 0)
+               FormP.BtnAjust.PerformClick()
+               Clic(0, 10)
+               Assert.Equal(3.0F, fd.tableaudessin(1, 0))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CongeEtChanfrein()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Equerre()
+               FormP.ButtonConge.PerformClick()
+               fd.VALC.Value = 5
+               Clic(20, 0.5) : Clic(0, 20)
+               ' arc R5 centré en (5,5), les lignes partent des points de tangence
+               Assert.Equal(1, Nb(3))
+               Proche({5, 5, 5}, Ent(2).Skip(2).Take(3).ToArray())
+               Dim bouts = {Ent(0), Ent(1)}.Select(Function(l) Math.Min(Math.Abs(l(2)) + Math.Abs(l(3)), Math.Abs(l(4)) + Math.Abs(l(5)))).ToArray()
+               Proche({5, 5}, bouts)
+               ' deux lignes parallèles : pas de congé
+               Neuf()
+               Avec(1, 0, 0, 40, 0) : Avec(1, 0, 20, 40, 20)
+               FormP.ButtonConge.PerformClick()
+               Clic(20, 0.5) : Clic(20, 20.5)
+               Assert.Equal(0, Nb(3)) : Assert.Equal(2, Nb(1))
+               Proche({0, 0, 40, 0, 0, 20, 40, 20}, Ent(0).Skip(2).Take(4).Concat(Ent(1).Skip(2).Take(4)).ToArray())
+               ' chanfrein de 5
+               Neuf()
+               Equerre()
+               FormP.ButtonChanfrein.PerformClick()
+               fd.VALC.Value = 5
+               Clic(20, 0.5) : Clic(0, 20)
+               Assert.Equal(3, Nb(1))
+               Dim c = Ent(2)
+               Proche({5, 5}, {Math.Abs(c(2) - c(4)), Math.Abs(c(3) - c(5))})
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProlongerDeLaValeurDonnee()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Avec(1, 0, 0, 40, 0)
+               FormP.BtnProlonge.PerformClick()
+               Assert.True(fd.Valeurbox.Visible)
+               fd.Numericvaleur.Value = 10
+               Clic(35, 0.5)                    ' près du bout (40,0) : il passe à 50
+               Proche({0, 0, 50, 0}, Seg(0))
+               Clic(5, 0.5)                     ' près de l'autre bout : il passe à -10
+               Proche({-10, 0, 50, 0}, Seg(0))
            End Sub)
     End Sub
 End Class
