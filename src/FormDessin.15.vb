@@ -167,7 +167,8 @@ Partial Public Class FormDessin
         ' gives six copies, the first at offset (0,0), on top of the selection. Rows step towards
         ' negative y. Both counts must be at least 1, and ny of zero makes no copy.
         While ny <> 0
-            If tableaudessin(9, I) = 1 And tableaudessin(1, I) <> 0 Then
+            ' The first pass (offset 0, 0) is the original itself: nothing is copied there.
+            If tableaudessin(9, I) = 1 And tableaudessin(1, I) <> 0 And (xd <> 0 Or yd <> 0) Then
                 '***************************************************************
                 Dim choisision As Single
                 choisision = tableaudessin(1, I) ' definie le type:

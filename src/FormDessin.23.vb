@@ -232,7 +232,8 @@ Partial Public Class FormDessin
 
             Preserve_Tableau()
 
-            Me.ResaeuR_pro(Nxr.Value, Nyr.Value, EXR.Value, EYR.Value)
+            ' Copies of the values: ResaeuR_pro counts its ByRef nx and ny down.
+            Me.ResaeuR_pro(CShort(Nxr.Value), CShort(Nyr.Value), CSng(EXR.Value), CSng(EYR.Value))
 
             RectPanel.Visible = False
 
@@ -273,7 +274,8 @@ Partial Public Class FormDessin
 
             Preserve_Tableau()
 
-            Me.ResaeuP_pro(Nle.Value, AP.Value)
+            ' Copies of the values: ResaeuP_pro turns its ByRef angle into radians.
+            Me.ResaeuP_pro(CShort(Nle.Value), CSng(AP.Value))
 
             RPanel.Visible = False
 

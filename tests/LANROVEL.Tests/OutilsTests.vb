@@ -50,6 +50,19 @@ Friend Module Planche
         Return {e(2), e(3), e(4), e(5)}
     End Function
 
+    ' extrémités de l'arc i (centre, rayon, départ ligne 6, écart ligne 7, sens horaire à l'écran)
+    Friend Function ArcBouts(ByVal i As Integer) As PointF()
+        Dim e = Ent(i)
+        Return {-e(5), -(e(5) + e(6))}.Select(Function(a) New PointF(e(2) + e(4) * Math.Cos(a * Math.PI / 180), e(3) + e(4) * Math.Sin(a * Math.PI / 180))).ToArray()
+    End Function
+
+    ' première entité du type t
+    Friend Function Ou(ByVal t As Integer) As Integer
+        Dim i = 0
+        While FormP.fd.tableaudessin(1, i) <> t : i += 1 : End While
+        Return i
+    End Function
+
     ' nombre d'entités du type donné (0 : toutes)
     Friend Function Nb(Optional ByVal t As Integer = 0) As Integer
         Dim n = 0, i = 0
@@ -342,6 +355,115 @@ Public Class OutilsTests
                Proche({0, 0, 50, 0}, Seg(0))
                Clic(5, 0.5)                     ' près de l'autre bout : il passe à -10
                Proche({-10, 0, 50, 0}, Seg(0))
+           End Sub)
+    End Sub
+    ' ligne (0,0)-(10,0) et arc de centre (20,0), R5, d'un quart de tour, tous deux choisis
+    Private Shared Sub LigneEtArc()
+        Avec(1, 0, 0, 10, 0) : Avec(3, 20, 0, 25, 0, 20, 5)
+        FormP.fd.ttselectionne() : outil = 0 : clickoutil = 0
+    End Sub
+
+    Private Shared Sub MemesPoints(ByVal a As IEnumerable(Of PointF), ByVal b As IEnumerable(Of PointF))
+        Proche(a.OrderBy(Function(p) Math.Round(p.X, 2)).ThenBy(Function(p) p.Y).SelectMany(Function(p) {p.X, p.Y}).ToArray(),
+               b.OrderBy(Function(p) Math.Round(p.X, 2)).ThenBy(Function(p) p.Y).SelectMany(Function(p) {p.X, p.Y}).ToArray(), 1)
+    End Sub
+
+    <Fact>
+    Public Sub DeplacerCopierMiroir()
+        Ui(Sub()
+               Dim fd = Neuf()
+               LigneEtArc()
+               Dim arc = ArcBouts(1)
+               FormP.BtnDeplace.PerformClick()
+               Clic(0, 0) : Clic(5, 10)
+               Proche({5, 10, 15, 10}, Seg(0)) : Proche({25, 10}, Ent(1).Skip(2).Take(2).ToArray())
+               fd.ttselectionne()
+               FormP.BtnCopier.PerformClick()
+               Clic(0, 0) : Clic(0, -10)
+               Assert.Equal(4, Nb())
+               Proche({5, 0, 15, 0}, Seg(2))
+               ' miroir de la ligne et de l'arc d'origine par l'axe des Y : copies symétriques
+               Neuf()
+               LigneEtArc()
+               FormP.BtnMirror.PerformClick()
+               Clic(0, -10) : Clic(0, 10)
+               Assert.Equal(4, Nb())
+               Proche({-10, 0, 0, 0}, Seg(2))
+               MemesPoints(arc.Select(Function(p) New PointF(-p.X, p.Y)), ArcBouts(3))
+               ' axe oblique y = x
+               Neuf()
+               LigneEtArc()
+               FormP.BtnMirror.PerformClick()
+               Clic(-10, -10) : Clic(10, 10)
+               Proche({0, 0, 0, 10}, Seg(2))
+               MemesPoints(arc.Select(Function(p) New PointF(p.Y, p.X)), ArcBouts(3))
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RotationEtReseaux()
+        Ui(Sub()
+               Dim fd = Neuf()
+               LigneEtArc()
+               Dim arc = ArcBouts(1)
+               FormP.BtnRotation.PerformClick()
+               Clic(0, 0)
+               Assert.True(fd.Valeurspanel.Visible)
+               fd.VALC.Value = 90
+               fd.BtnCongeValid.PerformClick()
+               Assert.Equal(2, Nb())
+               Proche({0, 0, 0, 10}, Seg(Ou(1)))
+               MemesPoints(arc.Select(Function(p) New PointF(-p.Y, p.X)), ArcBouts(Ou(3)))
+               ' réseau polaire : 4 exemplaires sur 360°, deux fois de suite
+               For k = 1 To 2
+                   Neuf()
+                   Avec(1, 10, 0, 20, 0) : fd.ttselectionne()
+                   FormP.BtnReseaupolaire.PerformClick()
+                   Clic(0, 0)
+                   Assert.True(fd.RPanel.Visible)
+                   If k = 1 Then fd.Nle.Value = 4 : fd.AP.Value = 360
+                   fd.Button6.PerformClick()
+                   Assert.Equal(4, Nb())
+                   MemesPoints({New PointF(15, 0), New PointF(0, 15), New PointF(-15, 0), New PointF(0, -15)},
+                               Enumerable.Range(0, 4).Select(Function(j) New PointF(Ent(j)(6), Ent(j)(7))))
+               Next
+               ' réseau rectangulaire : 3 x 2 au pas 20 x 10, deux fois de suite
+               For k = 1 To 2
+                   Neuf()
+                   Avec(2, 0, 0, 3, 0) : fd.ttselectionne()
+                   FormP.BtnReseauRectangulaire.PerformClick()
+                   Clic(0, 0)
+                   Assert.True(fd.RectPanel.Visible)
+                   If k = 1 Then fd.Nxr.Value = 3 : fd.Nyr.Value = 2 : fd.EXR.Value = 20 : fd.EYR.Value = 10
+                   fd.Button8.PerformClick()
+                   Assert.False(fd.RectPanel.Visible)
+                   ' 3 colonnes vers la droite, 2 rangées vers le bas, l'original compris
+                   MemesPoints({0, 20, 40}.SelectMany(Function(x) {New PointF(x, 0), New PointF(x, -10)}),
+                               Enumerable.Range(0, Nb()).Select(Function(j) New PointF(Ent(j)(2), Ent(j)(3))))
+               Next
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EchelleEtOrigine()
+        Ui(Sub()
+               Dim fd = Neuf()
+               LigneEtArc()
+               FormP.ToolEchelle.PerformClick()
+               Assert.True(fd.Valeurbox.Visible)
+               fd.Numericvaleur.Value = 2
+               fd.ButtonValid12.PerformClick()
+               Proche({0, 0, 20, 0}, Seg(0))
+               Proche({40, 0, 10}, Ent(1).Skip(2).Take(3).ToArray())
+               Assert.False(fd.Valeurbox.Visible)
+               ' origine déplacée au point (5, 5) : routine derrière la licence
+               Messages.Clear()
+               FormP.BtnOrigine.PerformClick()
+               If licvalid = 0 Then Assert.Contains("pas valable sans licence", Messages.LastOrDefault() & "") : Assert.Equal(0, CInt(outil))
+               For Each f In Application.OpenForms.OfType(Of obtlic).ToArray() : f.Close() : Next
+               DeplaceOrigine.DeplacerOrigine(-5, -5, fd)
+               Proche({-5, -5, 15, -5}, Seg(0))
+               Proche({35, -5, 10}, Ent(1).Skip(2).Take(3).ToArray())
            End Sub)
     End Sub
 End Class
