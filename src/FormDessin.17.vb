@@ -522,9 +522,9 @@ Partial Public Class FormDessin
     End Sub
     Private Sub ModeDiametre2fois_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModeDiametre2fois.Click
         Dim val As Single
-        ' Whatever number trouveval reads is doubled, so 12.5 becomes "Ø 25  ", and a second click
-        ' doubles it again.
-        val = trouveval(textcotation(cote_select, 6))
+        ' Whatever number trouveval reads (a Ø already there is left out) is doubled, so 12.5
+        ' becomes "Ø 25  ", and a second click doubles it again.
+        val = trouveval(textcotation(cote_select, 6).Replace("Ø", ""))
         val = val * 2
         textcotation(cote_select, 6) = "Ø " & val.ToString & "  "
 

@@ -466,4 +466,161 @@ Public Class OutilsTests
                Proche({35, -5, 10}, Ent(1).Skip(2).Take(3).ToArray())
            End Sub)
     End Sub
+    <Fact>
+    Public Sub EditionNumeriqueEtProprietes()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Avec(1, 0, 0, 40, 0) : Avec(2, 20, 20, 25, 20)
+               outil = 0 : clickoutil = 0
+               ' double-clic sur la ligne : panneau replié, titre cliqué, valeurs, Appliquer
+               Execute_Click_Down.Dessin_image_Move_mouse(Souris(20, 0.5, MouseButtons.None))
+               Leve(fd.Dessin_image, "OnDoubleClick", EventArgs.Empty)
+               Assert.True(fd.EditObjet.Visible) : Assert.Equal(0, fd.SuperEdition)
+               Leve(fd.EditObjetLabel, "OnClick", EventArgs.Empty)
+               Assert.True(fd.EditApplique.Visible)
+               fd.EditLine.ValeurPoint2.PosX.Text = "30,5" : fd.EditLine.ValeurPoint2.PosY.Text = "10"
+               fd.EditApplique.PerformClick()
+               Proche({0, 0, 30.5, 10, 15.25, 5}, Ent(0).Skip(2).ToArray())
+               ' valeur vide : lue comme 0
+               fd.EditLine.ValeurPoint1.PosY.Text = ""
+               fd.EditApplique.PerformClick()
+               Assert.Equal(0.0F, fd.tableaudessin(4, 0))
+               ' le cercle : rayon
+               Execute_Click_Down.Dessin_image_Move_mouse(Souris(25, 20, MouseButtons.None))
+               Leve(fd.Dessin_image, "OnDoubleClick", EventArgs.Empty)
+               Assert.Equal(1, fd.SuperEdition)
+               Leve(fd.EditObjetLabel, "OnClick", EventArgs.Empty)
+               fd.EditCercle.NumericRayon.Text = "8"
+               fd.EditApplique.PerformClick()
+               Assert.Equal(8.0F, fd.tableaudessin(5, 1))
+               ' propriétés de la ligne
+               fd.valentite = 0
+               fd.propent.PerformClick()
+               Dim p = Application.OpenForms.OfType(Of Prop_entite).Single()
+               Dim lignes = p.DataProp.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToDictionary(Function(r) CStr(r.Cells(0).Value), Function(r) CStr(r.Cells(1).Value))
+               Assert.Equal("0", lignes("ID"))
+               Assert.Equal(Math.Sqrt(30.5 ^ 2 + 100), Double.Parse(lignes("Longueur")), 2)
+               p.Close()
+               fd.end_outil()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CotationsPoseTexteModesSuppression()
+        Ui(Sub()
+               Dim fd = Neuf()
+               Avec(1, 0, 0, 40, 0) : Avec(2, 60, 20, 65, 20)
+               ' ligne choisie, puis la position de la cote et celle du texte
+               FormP.BtnCotation.PerformClick()
+               Clic(20, 0.5) : Clic(20, -10) : Clic(20, -12)
+               Assert.Equal(3.0F, fd.fichiercotation(1, 0))
+               Assert.Equal("40", Trim(fd.textcotation(0, 6)))
+               ' cercle : cote du diamètre
+               Clic(65, 20) : Clic(70, 30) : Clic(72, 32)
+               Assert.NotEqual(0.0F, fd.fichiercotation(1, 1))
+               Assert.Contains("10", fd.textcotation(1, 6))
+               ' clic sur la cote : menu de la cote, puis texte modifié, modes diamètre, suppression
+               fd.cote_select = 0
+               fd.MenuItem8.PerformClick()
+               Assert.True(fd.Panelchangecotation.Visible)
+               fd.Textcota.Text = "12,5"
+               fd.BtnValid10.PerformClick()
+               Assert.Equal("12,5", fd.textcotation(0, 6))
+               fd.ModeDiametre2fois.PerformClick()
+               Assert.Equal("Ø 25  ", fd.textcotation(0, 6))
+               fd.ModeDiametre2fois.PerformClick()
+               Assert.Equal("Ø 50  ", fd.textcotation(0, 6))
+               fd.ModeDiametre.PerformClick() : fd.ModeDiametre.PerformClick()
+               Assert.Equal("Ø 50", fd.textcotation(0, 6))
+               fd.MenuItem6.PerformClick()          ' déplacer : l'outil cotation reprend
+               Assert.Equal(38, CInt(outil))
+               fd.MenuItem7.PerformClick()
+               Assert.Equal(255.0F, fd.fichiercotation(1, 0))
+               fd.end_outil()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TextesPoseEditionDeplacementSuppression()
+        Ui(Sub()
+               Dim fd = Neuf()
+               FormP.BtnAnnotation.PerformClick()
+               Clic(10, 10)
+               FormP.BtnAnnotation.PerformClick()
+               Clic(10, -30)
+               Assert.Equal(2, fd.Textes.Count)
+               Assert.Equal(0, CInt(outil))
+               Dim t = fd.Textes(0)
+               Assert.Equal("Votre texte ici", t.Texte)
+               ' clic sur le texte : panneau d'édition ; texte, angle, taille
+               Clic(t.X + 1, t.Y - 1)
+               Assert.True(fd.PAN_TEXTE.Visible)
+               fd.latence = 0
+               fd.TTexteValue.Text = "Plaque 2" : fd.NTexteAngle.Value = 90
+               Assert.Equal("Plaque 2", t.Texte) : Assert.Equal(90.0F, CSng(t.Rotation))
+               ' touches fléchées dans la ligne de commande : le texte se déplace
+               Dim x0 = t.X
+               Leve(fd.TextBoxCommand, "OnKeyDown", New KeyEventArgs(Keys.Right))
+               Assert.True(t.X > x0)
+               ' Suppr : le texte édité part
+               fd.Supprimer()
+               Assert.Equal(1, fd.Textes.Count)
+               Assert.False(fd.PAN_TEXTE.Visible)
+               ' ancien outil Texte : panneau d'annotation puis clic
+               FormP.MenuItem12.PerformClick()
+               Assert.True(fd.anotation.Visible)
+               fd.texteprovisoire(6) = "Repère A"
+               Clic(50, 50)
+               Assert.Equal(6.0F, fd.fichiercotation(1, 0))
+               Assert.Equal("Repère A", fd.textcotation(0, 6))
+               fd.end_outil()
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IllustrationsImageDeFondExport()
+        Ui(Sub()
+               Dim fd = Neuf()
+               ' image de la bibliothèque (200 x 100 px), rouge
+               Dim dossier = IO.Path.Combine(UserFolder.Replace("\", "/"), "bibliotheque", "essai")
+               IO.Directory.CreateDirectory(dossier)
+               Using b As New Bitmap(200, 100), g = Graphics.FromImage(b)
+                   g.Clear(Color.Red) : b.Save(IO.Path.Combine(dossier, "rouge.png"), Imaging.ImageFormat.Png)
+               End Using
+               FormP.ModeIllustration()
+               For Each x In {20, 80}
+                   IllustrEvents.IllustrationStart(New PictureBox With {.Tag = "\bibliotheque\essai\rouge.png"}, EventArgs.Empty)
+                   Assert.Equal(80, CInt(outil))
+                   Clic(x, 60)
+               Next
+               Assert.Equal(2, fd.Illustrations.Count)
+               Dim ill = fd.Illustrations(0)
+               Assert.Equal({40.0F, 20.0F}, {ill.Width, ill.Height})
+               ' glisser la première de 5 vers la droite
+               Dim x0 = ill.X
+               Clic(ill.X + 10, ill.Y - 10)
+               Execute_Click_Down.Dessin_image_Move_mouse(Souris(ill.X + 15 + 0 * x0, ill.Y - 10, MouseButtons.Left))
+               Assert.Equal(x0 + 5, ill.X, 2)
+               ' clic droit sur l'autre puis « Supprimer cet élément »
+               fd.Illustrations.IllustrationEdit = fd.Illustrations(1)
+               fd.SupprimerCetElement.PerformClick()
+               Assert.Equal(1, fd.Illustrations.Count)
+               ' export de la vue : l'illustration rouge est dans l'image
+               Using img As Bitmap = CType(FormP.CreateImageByEcran(fd), Bitmap)
+                   Dim p = img.GetPixel(CInt(fd.origine.Left + (ill.X + 5) * fd.zoom), CInt(fd.origine.Top - (ill.Y - 5) * fd.zoom))
+                   Assert.Equal(Color.Red.ToArgb(), p.ToArgb())
+               End Using
+               FormP.ToIllustration.PerformClick() ' retour au mode travail
+               ' image de fond copiée dans Temp (routine derrière la boîte d'ouverture), dessinée sous la géométrie
+               Dim fond = UserFolder & "\Temp\fond.png"
+               AquisitionImage.SimplifieImageByCopie(IO.Path.Combine(dossier, "rouge.png"), fond)
+               fd.fileimage = fond : fd.sizeimage = New Point(200, 100)
+               Using b As New Bitmap(fd.Dessin_image.Width, fd.Dessin_image.Height), g = Graphics.FromImage(b)
+                   Leve(fd.Dessin_image, "OnPaint", New PaintEventArgs(g, New Rectangle(Point.Empty, b.Size)))
+                   Assert.Equal(Color.Red.ToArgb(), b.GetPixel(fd.origine.Left + 10, fd.origine.Top - 10).ToArgb())
+               End Using
+               fd.DeleteImageFond.PerformClick()
+               Assert.Equal("", fd.fileimage)
+           End Sub)
+    End Sub
 End Class
