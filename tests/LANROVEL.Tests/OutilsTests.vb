@@ -5,6 +5,8 @@
 ''' </summary>
 Friend Module Planche
     Friend Function Neuf() As FormDessin
+        ' un autre test a pu fermer le dessin courant : le programme en ouvre un neuf
+        If FormP.fd Is Nothing OrElse FormP.fd.IsDisposed OrElse FormP.type_fd <> 0 Then FormP.NEWdessin()
         Dim fd = FormP.fd
         fd.end_outil()
         For Each t As Array In {fd.tableaudessin, fd.fichierintersec, fd.fichiercotation, fd.textcotation, fd.memfonction}
