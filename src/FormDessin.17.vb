@@ -522,9 +522,9 @@ Partial Public Class FormDessin
     End Sub
     Private Sub ModeDiametre2fois_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ModeDiametre2fois.Click
         Dim val As Single
-        ' Whatever number trouveval reads is doubled, so 12.5 becomes "Ø 25  ", and a second click
-        ' doubles it again.
-        val = trouveval(textcotation(cote_select, 6))
+        ' Whatever number trouveval reads (a Ø already there is left out) is doubled, so 12.5
+        ' becomes "Ø 25  ", and a second click doubles it again.
+        val = trouveval(textcotation(cote_select, 6).Replace("Ø", ""))
         val = val * 2
         textcotation(cote_select, 6) = "Ø " & val.ToString & "  "
 
@@ -663,9 +663,9 @@ Partial Public Class FormDessin
             ' Comparing them picks which of the two tangents is taken.
             yb = tableaudessin(4, xent) - XYCORDO(0, 2)
             xb = agl2L(xb, yb)
-            xa = sx - XYCORDO(0, 1)
+            yy1 = sx - XYCORDO(0, 1)
             ya = sy - XYCORDO(0, 2)
-            ya = agl2L(xa, ya)
+            ya = agl2L(yy1, ya)
             'trouve point 2
             If ya > xb Then
                 'tan trouve justeverifié
