@@ -68,6 +68,7 @@ Public Class DocumentsTests
     Public Sub DessinEnregistreOuvertRecentEtRetour()
         Ui(Sub()
                Dim fp = Programme.Fp()
+               Programme.Messages.Clear()
                Dim fd As FormDessin = NouveauDessin()
                Dim avant As List(Of String) = Lignes(fd)
                Assert.Equal(3, avant.Count)

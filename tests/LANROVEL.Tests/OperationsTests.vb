@@ -61,9 +61,11 @@ Public Class OperationsTests
         ligne = fd.TrouveOperationLibre()
         fd.AjoutAction(typ)
         Dim bloc As New BlocCnc(fd, ligne)
+        Dim avant = Application.OpenForms.Cast(Of Form).ToList()
         GetType(BlocCnc).GetMethod("edit_Click", Inst).Invoke(bloc, {Nothing, EventArgs.Empty})
         Pompe()
-        Return Application.OpenForms(Application.OpenForms.Count - 1)
+        ' l'éditeur ouvert, pas le centre de formation que le mode démo peut afficher entre-temps
+        Return Application.OpenForms.Cast(Of Form).Last(Function(f) Not avant.Contains(f) AndAlso Not TypeOf f Is FormationEcran)
     End Function
 
     Private Shared Sub Valide(ByVal f As Form, Optional ByVal bouton As String = "BtnValide_Click")

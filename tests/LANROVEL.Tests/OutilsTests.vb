@@ -166,7 +166,7 @@ Public Class OutilsTests
     ' fenêtre non modale ouverte par un bouton : valeurs L1..Ln puis Valider
     Private Shared Sub Rapide(ByVal bouton As ToolStripItem, ParamArray ByVal v() As Decimal)
         bouton.PerformClick()
-        Dim f = Application.OpenForms.Cast(Of Form).Last()
+        Dim f = Application.OpenForms.Cast(Of Form).Last(Function(x) Not TypeOf x Is FormationEcran)
         For i = 0 To v.Length - 1
             CType(f.Controls.Find("L" & (i + 1), True)(0), NumericUpDown).Value = v(i)
         Next
