@@ -99,6 +99,18 @@ Partial Module Execute_Click_Down
             .Dessin_image.Refresh()
 
             Select Case outil
+                Case 1, 2, 4, 5 'élastique depuis le premier clic : ligne, rayon du cercle, rectangle
+                    If clickoutil = 1 Then
+                        Dim x0 As Single = XYCORDO(0, 1) * .zoom, y0 As Single = XYCORDO(0, 2) * .zoom
+                        If outil = 2 Then dessinepb(.Dessin_image, x0, y0, distancepyta(XYCORDO(0, 1), XYCORDO(0, 2), XT, YT) * .zoom, 0, 0, 0, 2, 3, .origine.Left, .origine.Top)
+                        If outil <> 4 And outil <> 5 Then dessinepb(.Dessin_image, x0, y0, XT * .zoom, YT * .zoom, 0, 0, 1, 3, .origine.Left, .origine.Top)
+                        If outil = 4 Or outil = 5 Then
+                            dessinepb(.Dessin_image, x0, y0, XT * .zoom, y0, 0, 0, 1, 3, .origine.Left, .origine.Top)
+                            dessinepb(.Dessin_image, XT * .zoom, y0, XT * .zoom, YT * .zoom, 0, 0, 1, 3, .origine.Left, .origine.Top)
+                            dessinepb(.Dessin_image, XT * .zoom, YT * .zoom, x0, YT * .zoom, 0, 0, 1, 3, .origine.Left, .origine.Top)
+                            dessinepb(.Dessin_image, x0, YT * .zoom, x0, y0, 0, 0, 1, 3, .origine.Left, .origine.Top)
+                        End If
+                    End If
                 Case 3
                     gestion_outil.arccercle_move(.Dessin_image, XT, YT, .origine.Left, .origine.Top, .zoom)
                 Case 6 'lumière : diamètre puis longueur et angle, arrondis comme au clic
