@@ -77,7 +77,7 @@ Public Class GenerationTests
                    Dim prog = ProgrammeSimule(g)
                    ' perçage : S = 200 x 318 / (2 x 5) ; F = 6360 x 0,15 x 4
                    Assert.Contains("(PERCAGE)" & vbCrLf & "T1 M06" & vbCrLf & "S6360 M03" & vbCrLf & "G00 X10 Y20", prog)
-                   Assert.Contains("G83 Z-5 R2 Q1 F3816" & vbCrLf & "X10 Y20" & vbCrLf & "X30 Y20", prog)
+                   Assert.Contains("G83 Z-5 R2 Q1 F3816 K0" & vbCrLf & "X10 Y20" & vbCrLf & "X30 Y20", prog)
                    ' contournage : plongée à F/2, puis le profil cliqué
                    Assert.Contains("G01 Z-3 F1908" & vbCrLf & "G01 F3816", prog)
                    Assert.Matches("G1 X40 Y0\s+G1 X40 Y25", prog.Replace(",", "."))
