@@ -107,7 +107,7 @@ Module ModuleCalques
                 fd.indexcalque(0) = 0
             Else
                 If Not fd.fichiercalque(1, i) = 0 Then
-                    FormP.Combocalque.Items.Add(fd.calquenom(j))
+                    FormP.Combocalque.Items.Add(fd.calquenom(i))
                     fd.indexcalque(j) = i
                     j = j + 1
 

@@ -80,4 +80,21 @@ Public Class DessinTests
                fd.fichiercalque(2, 0) = 1
            End Sub)
     End Sub
+
+    <Fact>
+    Public Sub LaListeDesCalquesGardeLeursNomsApresUneSuppression()
+        Ui(Sub()
+               Dim fd = Neuf()
+               ModuleCalques.Add_Calque("A", fd)
+               ModuleCalques.Add_Calque("B", fd)
+               ' suppression du calque A, comme Supprimer_Calque
+               Dim a As Integer = ModuleCalques.ReturnIDCalqueByNom("A", fd)
+               fd.fichiercalque(1, a) = 0 : fd.fichiercalque(2, a) = 0 : fd.fichiercalque(3, a) = 0
+               ModuleCalques.Calque_Chargement(fd)
+               Assert.Equal({"calque courant", "B"}, FormP.Combocalque.Items.Cast(Of String).ToArray())
+               Assert.Equal(ModuleCalques.ReturnIDCalqueByNom("B", fd), CInt(fd.indexcalque(1)))
+               fd.fichiercalque(1, a + 1) = 0
+               ModuleCalques.Calque_Chargement(fd)
+           End Sub)
+    End Sub
 End Class
