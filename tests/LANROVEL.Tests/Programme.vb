@@ -25,6 +25,10 @@ Public Module Programme
                                           Catch ex As Exception
                                               erreur = ex
                                           End Try
+                                          ' Les objets X11 abandonnés (curseurs, fenêtres) sont finalisés ici, pendant
+                                          ' que le fil d'interface attend, et non en même temps que lui.
+                                          GC.Collect()
+                                          GC.WaitForPendingFinalizers()
                                       End Sub))
         If erreur IsNot Nothing Then Throw New Exception(erreur.Message, erreur)
     End Sub
