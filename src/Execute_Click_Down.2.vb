@@ -69,6 +69,8 @@ Partial Module Execute_Click_Down
                 End If
             End If
 
+            ' angle de l'élastique de la ligne en cours, en radians : une longueur seule saisie le suit
+            If outil = 1 And clickoutil = 1 Then droiteangle = Math.Atan2(YT - XYCORDO(0, 2), XT - XYCORDO(0, 1))
             ' guide de la ligne en cours (DESSINEtempo)
             If outil = 1 And clickoutil = 1 And FormP.ToolBar1.Buttons(2).Pushed = True Then
                 D1.p1.X = XYCORDO(0, 1) : D1.p1.Y = XYCORDO(0, 2)

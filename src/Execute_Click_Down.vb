@@ -833,8 +833,10 @@ Partial Module Execute_Click_Down
                         rd = Fix(rd / angle_ligne)
                         rd = rd * angle_ligne
                         rd = rd * radians
-                        PointX = XYCORDO(0, 1) + acc_ * Math.Cos(rd)
-                        PointY = XYCORDO(0, 2) + acc_ * Math.Sin(rd)
+                        ' Cos and Sin are rounded so that a snapped 0, 90, 180 or 270 gives an
+                        ' exactly level or plumb line (the Single sine of 360 is not 0).
+                        PointX = XYCORDO(0, 1) + acc_ * Math.Round(Math.Cos(rd), 6)
+                        PointY = XYCORDO(0, 2) + acc_ * Math.Round(Math.Sin(rd), 6)
                         XYCORDO(1, 1) = PointX
                         XYCORDO(1, 2) = PointY
 

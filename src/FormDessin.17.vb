@@ -165,9 +165,12 @@ Partial Public Class FormDessin
             Case "1468EV"
 
                 xx1 = sweepangle
-            Case "1458EV"
+            Case "1458EV", "1368AV"
 
                 xx1 = angle1 * -1
+            Case "1468AV"
+
+                xx1 = yy1
         End Select
 
         ' From here XYCORDO is overwritten with the arc record: centre, radius, start angle and
@@ -211,8 +214,8 @@ Partial Public Class FormDessin
         pint = renvoiepointavec2pet1rayon(XYCORDO(0, 1), XYCORDO(0, 2), XYCORDO(1, 1), XYCORDO(1, 2), x1, y1, RayonM, rayonC)
         p0.X = (XYCORDO(0, 1) + XYCORDO(1, 1)) / 2
         p0.Y = (XYCORDO(0, 2) + XYCORDO(1, 2)) / 2
-        RayonM = renvoierayonavec2pet1rayon(XYCORDO(0, 1), XYCORDO(0, 2), XYCORDO(1, 1), XYCORDO(1, 2), pmove.X, pmove.Y, RayonM, rayonC)
-        startpointstr = renvoiecodeavec2pet1rayon(XYCORDO(0, 1), XYCORDO(0, 2), XYCORDO(1, 1), XYCORDO(1, 2), pmove.X, pmove.Y, RayonM, rayonC)
+        RayonM = renvoierayonavec2pet1rayon(XYCORDO(0, 1), XYCORDO(0, 2), XYCORDO(1, 1), XYCORDO(1, 2), x1, y1, RayonM, rayonC)
+        startpointstr = renvoiecodeavec2pet1rayon(XYCORDO(0, 1), XYCORDO(0, 2), XYCORDO(1, 1), XYCORDO(1, 2), x1, y1, RayonM, rayonC)
         p1 = centretroispoints(XYCORDO(0, 1), XYCORDO(0, 2), XYCORDO(1, 1), XYCORDO(1, 2), pint.X, pint.Y)
         startangle = distancerayon(XYCORDO(0, 1), XYCORDO(0, 2), p1.X, p1.Y, 0)
         startangle = startangle * -1 * degrées
@@ -324,9 +327,12 @@ Partial Public Class FormDessin
             Case "1468EV"
 
                 xx1 = sweepangle
-            Case "1458EV"
+            Case "1458EV", "1368AV"
 
                 xx1 = angle1 * -1
+            Case "1468AV"
+
+                xx1 = yy1
         End Select
 
         XYCORDO(0, 1) = p1.X

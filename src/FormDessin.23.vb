@@ -22,7 +22,7 @@ Partial Public Class FormDessin
         Dim y As Single
         Dim dista As Single
         Dim ordo2 As Single
-        Dim ac1 As CadPoint
+        Dim ac1, centre, pied As CadPoint
         Dim repport As Single
         Dim rc As Single
         Dim rc2 As Single
@@ -147,7 +147,12 @@ Partial Public Class FormDessin
         fichiertangent(3, 0) = valx
         fichiertangent(4, 0) = valy
         fichiertangent(5, 0) = XYCORDO(1, 1)
-
+        ' As in cercle2PR1, EntityTangent(0, k) and EntityTangent(1, k) run from candidate k to
+        ' its tangency point on the picked circle and to its foot on the picked line.
+        EntityTangent(0, 0) = rayontangent(valx, valy, ddd.X, ddd.Y, dist)
+        centre.X = valx : centre.Y = valy
+        droiteperpenpoint(d1, centre, pied)
+        EntityTangent(1, 0) = New CEntity(1) With {.X = valx, .Y = valy, .X1 = pied.X, .Y1 = pied.Y}
 
         pagl = ang2 - ang1
 
@@ -158,6 +163,10 @@ Partial Public Class FormDessin
         fichiertangent(3, 1) = valx
         fichiertangent(4, 1) = valy
         fichiertangent(5, 1) = XYCORDO(1, 1)
+        EntityTangent(0, 1) = rayontangent(valx, valy, ddd.X, ddd.Y, dist)
+        centre.X = valx : centre.Y = valy
+        droiteperpenpoint(d1, centre, pied)
+        EntityTangent(1, 1) = New CEntity(1) With {.X = valx, .Y = valy, .X1 = pied.X, .Y1 = pied.Y}
 
     End Sub
 
@@ -211,6 +220,9 @@ Partial Public Class FormDessin
         fichiertangent(3, 0) = x
         fichiertangent(4, 0) = y
         fichiertangent(5, 0) = XYCORDO(1, 1)
+        ' As in cercle2PR1: from candidate k to its tangency points on the first and second circle.
+        EntityTangent(0, 0) = rayontangent(x, y, tableaudessin(3, XYCORDO(0, 1)), tableaudessin(4, XYCORDO(0, 1)), dista)
+        EntityTangent(1, 0) = rayontangent(x, y, tableaudessin(3, XYCORDO(0, 2)), tableaudessin(4, XYCORDO(0, 2)), dx)
 
         ang = degre - repport
 
@@ -221,8 +233,18 @@ Partial Public Class FormDessin
         fichiertangent(3, 1) = x
         fichiertangent(4, 1) = y
         fichiertangent(5, 1) = XYCORDO(1, 1)
+        EntityTangent(0, 1) = rayontangent(x, y, tableaudessin(3, XYCORDO(0, 1)), tableaudessin(4, XYCORDO(0, 1)), dista)
+        EntityTangent(1, 1) = rayontangent(x, y, tableaudessin(3, XYCORDO(0, 2)), tableaudessin(4, XYCORDO(0, 2)), dx)
 
     End Sub
+
+    ''' <summary>
+    ''' Segment from the candidate centre (x, y) to its tangency point with the circle of centre
+    ''' (cx, cy) lying d away: XYCORDO(1, 1) along the way from (x, y) to (cx, cy).
+    ''' </summary>
+    Private Function rayontangent(ByVal x As Single, ByVal y As Single, ByVal cx As Single, ByVal cy As Single, ByVal d As Single) As CEntity
+        Return New CEntity(1) With {.X = x, .Y = y, .X1 = x + (cx - x) * XYCORDO(1, 1) / d, .Y1 = y + (cy - y) * XYCORDO(1, 1) / d}
+    End Function
 
     Private Sub Button8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button8.Click
 

@@ -18,7 +18,14 @@ Public Class DessinTests
                Assert.Equal(40.0F, XT) : Assert.Equal(10.0F, YT)
                Assert.Equal(New PointF(40, 10), fd.pmovef)
                Proche({1, 0, 10, 10, 40, 10, 25, 10}, Ent(0), 3)
+               Assert.Equal(10.0F, fd.tableaudessin(6, 0)) ' exactement de niveau
                Assert.Equal(0.0F, fd.tableaudessin(1, 1))
+               ' longueur seule tapée après le premier clic : le long de l'élastique vers (30, 40)
+               Avec(1, 0, 0)
+               Execute_Click_Down.Dessin_image_Move_mouse(Souris(30, 40, MouseButtons.None))
+               fd.TextBoxCommand.Text = "10"
+               Leve(fd.TextBoxCommand, "OnKeyDown", New KeyEventArgs(Keys.Return))
+               Proche({0, 0, 6, 8}, Ent(1).Skip(2).Take(4).ToArray())
            End Sub)
     End Sub
 

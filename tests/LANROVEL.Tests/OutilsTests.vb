@@ -132,6 +132,23 @@ Public Class OutilsTests
                ' ses deux rayons vers les points de tangence (5,0) et (0,5)
                Proche({5, 5, 5, 0}, Ent(3).Skip(2).Take(4).ToArray())
                Proche({5, 5, 0, 5}, Ent(4).Skip(2).Take(4).ToArray())
+               ' cercle (20,5) R3 puis ligne : candidat R2 de centre (16,2), rayons vers (17.6,3.2) et (16,0)
+               Neuf()
+               Avec(1, 0, 0, 40, 0) : Avec(2, 20, 5, 23, 5)
+               Avec(52, 23, 5, 30, 0.5)
+               fd.VALC.Value = 2
+               fd.BtnCongeValid.PerformClick()
+               Clic(14, 2)
+               Proche({16, 2, 2}, Ent(2).Skip(2).Take(3).ToArray())
+               Proche({16, 2, 17.6, 3.2, 16, 2, 16, 0}, Ent(3).Skip(2).Take(4).Concat(Ent(4).Skip(2).Take(4)).ToArray())
+               ' deux cercles R3 de centres (0,0) et (8,0), R2 : candidat (4,-3), rayons vers (2.4,-1.8) et (5.6,-1.8)
+               Neuf()
+               Avec(2, 0, 0, 3, 0) : Avec(2, 8, 0, 11, 0)
+               Avec(52, 3, 0, 11, 0)
+               fd.VALC.Value = 2
+               fd.BtnCongeValid.PerformClick()
+               Clic(4, -5)
+               Proche({4, -3, 2.4, -1.8, 4, -3, 5.6, -1.8}, Ent(3).Skip(2).Take(4).Concat(Ent(4).Skip(2).Take(4)).ToArray())
            End Sub)
     End Sub
 
@@ -146,6 +163,10 @@ Public Class OutilsTests
                Proche({3, 0, 0, 0, 10}, a.Take(5).ToArray())
                Dim b = Ent(1)
                Proche({25, 0, 5}, b.Skip(2).Take(3).ToArray())
+               ' corde verticale (60,0)-(60,50), curseur à gauche en (45,25) : grand arc R28 passant à gauche
+               Avec(54, 60, 0, 60, 50, 45, 25)
+               Proche({28, 126.47}, {Ent(2)(4), Ent(2)(6)})
+               MemesPoints({New PointF(60, 0), New PointF(60, 50)}, ArcBouts(2))
            End Sub)
     End Sub
 
@@ -228,6 +249,12 @@ Public Class OutilsTests
                Neuf()
                Rapide(FormP.ToolToile, 30, 40, 50)
                Assert.Equal(3, Nb(1))
+               ' voile courbe à 5 %, la souris passée en (300, 300) : trois arcs de flèche 5 %, soit 22,8° chacun
+               Neuf()
+               Execute_Click_Down.Dessin_image_Move_mouse(Souris(300, 300, MouseButtons.None))
+               Rapide(FormP.ToolToile, 180, 155, 130, 5)
+               Proche({22.8, 22.8, 22.8}, Enumerable.Range(0, 3).Select(Function(k) Math.Abs(Ent(k)(6))).ToArray(), 0)
+               Neuf()
                Dim n = Nb()
                Rapide(FormP.ButtonCubage, 100, 60, 20)
                Assert.True(Nb() > n + 4)
