@@ -458,11 +458,11 @@ Public Class Genere_prog
                         End If
 
                         stringnewline = Replace(stringnewline, "[tool-num]", outil.ToString)
-                        stringnewline = Replace(stringnewline, "[trajet-passes]", fordes.FonctionFaoString(operation, 10).ToString)
-                        stringnewline = Replace(stringnewline, "[trajet-intermediaire]", fordes.FonctionFaoString(operation, 9).ToString)
-                        stringnewline = Replace(stringnewline, "[trajet-approche]", fordes.FonctionFaoString(operation, 8).ToString)
-                        stringnewline = Replace(stringnewline, "[trajet-semi-ebauche]", fordes.FonctionFaoString(operation, 7).ToString)
-                        stringnewline = Replace(stringnewline, "[trajet-ebauche]", fordes.FonctionFaoString(operation, 6).ToString)
+                        stringnewline = Replace(stringnewline, "[trajet-passes]", fordes.FonctionFaoString(operation, 10))
+                        stringnewline = Replace(stringnewline, "[trajet-intermediaire]", fordes.FonctionFaoString(operation, 9))
+                        stringnewline = Replace(stringnewline, "[trajet-approche]", fordes.FonctionFaoString(operation, 8))
+                        stringnewline = Replace(stringnewline, "[trajet-semi-ebauche]", fordes.FonctionFaoString(operation, 7))
+                        stringnewline = Replace(stringnewline, "[trajet-ebauche]", fordes.FonctionFaoString(operation, 6))
                         Dim start_zx As String
                         ' Z is column 6, and X is column 7 doubled. Both are rounded to 2
                         ' decimals, so a column 7 value of 12.3 gives X24.6.
@@ -490,7 +490,7 @@ Public Class Genere_prog
                     Case 12
                         ' Column 0 text is inserted as it is, with no template.
                         stringconstruct = stringconstruct _
-                        & fordes.FonctionFaoString(operation, 0).ToString & entet_text
+                        & fordes.FonctionFaoString(operation, 0) & entet_text
 
 
                 End Select

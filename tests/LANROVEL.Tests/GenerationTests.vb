@@ -83,6 +83,9 @@ Public Class GenerationTests
                    Assert.Matches("G1 X40 Y0\s+G1 X40 Y25", prog.Replace(",", "."))
                    Assert.Contains("M08", prog)
                    Assert.EndsWith("M30", prog)
+                   ' ébauche de tournage et bloc G-code jamais ouverts : « Pas d'outil », puis la génération continue
+                   FormP.fd.AjoutAction(10) : FormP.fd.AjoutAction(12)
+                   Assert.EndsWith("M30", ProgrammeSimule(g))
 
                    ' matériau : Aluminium (Vc 400) → S plafonné à la vitesse maxi
                    g.listeVC.SelectedIndex = g.listeVC.Items.IndexOf("Aluminium")
