@@ -225,6 +225,11 @@ Public Class listetool
             obj = CType(objform, TournageProfilEbauche)
             obj.changetool(IDoutil)
         End If
+        If TypeOf objform Is TrajectoireTournage Then
+            Dim obj As TrajectoireTournage
+            obj = CType(objform, TrajectoireTournage)
+            obj.changetool(IDoutil)
+        End If
 
         MyFormlisteoutils.Close()
 

@@ -128,7 +128,12 @@ Public Class OperationsTests
                ' tournage : X du dessin en Z, Y en diamètre
                Dim t As Form = Ouvre(11, l)
                Clic(60, 10, True) : Clic(40, 10, True)
+               ' outil 2 « Choisir » dans la liste des outils
+               Dim lo As New Liste_outils(t, fd, True)
+               lo.Show() : Pompe()
+               GetType(listetool).GetMethod("Button1_Click", Inst).Invoke(lo.PanelTool.Controls.OfType(Of listetool)()(1), {Nothing, EventArgs.Empty})
                Valide(t)
+               Assert.Equal(2.0F, fd.FonctionFao(l, 20))
                Assert.Equal("G1 Z60 X20" & sl & "G1 Z40 X20" & sl, fd.FonctionFaoString(l, 0))
                Efface(l)
            End Sub)
