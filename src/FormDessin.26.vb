@@ -35,6 +35,7 @@
             Case 40 'gravure
                 pointpublic.X = XT : pointpublic.Y = YT
             Case 50 'PocheQuelconque
+                PqProfil.PtDepart = New PointF(XT, YT)
                 trouve_extremites_50(New PointF(XT, YT))
             Case 60 'Lumiere
                 Dim lum As CLumiere = RenvoiLumiere.TrouveLumiere(New PointF(XT, YT), Me)

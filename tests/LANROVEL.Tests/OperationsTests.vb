@@ -233,6 +233,7 @@ Public Class OperationsTests
                Assert.Equal("", String.Join("|", Messages))
                Assert.Equal("PocheQuelconque", fd.FonctionFaoString(l, 2))
                Assert.Contains("G1", fd.FonctionFaoString(l, 0))
+               Assert.Contains("G1 X10 Y10" & sl & "G1 G41 X10", fd.FonctionFaoString(l, 0))   'entrée depuis le point cliqué
                Assert.NotEqual("", fd.FonctionFaoString(l, 3))
                Efface(l)
            End Sub)
