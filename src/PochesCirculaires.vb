@@ -52,9 +52,8 @@ Public Class PochesCirculaires
         If ForDes.FonctionFaoString(IDbloc, 0) <> "" Then
             ChargeOldProfil()
         End If
-        ' BtnOptions_Click treats a height of exactly 490 as the collapsed state. These two values
-        ' must change together.
-        Me.Height = 490
+        ' The Options strip is taken off the laid-out height; BtnOptions_Click gives it back.
+        Me.Height -= Options.Height + 4
     End Sub
 
     Sub ChargeOldProfil()
@@ -324,11 +323,11 @@ Public Class PochesCirculaires
     End Function
 
     Private Sub BtnOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOptions.Click
-        If Me.Height = 490 Then
-            Me.Height = 600
+        If Not Options.Visible Then
+            Me.Height += Options.Height + 4
             Options.Visible = True
         Else
-            Me.Height = 490
+            Me.Height -= Options.Height + 4
             Options.Visible = False
         End If
 

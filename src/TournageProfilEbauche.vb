@@ -45,7 +45,7 @@ Public Class TournageProfilEbauche
     End Sub
 
     Private Sub EbaucheTournage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Height = 440
+        Me.Height -= Options.Height + 10
         indexfao = 0
         videprofilfao()
         toolID = ForDes.FonctionFao(IDbloc, 20)
@@ -750,12 +750,12 @@ Public Class TournageProfilEbauche
 
 
     Private Sub BtnOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOptions.Click
-        ' The form height itself is the toggle state, which is why Load sets 440.
-        If Me.Height = 440 Then
-            Me.Height = 500
+        ' Load takes the Options strip off the laid-out height; the toggle gives it back.
+        If Not Options.Visible Then
+            Me.Height += Options.Height + 10
             Options.Visible = True
         Else
-            Me.Height = 440
+            Me.Height -= Options.Height + 10
             Options.Visible = False
         End If
     End Sub
