@@ -61,6 +61,8 @@ Partial Public Class FormDessin
                         tableaudessin(4, I) += yd
                         tableaudessin(5, I) += xd
                         tableaudessin(6, I) += yd
+                        tableaudessin(7, I) += xd
+                        tableaudessin(8, I) += yd
                     ' Types 2, 3 and 6 shift only rows 3 and 4. Their remaining rows do not depend
                     ' on position.
                     Case Is = 2, 3, 6   ' select if case: generation 2 point

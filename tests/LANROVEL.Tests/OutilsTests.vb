@@ -379,6 +379,7 @@ Public Class OutilsTests
                FormP.BtnDeplace.PerformClick()
                Clic(0, 0) : Clic(5, 10)
                Proche({5, 10, 15, 10}, Seg(0)) : Proche({25, 10}, Ent(1).Skip(2).Take(2).ToArray())
+               Proche({10, 10}, Ent(0).Skip(6).ToArray())    ' le milieu de la ligne suit
                fd.ttselectionne()
                FormP.BtnCopier.PerformClick()
                Clic(0, 0) : Clic(0, -10)
