@@ -206,7 +206,7 @@ Module Selection
         If (fd.zoom < 1) Then k = 15 / fd.zoom
         If (fd.zoom > 15) Then k = 10 / fd.zoom
         If FormP.ToolBar1.Buttons(1).Pushed = True Then 'mode grille
-            For i = 0 To 100
+            While i < 101
                 ' Grid points match only when cursor and point round to the same whole unit; k
                 ' is not used here.
                 If Math.Round(sx) = Math.Round(fd.fichiergrille(i, n).X) And Math.Round(sy) = Math.Round(fd.fichiergrille(i, n).Y) Then
@@ -221,6 +221,8 @@ Module Selection
                     rr = Math.Round(fd.fichiergrille(i, n).X - fd.grillex, 2)
                     rr2 = Math.Round(fd.fichiergrille(i, n).Y - fd.grilley, 2)
                     fd.élement = " x " & rr & " y " & rr2
+                    fd.accrocherond.Left = centdep.X * zoom + fd.origine.Left - fd.accrocherond.Width / 2
+                    fd.accrocherond.Top = fd.origine.Top - (centdep.Y) * zoom - fd.accrocherond.Height / 2
                     fd.Dessin_image.Refresh()
                     Exit Sub
                 End If
@@ -230,7 +232,7 @@ Module Selection
                 Else
                     n = n + 1
                 End If
-            Next i
+            End While
             ' Grid mode ends here whether or not a grid point matched, so entity, intersection
             ' and origin snaps are not tried while it is on.
             Exit Sub

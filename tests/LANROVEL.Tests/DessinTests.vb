@@ -54,6 +54,12 @@ Public Class DessinTests
                ' loin de tout élément, le curseur reste tel quel
                Execute_Click_Down.Dessin_image_Move_mouse(Souris(70, 60, MouseButtons.None))
                Assert.Equal(70.0F, XT) : Assert.Equal(60.0F, YT)
+               ' grille au pas de 5 depuis (0,0), zoom 4 : (15.25, 9.75) va au point (15, 10)
+               Dim fd = FormP.fd
+               fd.génèregrille(0, 0, 5) : fd.zoom = 4 : FormP.ToolBar1.Buttons(1).Pushed = True
+               Execute_Click_Down.Dessin_image_Move_mouse(Souris(15.25, 9.75, MouseButtons.None))
+               FormP.ToolBar1.Buttons(1).Pushed = False
+               Assert.Equal(15.0F, XT) : Assert.Equal(10.0F, YT)
                FormP.Accrochebutton.Pushed = False
            End Sub)
     End Sub
