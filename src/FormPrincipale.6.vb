@@ -439,7 +439,7 @@ Partial Public Class FormPrincipale
         options.Show()
     End Sub
 
-    Private Sub ZoomZone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomZone.Click
+    Private Sub ZoomZone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomZone.Click, MenuItem5.Click
         effacePanneaux()
         If isNoActiveMenu() Then
             Exit Sub

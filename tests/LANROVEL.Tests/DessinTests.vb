@@ -38,6 +38,9 @@ Public Class DessinTests
                as_zoom.zoom_normal(New Point(30, 50), fd)
                Assert.InRange(fd.origine.Left + 30 * fd.zoom, fd.Dessin_image.Width / 2 - 1, fd.Dessin_image.Width / 2 + 1)
                Assert.InRange(fd.origine.Top - 50 * fd.zoom, fd.Dessin_image.Height / 2 - 1, fd.Dessin_image.Height / 2 + 1)
+               ' Affichage > Zoom > Zoom fenètre : l'outil de la Zoom Zone
+               FormP.MenuItem5.PerformClick()
+               Assert.Equal(101, CInt(outil))
            End Sub)
     End Sub
 
