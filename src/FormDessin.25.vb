@@ -26,6 +26,8 @@ Partial Class FormDessin
         zoom = 1
         'zoom de l'image de fond lu sur sa réglette (relu à l'ouverture, qui refuse 0)
         zoomimage = TrackBarZoomImage.Value / 30
+        'taille des cotations que la fenêtre Options du dessin propose (OptionDessin_Load)
+        sizevariable = 10
         'calque 0 : défini, visible, actif
         fichiercalque(1, 0) = 1 : fichiercalque(2, 0) = 1 : fichiercalque(3, 0) = 1
         ' liste des calques de FormP : le calque courant (index 0) lu par enregistre_type

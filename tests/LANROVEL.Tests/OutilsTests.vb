@@ -511,6 +511,7 @@ Public Class OutilsTests
     <Fact>
     Public Sub CotationsPoseTexteModesSuppression()
         Ui(Sub()
+               FormP.MenuNouveauDessin.PerformClick()    ' dessin neuf : taille des cotes de départ
                Dim fd = Neuf()
                Avec(1, 0, 0, 40, 0) : Avec(2, 60, 20, 65, 20)
                ' ligne choisie, puis la position de la cote et celle du texte
@@ -518,6 +519,7 @@ Public Class OutilsTests
                Clic(20, 0.5) : Clic(20, -10) : Clic(20, -12)
                Assert.Equal(3.0F, fd.fichiercotation(1, 0))
                Assert.Equal("40", Trim(fd.textcotation(0, 6)))
+               Assert.Equal("10", fd.textcotation(0, 3))
                ' cercle : cote du diamètre
                Clic(65, 20) : Clic(70, 30) : Clic(72, 32)
                Assert.NotEqual(0.0F, fd.fichiercotation(1, 1))
