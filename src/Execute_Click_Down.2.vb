@@ -146,6 +146,8 @@ Partial Module Execute_Click_Down
                         .cotationmove2_ent_lignepoint(XT, YT)
                         .cotationmove2_ent_cerclepoint(XT, YT)
                     End If
+                Case 40 'ancien texte : posé au curseur
+                    .texteprovisoire(1) = XT : .texteprovisoire(2) = YT
                 Case 60, 61
                     .dessine_vis(XT, YT)
             End Select

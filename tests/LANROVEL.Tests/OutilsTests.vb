@@ -578,6 +578,7 @@ Public Class OutilsTests
                Clic(50, 50)
                Assert.Equal(6.0F, fd.fichiercotation(1, 0))
                Assert.Equal("Repère A", fd.textcotation(0, 6))
+               Assert.Equal({"50", "50"}, {fd.textcotation(0, 1), fd.textcotation(0, 2)})
                fd.end_outil()
            End Sub)
     End Sub
