@@ -406,6 +406,7 @@ Public Class OutilsTests
                FormP.BtnDeplace.PerformClick()
                Clic(0, 0) : Clic(5, 10)
                Proche({5, 10, 15, 10}, Seg(0)) : Proche({25, 10}, Ent(1).Skip(2).Take(2).ToArray())
+               Proche({10, 10}, Ent(0).Skip(6).ToArray())    ' le milieu de la ligne suit
                fd.ttselectionne()
                FormP.BtnCopier.PerformClick()
                Clic(0, 0) : Clic(0, -10)
@@ -537,6 +538,7 @@ Public Class OutilsTests
     <Fact>
     Public Sub CotationsPoseTexteModesSuppression()
         Ui(Sub()
+               FormP.MenuNouveauDessin.PerformClick()    ' dessin neuf : taille des cotes de départ
                Dim fd = Neuf()
                Avec(1, 0, 0, 40, 0) : Avec(2, 60, 20, 65, 20)
                ' ligne choisie, puis la position de la cote et celle du texte
@@ -544,6 +546,7 @@ Public Class OutilsTests
                Clic(20, 0.5) : Clic(20, -10) : Clic(20, -12)
                Assert.Equal(3.0F, fd.fichiercotation(1, 0))
                Assert.Equal("40", Trim(fd.textcotation(0, 6)))
+               Assert.Equal("10", fd.textcotation(0, 3))
                ' cercle : cote du diamètre
                Clic(65, 20) : Clic(70, 30) : Clic(72, 32)
                Assert.NotEqual(0.0F, fd.fichiercotation(1, 1))
@@ -602,6 +605,7 @@ Public Class OutilsTests
                Clic(50, 50)
                Assert.Equal(6.0F, fd.fichiercotation(1, 0))
                Assert.Equal("Repère A", fd.textcotation(0, 6))
+               Assert.Equal({"50", "50"}, {fd.textcotation(0, 1), fd.textcotation(0, 2)})
                fd.end_outil()
            End Sub)
     End Sub
