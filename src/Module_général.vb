@@ -13,11 +13,11 @@ Public Module Module_général
     Public nombrelum As Short
 
     Public Function Nomfichier(ByVal nomcomplet As String) As String
-        ' Dir returns "" for a missing file. Otherwise the text after the last backslash is the
-        ' bare name.
+        ' Dir returns "" for a missing file. Otherwise the text after the last backslash or slash
+        ' is the bare name.
         If Dir(nomcomplet) <> "" Then
             Dim Vformes() As String
-            Vformes = Split(nomcomplet, "\", , CompareMethod.Text)
+            Vformes = Split(nomcomplet.Replace("/", "\"), "\", , CompareMethod.Text)
             Return Vformes(UBound(Vformes))
         Else
             MsgBox("Le fichier n'existe pas : " & nomcomplet)

@@ -76,6 +76,9 @@ Public Class DocumentsTests
                ' F5 : enregistrer sous (après le dialogue) = récents + SauvegardeFichierXml
                Save_recent.ajoutrecent(f)
                Enregistrement_2010.SauvegardeFichierXml(f, fd, False)
+               ' les récents montrent le nom du fichier, même d'un chemin à « / »
+               Appelle(fp, "recentFilesLoad")
+               Assert.EndsWith("[..]" & Path.GetFileName(f), fp.MenuRecent1.Text)
                fd.Close()
                ' F3 : Fichier > Récents > 1
                Appelle(fp, "ChargeRecent", 0)
