@@ -520,7 +520,7 @@ Partial Public Class FormPrincipale
         Me.C_OUVRIR.InitialDirectory = "C:\"
         Me.C_OUVRIR.FilterIndex = 1
         Me.C_OUVRIR.Filter = "Velora Ralvenor Fao 2011 (*.adf)|*.adf|Contrat de phase (*.adfcp)|*.adfcp"
-        C_OUVRIR.ShowDialog()
+        If C_OUVRIR.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Dim path As String = C_OUVRIR.FileName  ' prendre FileName pour obtenir le path complet
 

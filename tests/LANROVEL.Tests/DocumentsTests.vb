@@ -101,6 +101,16 @@ Public Class DocumentsTests
                Assert.Equal("Notes A", lu.commentairesA)
                Assert.Equal("Notes B", lu.commentairesB)
                lu.Close()
+               ' F2 : Fichier > Ouvrir puis Annuler : le dernier fichier choisi n'est pas rouvert
+               fp.C_OUVRIR.FileName = f
+               Dim annule As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+               AddHandler annule.Tick, Sub()
+                                           annule.Stop()
+                                           Application.OpenForms.Cast(Of Form).Single(Function(o) o.Text = "Ouvrir un fichier").CancelButton.PerformClick()
+                                       End Sub
+               Dim n As Integer = fp.MdiChildren.Length
+               fp.FichierOpen()
+               Assert.Equal(n, fp.MdiChildren.Length)
            End Sub)
     End Sub
 
