@@ -402,8 +402,10 @@ Public Class FormCP
     Private Sub GridCp_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridCp.CellValueChanged
         ' Column 0 holds the hidden ID. MiseAJour writes that column for new rows, and this test
         ' stops that write from starting another pass.
+        ' Under Mono the grid's new row still reads as empty while its first value is stored, so
+        ' that pass waits until the grid has turned it into an ordinary row.
         If e.ColumnIndex <> 0 Then
-            MiseAJour()
+            If e.RowIndex = GridCp.NewRowIndex Then BeginInvoke(New MethodInvoker(AddressOf MiseAJour)) Else MiseAJour()
         End If
     End Sub
 
@@ -458,6 +460,9 @@ Public Class FormCP
                 Case MsgBoxResult.Yes
                     data_gu.Remove(idString)
 
+                    ' Under Mono the right-click may have put the clicked cell in edit mode; a row
+                    ' removed while edited leaves the grid unable to clear its rows afterward.
+                    Me.GridCp.CancelEdit()
                     Me.GridCp.Rows.RemoveAt(e_row)
             End Select
         End If

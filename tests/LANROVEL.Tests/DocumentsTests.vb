@@ -341,6 +341,23 @@ Public Class DocumentsTests
            End Sub)
     End Sub
 
+    ' clic de la souris sur la cellule (colonne, ligne) d'une grille
+    Private Shared Sub Clique(ByVal g As DataGridView, ByVal c As Integer, ByVal l As Integer, Optional ByVal b As MouseButtons = MouseButtons.Left)
+        Dim r As Rectangle = g.GetCellDisplayRectangle(c, l, False)
+        Dim m As New MouseEventArgs(b, 1, r.X + 5, r.Y + 5, 0)
+        Leve(g, "OnMouseDown", m)
+        Leve(g, "OnMouseUp", m)
+    End Sub
+
+    ' clic sur la cellule, texte tapé puis validé
+    Private Shared Sub Tape(ByVal g As DataGridView, ByVal c As Integer, ByVal l As Integer, ByVal t As String)
+        Clique(g, c, l)
+        g.BeginEdit(True)
+        g.EditingControl.Text = t
+        g.EndEdit()
+        Pompe()
+    End Sub
+
     <Fact>
     Public Sub ContratDePhaseEnregistreOuvertImprime()
         Ui(Sub()
@@ -360,6 +377,15 @@ Public Class DocumentsTests
                cp.BtnAjout.PerformClick()
                cp.GridCp.Rows.Add()
                cp.GridCp.Item(2, 0).Value = "Ebavurage"
+               ' sous Mono : une ligne tapée dans une seule cellule de la ligne nouvelle est gardée ;
+               ' clic puis clic droit sur une ligne, « Supprimer ligne », Oui : la phase change encore
+               Tape(cp.GridCp, 2, cp.GridCp.NewRowIndex, "Trempe")
+               Tape(cp.GridCp, 2, cp.GridCp.NewRowIndex, "Contrôle")
+               Clique(cp.GridCp, 2, 1) : Clique(cp.GridCp, 2, 1, MouseButtons.Right)
+               cp.ContextMenuRow.Close()
+               Programme.Oui = True
+               cp.SupprimerToolStripMenuItem.PerformClick()
+               Programme.Oui = False
                ' CP3 : « Editer l'illustration » ouvre un dessin lié, « Valider cette illustration »
                cp.ComboPhases.SelectedIndex = 0
                cp.BtnEditImage.PerformClick()
@@ -392,6 +418,7 @@ Public Class DocumentsTests
                Assert.NotNull(lu.Img_Phase.Image)
                lu.ComboPhases.SelectedIndex = 1
                Assert.Equal("Ebavurage", CStr(lu.GridCp.Item(2, 0).Value))
+               Assert.Equal({"Ebavurage", "Contrôle"}, lu.GridCp.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
                ' PR3 : Fichier > Imprimer de la fiche : l'aperçu montre la page de la phase
                lu.ComboPhases.SelectedIndex = 0
                Dim a = Apercu(lu.PrintCP)

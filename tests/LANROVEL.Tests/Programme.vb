@@ -14,6 +14,8 @@ Public Module Programme
     Public ReadOnly Dossier As String = Path.Combine(Path.GetTempPath(), "lanrovel-tests")
     ''' <summary>Textes des boîtes de message fermées par le fil d'interface, dans l'ordre.</summary>
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Vrai : la prochaine boîte de message est fermée par « Oui » (puis remis à Faux).</summary>
+    Public Oui As Boolean
     Private WithEvents fermeBoites As System.Windows.Forms.Timer
 
     Public Sub Ui(ByVal action As Action)
@@ -50,7 +52,7 @@ Public Module Programme
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.Close()
+                If Oui Then Oui = False : f.DialogResult = DialogResult.Yes Else f.Close()
             End If
         Next
     End Sub
