@@ -938,8 +938,13 @@ Public Class FormCP
 
     Private Sub TimerRedim_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerRedim.Tick
         ' Every 500 ms the column widths and the image position are recomputed, so the layout
-        ' follows splitter moves as well as form resizes.
-        redimcol()
+        ' follows splitter moves as well as form resizes. As in Form1_Resize, a sheet too narrow
+        ' for its columns (another window maximized) keeps its last widths.
+        Try
+            redimcol()
+        Catch ex As Exception
+
+        End Try
         recadreImage()
     End Sub
 
@@ -982,7 +987,9 @@ Public Class FormCP
     Private Sub activeCP()
         FormP.fd_cp = Me
         FormP.type_fd = 1
-        If FormP.PanneauIllustration.Visible = True Then
+        ' The illustration panel is hidden only for the sheet in front, not while its own
+        ' illustration drawing (with "Valider" and "Retour") is in front of it.
+        If FormP.PanneauIllustration.Visible = True And FormP.ActiveMdiChild Is Me Then
             FormP.PanneauIllustration.Visible = False
         End If
     End Sub

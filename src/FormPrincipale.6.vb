@@ -618,9 +618,10 @@ Partial Public Class FormPrincipale
         ' previous image name.
         Img.Save(pathImg.Replace("\", "/"))
         fd_cp.actualPhase.IMAGENAME = name & ".bmp"
-        fd_cp.chargeImage(fd_cp.actualPhase.IMAGENAME)
-        ' The drawing form is closed only after the phase has loaded the new image.
+        ' The drawing form is closed before the phase loads the new image: the sheet, shrunk
+        ' behind the maximized drawing, gets its size back first, and the image is sized for it.
         fd.Close()
+        fd_cp.chargeImage(fd_cp.actualPhase.IMAGENAME)
     End Sub
     Private Sub BtnRetourPhase_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnRetourPhase.Click
         fd.Close()

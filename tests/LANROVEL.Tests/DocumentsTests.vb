@@ -391,12 +391,19 @@ Public Class DocumentsTests
                cp.BtnEditImage.PerformClick()
                Dim ill As FormDessin = fp.fd
                Assert.Same(cp, ill.Fd_Cp)
+               ' le dessin agrandi réduit la fiche (mise en page faite par Mono à l'écran) : sa minuterie,
+               ' puis la souris sur elle, laissent le panneau « Valider » ; l'image suit la fiche rendue
+               cp.PerformLayout()
+               Appelle(cp, "TimerRedim_Tick", Nothing, EventArgs.Empty)
+               Leve(cp.CP_contain.Panel1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+               Assert.True(fp.PanneauIllustration.Visible)
                ill.enregistre_type(Ent(2, 0, 0, 20, 0))
                fp.type_fd = 0
                Appelle(fp, "BtnExportImageToCP_Click", Nothing, EventArgs.Empty)
                Assert.True(ill.IsDisposed)
                Assert.StartsWith("img_", cp.actualPhase.IMAGENAME)
                Assert.NotNull(cp.Img_Phase.Image)
+               Assert.True(cp.Img_Phase.Height > 100, "image de " & cp.Img_Phase.Height & " px")
                ' CP4 : enregistrer (routine derrière la licence, après le dialogue) puis rouvrir par les récents
                Dim f As String = Fichier(".adfcp")
                GetType(FormCP).GetField("name_file", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(cp, f)
