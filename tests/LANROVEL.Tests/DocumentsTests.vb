@@ -76,6 +76,9 @@ Public Class DocumentsTests
                ' F5 : enregistrer sous (après le dialogue) = récents + SauvegardeFichierXml
                Save_recent.ajoutrecent(f)
                Enregistrement_2010.SauvegardeFichierXml(f, fd, False)
+               ' les récents montrent le nom du fichier, même d'un chemin à « / »
+               Appelle(fp, "recentFilesLoad")
+               Assert.EndsWith("[..]" & Path.GetFileName(f), fp.MenuRecent1.Text)
                fd.Close()
                ' F3 : Fichier > Récents > 1
                Appelle(fp, "ChargeRecent", 0)
@@ -98,6 +101,16 @@ Public Class DocumentsTests
                Assert.Equal("Notes A", lu.commentairesA)
                Assert.Equal("Notes B", lu.commentairesB)
                lu.Close()
+               ' F2 : Fichier > Ouvrir puis Annuler : le dernier fichier choisi n'est pas rouvert
+               fp.C_OUVRIR.FileName = f
+               Dim annule As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+               AddHandler annule.Tick, Sub()
+                                           annule.Stop()
+                                           Application.OpenForms.Cast(Of Form).Single(Function(o) o.Text = "Ouvrir un fichier").CancelButton.PerformClick()
+                                       End Sub
+               Dim n As Integer = fp.MdiChildren.Length
+               fp.FichierOpen()
+               Assert.Equal(n, fp.MdiChildren.Length)
            End Sub)
     End Sub
 
@@ -328,6 +341,23 @@ Public Class DocumentsTests
            End Sub)
     End Sub
 
+    ' clic de la souris sur la cellule (colonne, ligne) d'une grille
+    Private Shared Sub Clique(ByVal g As DataGridView, ByVal c As Integer, ByVal l As Integer, Optional ByVal b As MouseButtons = MouseButtons.Left)
+        Dim r As Rectangle = g.GetCellDisplayRectangle(c, l, False)
+        Dim m As New MouseEventArgs(b, 1, r.X + 5, r.Y + 5, 0)
+        Leve(g, "OnMouseDown", m)
+        Leve(g, "OnMouseUp", m)
+    End Sub
+
+    ' clic sur la cellule, texte tapé puis validé
+    Private Shared Sub Tape(ByVal g As DataGridView, ByVal c As Integer, ByVal l As Integer, ByVal t As String)
+        Clique(g, c, l)
+        g.BeginEdit(True)
+        g.EditingControl.Text = t
+        g.EndEdit()
+        Pompe()
+    End Sub
+
     <Fact>
     Public Sub ContratDePhaseEnregistreOuvertImprime()
         Ui(Sub()
@@ -347,17 +377,33 @@ Public Class DocumentsTests
                cp.BtnAjout.PerformClick()
                cp.GridCp.Rows.Add()
                cp.GridCp.Item(2, 0).Value = "Ebavurage"
+               ' sous Mono : une ligne tapée dans une seule cellule de la ligne nouvelle est gardée ;
+               ' clic puis clic droit sur une ligne, « Supprimer ligne », Oui : la phase change encore
+               Tape(cp.GridCp, 2, cp.GridCp.NewRowIndex, "Trempe")
+               Tape(cp.GridCp, 2, cp.GridCp.NewRowIndex, "Contrôle")
+               Clique(cp.GridCp, 2, 1) : Clique(cp.GridCp, 2, 1, MouseButtons.Right)
+               cp.ContextMenuRow.Close()
+               Programme.Oui = True
+               cp.SupprimerToolStripMenuItem.PerformClick()
+               Programme.Oui = False
                ' CP3 : « Editer l'illustration » ouvre un dessin lié, « Valider cette illustration »
                cp.ComboPhases.SelectedIndex = 0
                cp.BtnEditImage.PerformClick()
                Dim ill As FormDessin = fp.fd
                Assert.Same(cp, ill.Fd_Cp)
+               ' le dessin agrandi réduit la fiche (mise en page faite par Mono à l'écran) : sa minuterie,
+               ' puis la souris sur elle, laissent le panneau « Valider » ; l'image suit la fiche rendue
+               cp.PerformLayout()
+               Appelle(cp, "TimerRedim_Tick", Nothing, EventArgs.Empty)
+               Leve(cp.CP_contain.Panel1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+               Assert.True(fp.PanneauIllustration.Visible)
                ill.enregistre_type(Ent(2, 0, 0, 20, 0))
                fp.type_fd = 0
                Appelle(fp, "BtnExportImageToCP_Click", Nothing, EventArgs.Empty)
                Assert.True(ill.IsDisposed)
                Assert.StartsWith("img_", cp.actualPhase.IMAGENAME)
                Assert.NotNull(cp.Img_Phase.Image)
+               Assert.True(cp.Img_Phase.Height > 100, "image de " & cp.Img_Phase.Height & " px")
                ' CP4 : enregistrer (routine derrière la licence, après le dialogue) puis rouvrir par les récents
                Dim f As String = Fichier(".adfcp")
                GetType(FormCP).GetField("name_file", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(cp, f)
@@ -379,6 +425,7 @@ Public Class DocumentsTests
                Assert.NotNull(lu.Img_Phase.Image)
                lu.ComboPhases.SelectedIndex = 1
                Assert.Equal("Ebavurage", CStr(lu.GridCp.Item(2, 0).Value))
+               Assert.Equal({"Ebavurage", "Contrôle"}, lu.GridCp.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
                ' PR3 : Fichier > Imprimer de la fiche : l'aperçu montre la page de la phase
                lu.ComboPhases.SelectedIndex = 0
                Dim a = Apercu(lu.PrintCP)
