@@ -70,6 +70,7 @@ Partial Public Class FormDessin
         If XYCORDO(0, 1) > XYCORDO(1, 1) And XYCORDO(0, 2) > XYCORDO(1, 2) Then direction = direction & "Z"
         If XYCORDO(0, 1) > XYCORDO(1, 1) And XYCORDO(0, 2) < XYCORDO(1, 2) Then direction = direction & "X"
         If XYCORDO(0, 1) < XYCORDO(1, 1) And XYCORDO(0, 2) < XYCORDO(1, 2) Then direction = direction & "Y"
+        If XYCORDO(0, 1) > XYCORDO(1, 1) And XYCORDO(0, 2) = XYCORDO(1, 2) Then direction = direction & "W"
         ' Suffixes are appended in the order A or E, then C, then V, then H, so every Case label
         ' below must spell them in that order.
         If XYCORDO(0, 1) < XYCORDO(1, 1) And XYCORDO(0, 2) > XYCORDO(1, 2) Then startpointstr = startpointstr & "C"
@@ -157,15 +158,15 @@ Partial Public Class FormDessin
 
             Case "1358AH"
 
-                xx1 = angle1 * -1
+                If direction = "W" Then xx1 = yy1 Else xx1 = angle1 * -1
 
             Case "1358EH"
 
-                xx1 = sweepangle
-            Case "1468EV"
+                If direction = "W" Then xx1 = angle1 * -1 Else xx1 = sweepangle
+            Case "1468EV", "1368EH"
 
                 xx1 = sweepangle
-            Case "1458EV", "1368AV"
+            Case "1458EV", "1368AV", "1368AH"
 
                 xx1 = angle1 * -1
             Case "1468AV"
@@ -234,6 +235,7 @@ Partial Public Class FormDessin
         If XYCORDO(0, 1) > XYCORDO(1, 1) And XYCORDO(0, 2) > XYCORDO(1, 2) Then direction = direction & "Z"
         If XYCORDO(0, 1) > XYCORDO(1, 1) And XYCORDO(0, 2) < XYCORDO(1, 2) Then direction = direction & "X"
         If XYCORDO(0, 1) < XYCORDO(1, 1) And XYCORDO(0, 2) < XYCORDO(1, 2) Then direction = direction & "Y"
+        If XYCORDO(0, 1) > XYCORDO(1, 1) And XYCORDO(0, 2) = XYCORDO(1, 2) Then direction = direction & "W"
         If XYCORDO(0, 1) < XYCORDO(1, 1) And XYCORDO(0, 2) > XYCORDO(1, 2) Then startpointstr = startpointstr & "C"
         If XYCORDO(0, 1) = XYCORDO(1, 1) Then startpointstr = startpointstr & "V"
         If XYCORDO(0, 2) = XYCORDO(1, 2) Then startpointstr = startpointstr & "H"
@@ -319,15 +321,15 @@ Partial Public Class FormDessin
 
             Case "1358AH"
 
-                xx1 = angle1 * -1
+                If direction = "W" Then xx1 = yy1 Else xx1 = angle1 * -1
 
             Case "1358EH"
 
-                xx1 = sweepangle
-            Case "1468EV"
+                If direction = "W" Then xx1 = angle1 * -1 Else xx1 = sweepangle
+            Case "1468EV", "1368EH"
 
                 xx1 = sweepangle
-            Case "1458EV", "1368AV"
+            Case "1458EV", "1368AV", "1368AH"
 
                 xx1 = angle1 * -1
             Case "1468AV"

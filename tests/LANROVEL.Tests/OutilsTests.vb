@@ -167,6 +167,15 @@ Public Class OutilsTests
                Avec(54, 60, 0, 60, 50, 45, 25)
                Proche({28, 126.47}, {Ent(2)(4), Ent(2)(6)})
                MemesPoints({New PointF(60, 0), New PointF(60, 50)}, ArcBouts(2))
+               ' corde horizontale tracée de droite à gauche : le même arc, du côté du curseur, que de gauche à droite
+               Dim milieu = Function(xa As Single, xb As Single, c As PointF) As Single()
+                                Avec(54, xa, 100, xb, 100, c.X, c.Y)
+                                Dim e = Ent(Nb() - 1), m = -(e(5) + e(6) / 2) * Math.PI / 180
+                                Return {CSng(e(2) + e(4) * Math.Cos(m)), CSng(e(3) + e(4) * Math.Sin(m))}
+                            End Function
+               For Each c In {New PointF(30, 115), New PointF(30, 85), New PointF(30, 150), New PointF(30, 50)}
+                   Proche(milieu(0, 60, c), milieu(60, 0, c), 1)
+               Next
            End Sub)
     End Sub
 
