@@ -585,7 +585,6 @@ Partial Class FormCP
         Me.Controls.Add(Me.MenuStrip1)
         Me.Controls.Add(Me.CP_contain)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
-        Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "FormCP"
         Me.Text = "Contrat"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized

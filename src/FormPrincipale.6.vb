@@ -613,6 +613,7 @@ Partial Public Class FormPrincipale
         ' zero-padded, and day, month and year are joined without separators.
         name = "img_" & System.DateTime.Now.Hour.ToString & "_" & System.DateTime.Now.Minute.ToString & "_" & System.DateTime.Now.Second.ToString & "_" & System.DateTime.Now.Millisecond.ToString & "_" & System.DateTime.Now.Day.ToString & System.DateTime.Now.Month.ToString & System.DateTime.Now.Year.ToString
         pathImg = InitialisePathUserMod.UserFolder & "\TempCp\" & fd_cp.name_folder & "\" & name & ".bmp"
+        ORI_CP = New Point(fd.origine.Left, fd.origine.Top)
         Img = CreateImageByEcranForCP(fd)
         ' The file is written before IMAGENAME is set, so if Save throws the phase keeps its
         ' previous image name.

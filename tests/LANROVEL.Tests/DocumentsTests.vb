@@ -366,6 +366,8 @@ Public Class DocumentsTests
                fp.NewContratPhase()
                Dim cp As FormCP = fp.fd_cp
                Assert.Equal("PHASE N°100", cp.ComboPhases.Text)
+               ' sous Mono, la fiche agrandie laisse le menu principal (et ses propres boutons) dans la barre
+               Assert.NotNull(GetType(Form).GetProperty("ActiveMenu", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fp))
                ' CP2 : champs de la phase, lignes de la grille, deuxième phase
                cp.pha_piece.Text = "Bride" : cp.pha_matiere.Text = "S235"
                cp.BtnEnregistrer.PerformClick()
@@ -398,8 +400,15 @@ Public Class DocumentsTests
                Leve(cp.CP_contain.Panel1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
                Assert.True(fp.PanneauIllustration.Visible)
                ill.enregistre_type(Ent(2, 0, 0, 20, 0))
+               ill.enregistre_type(Ent(1, 10, 10, 80, 10))
+               Dim vue As New PointF(ill.origine.Left, ill.origine.Top), z As Single = ill.zoom
                fp.type_fd = 0
                Appelle(fp, "BtnExportImageToCP_Click", Nothing, EventArgs.Empty)
+               ' l'image est la vue validée agrandie de 1 / ZOOM_CP : la ligne au-dessus de l'origine y est
+               Using b As New Bitmap((InitialisePathUserMod.UserFolder & "\TempCp\" & cp.name_folder & "\" & cp.actualPhase.IMAGENAME).Replace("\", "/"))
+                   Dim y = CInt((vue.Y - 10 * z) / ZOOM_CP)
+                   Assert.Contains(Enumerable.Range(y - 2, 5).Select(Function(j) b.GetPixel(CInt((vue.X + 45 * z) / ZOOM_CP), j).ToArgb()), Function(c) c <> Color.White.ToArgb())
+               End Using
                Assert.True(ill.IsDisposed)
                Assert.StartsWith("img_", cp.actualPhase.IMAGENAME)
                Assert.NotNull(cp.Img_Phase.Image)
