@@ -18,6 +18,7 @@ Module AquisitionImage
         ' Only Abort, Cancel and Ignore give up. Any other result goes on, and an empty file name
         ' returns "".
         If dr = Windows.Forms.DialogResult.Abort Or dr = Windows.Forms.DialogResult.Cancel Or dr = Windows.Forms.DialogResult.Ignore Then
+            of1.Dispose()
             Return ("")
 
         Else
@@ -52,10 +53,10 @@ Module AquisitionImage
                     SimplifieImageByCopie(of1.FileName, imgdest)
                 Catch ex As Exception
                     Try
-                        ' One retry. If it also fails, imgdest is still returned, even though the
-                        ' file may not exist.
+                        ' One retry. If it also fails, an empty name is returned.
                         SimplifieImageByCopie(of1.FileName, imgdest)
                     Catch ex1 As Exception
+                        imgdest = ""
                     End Try
                 End Try
                 NewFIC = imgdest
@@ -82,11 +83,11 @@ Module AquisitionImage
             ' pour eviter poure de diminuer une image deja petite
             intWidth = objImage.Width
             intHeight = objImage.Height
-            ' Landscape fits the width, otherwise the height. Example: 1920x1080 gives R1 = 0.5,
+            ' Landscape fits within 960x720, otherwise the height. Example: 1920x1080 gives R1 = 0.5,
             ' so 960x540. Square 1000x1000 becomes 720x720.
             If intWidth > intHeight Then
-                R1 = 960 / intWidth
-                intWidth = 960
+                R1 = Min(960 / intWidth, 720 / intHeight)
+                intWidth = intWidth * R1
                 intHeight = intHeight * R1
             End If
             If intHeight >= intWidth Then
@@ -98,6 +99,8 @@ Module AquisitionImage
             Dim bmPhoto As New Bitmap(intWidth, intHeight)
             Dim grPhoto As Graphics = Graphics.FromImage(bmPhoto)
             grPhoto.DrawImage(objImage, 0, 0, intWidth, intHeight)
+            grPhoto.Dispose()
+            objImage.Dispose()
 
             Dim myEncoderParameters As New EncoderParameters(1)
             ' JPEG quality 80 out of 100. Output is always JPEG, whatever the name's extension.
@@ -108,9 +111,12 @@ Module AquisitionImage
 
 
         Else
+            objImage.Dispose()
             Try
                 FileCopy(imageOrigine, imageDestination)
-            Catch ex As Exception : End Try
+            Catch ex As Exception
+                Throw
+            End Try
         End If
     End Sub
 
