@@ -338,17 +338,16 @@ Public Class CBlocDXF
             Dim pp1 As PointF = Extrem1
             Dim aa As Double
             Dim X1, Y1 As Single
-            ' The first pass pairs Extrem1 with ExtremByEcart(30), the far end, so the chord
-            ' across the whole arc is tested before the short segments walked back from the far
-            ' end.
-            For i = 30 To 1 Step -1
+            ' The first pass pairs Extrem1 with ExtremByEcart(1), and the short segments are
+            ' then walked along the arc up to the far end.
+            For i = 1 To 30
                 Dim p2 As PointF = ExtremByEcart(i)
                 X1 = p2.X
                 Y1 = p2.Y
 
                 ' When both X values are equal, Single division gives an infinite or NaN slope
                 ' without throwing. The strict X range tests below then reject that chord.
-                aa = (pp1.Y - Y1) / (pp1.X - X1)
+                aa = (pp1.Y - Y1) / (X1 - pp1.X)
 
                 ' The pointer hits when its vertical offset from the chord is within snap after
                 ' truncation by Int. This block covers chords running left to right and the next
@@ -387,7 +386,7 @@ Public Class CBlocDXF
 
     Public Function MouseOnAngle(ByVal M As PointF) As Boolean
         Dim angelcroix As Single = distancerayon(M.X, M.Y, X, Y, 0) * degrées
-        ' Only quarter arcs whose sweep rounds to 90 and whose start rounds to 0, 180 or 270 can
+        ' Only quarter arcs whose sweep rounds to 90 and whose start rounds to 0, 90, 180 or 270 can
         ' return True. Every other arc returns False.
         If Math.Round(_AngelDep) = 0 And Math.Round(_AngelEcart) = 90 Then
             If angelcroix > 270 And angelcroix < 360 Then
@@ -407,8 +406,8 @@ Public Class CBlocDXF
             End If
         End If
         'face nord - est
-        If Math.Round(_AngelDep) = 270 And Math.Round(_AngelEcart) = 90 Then
-            If angelcroix > 270 And angelcroix < 360 Then
+        If Math.Round(_AngelDep) = 90 And Math.Round(_AngelEcart) = 90 Then
+            If angelcroix > 180 And angelcroix < 270 Then
                 Return True
             End If
         End If
@@ -531,6 +530,7 @@ Public Class CBlocDXF
 
         Catch ex As Exception
         End Try
+        P.Dispose()
 
     End Sub
     ''' <summary>
@@ -644,7 +644,7 @@ Public Class CBlocDXFs
     Public Sub Remove(ByVal ID As String)
         Dim i As Integer
         For i = 0 To _Entitys.Count - 1
-            Dim ent As CEntity = CType(_Entitys(i), CEntity)
+            Dim ent As CBlocDXF = CType(_Entitys(i), CBlocDXF)
             If ent.ID = ID Then
                 _Entitys.RemoveAt(i)
                 Exit For
