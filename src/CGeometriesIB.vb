@@ -179,7 +179,7 @@ Public Class CGeometriesIB
     End Sub
 
     ''' <summary>
-    ''' Seeded with 10000. An empty collection returns 10000 from the Min functions and -10000 from
+    ''' Seeded from the first entity. An empty collection returns 10000 from the Min functions and -10000 from
     ''' the Max functions, so min exceeds max. dec is passed through to each entity.
     ''' </summary>
     Public Function MinX(Optional ByVal dec As Integer = 0) As Single
@@ -187,7 +187,7 @@ Public Class CGeometriesIB
         Dim valRet As Single = 10000
         For I As Integer = 0 To _Entitys.Count - 1
             Vobj = CType(_Entitys.Item(I), CGeometrieIB)
-            If Vobj.MinX(dec) < valRet Then valRet = Vobj.MinX(dec)
+            If I = 0 OrElse Vobj.MinX(dec) < valRet Then valRet = Vobj.MinX(dec)
         Next
         Return valRet
     End Function
@@ -197,7 +197,7 @@ Public Class CGeometriesIB
         Dim valRet As Single = 10000
         For I As Integer = 0 To _Entitys.Count - 1
             Vobj = CType(_Entitys.Item(I), CGeometrieIB)
-            If Vobj.MinY(dec) < valRet Then valRet = Vobj.MinY(dec)
+            If I = 0 OrElse Vobj.MinY(dec) < valRet Then valRet = Vobj.MinY(dec)
         Next
         Return valRet
     End Function
@@ -208,7 +208,7 @@ Public Class CGeometriesIB
         Dim valRet As Single = -10000
         For I As Integer = 0 To _Entitys.Count - 1
             Vobj = CType(_Entitys.Item(I), CGeometrieIB)
-            If Vobj.MaxX(dec) > valRet Then valRet = Vobj.MaxX(dec)
+            If I = 0 OrElse Vobj.MaxX(dec) > valRet Then valRet = Vobj.MaxX(dec)
         Next
         Return valRet
     End Function
@@ -218,7 +218,7 @@ Public Class CGeometriesIB
         Dim valRet As Single = -10000
         For I As Integer = 0 To _Entitys.Count - 1
             Vobj = CType(_Entitys.Item(I), CGeometrieIB)
-            If Vobj.MaxY(dec) > valRet Then valRet = Vobj.MaxY(dec)
+            If I = 0 OrElse Vobj.MaxY(dec) > valRet Then valRet = Vobj.MaxY(dec)
         Next
         Return valRet
     End Function
