@@ -17,6 +17,10 @@ Module CP_Ouvrir
         ' GetElementsByTagName searches all descendants, so Lignes_CP elements are found at any
         ' depth under the root.
         Dim listxml As Xml.XmlNodeList = docxml.DocumentElement.GetElementsByTagName("Lignes_CP")
+        Dim listid As Xml.XmlNodeList = docxml.DocumentElement.GetElementsByTagName("id_cp")
+        If listid.Count > 0 Then
+            coll.id_cp = listid(0).InnerText
+        End If
         vobj = New Lignes_CP
         Dim itemXmlou As Xml.XmlNode
         Dim itemxml As Xml.XmlNode
