@@ -191,6 +191,7 @@ Public Class CTexte
             formatTexteCenter.LineAlignment = System.Drawing.StringAlignment.Center
         End If
         g.DrawString(_texte, FontTexte, bBrush, rr, formatTexteCenter)
+        FontTexte.Dispose()
 
         ' The jump still reaches the transform reset, which must run to leave the Graphics
         ' unrotated.
@@ -262,6 +263,7 @@ suite1:
     Public Function Large(ByVal txt As String) As Integer
         Dim FontTexte As New Font("Arial", _Sizetexte, FontStyle.Regular, GraphicsUnit.Pixel)
         Large = TextRenderer.MeasureText(txt, FontTexte, Size.Empty).Width + _Sizetexte
+        FontTexte.Dispose()
     End Function
     Public Sub RotationApplique(ByVal Pnewrot As PointF)
         ' Snapped to 5-degree steps as in CIllustration. calculPoints is not called, so the hit
