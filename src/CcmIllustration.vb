@@ -57,7 +57,18 @@ Public Class CcmIllustration
         Dim col3 As Integer = (FormP.PanelDataImages.Width - 25) / 3
         Dim col2 As Integer = (FormP.PanelDataImages.Width - 25) / 2
         ValPxsize = widthCol
+        Dim oldControls(FormP.PanelDataImages.Controls.Count - 1) As Control
+        FormP.PanelDataImages.Controls.CopyTo(oldControls, 0)
         FormP.PanelDataImages.Controls.Clear()
+        For Each oldC As Control In oldControls
+            Dim oldP As PictureBox = TryCast(oldC, PictureBox)
+            If oldP IsNot Nothing Then
+                Dim oldImg As Image = oldP.Image
+                oldP.Image = Nothing
+                If oldImg IsNot Nothing Then oldImg.Dispose()
+                oldP.Dispose()
+            End If
+        Next
 
         For Each indexFile In files
             Dim img As Image = Image.FromFile((UserFolder & url & indexFile).Replace("\", "/"))
