@@ -259,14 +259,14 @@ Public Class CEntity
         'si on est a proximite de la distance a utilise la precision
         If DistRay < Me.RAYON Then
             Dim ii As Integer
-            Y2 = Me.Extrem1.Y
-            X2 = Me.Extrem1.X
+            Y2 = Me.Extrem2.Y
+            X2 = Me.Extrem2.X
             Dim p As Drawing.PointF
             Dim a As Double
             Dim X, Y As Single
-            ' The arc is walked as chords from step 30 back to step 1. The first chord joins
-            ' Extrem1 to the end point; each later one joins two neighbouring steps.
-            For ii = 30 To 1 Step -1
+            ' The arc is walked as chords from the end point back to step 0. Each chord joins
+            ' two neighbouring steps.
+            For ii = 29 To 0 Step -1
                 p = ExtremByEcart(ii)
                 X = p.X
                 Y = p.Y
@@ -311,7 +311,7 @@ Public Class CEntity
     End Function
 
     ''' <summary>
-    ''' Only quarter arcs with a sweep of 90 and a start of 0, 180 or 270 are recognised; every
+    ''' Only quarter arcs with a sweep of 90 and a start of 0, 90, 180 or 270 are recognised; every
     ''' other arc returns False.
     ''' </summary>
     Function MouseOnAngle(ByVal M As Drawing.PointF) As Boolean
@@ -336,8 +336,8 @@ Public Class CEntity
             End If
         End If
         'dessous droit
-        If Math.Round(Me._AngelDep) = 270 And Math.Round(Me._AngelEcart) = 90 Then
-            If Dis > 270 And Dis < 360 Then
+        If Math.Round(Me._AngelDep) = 90 And Math.Round(Me._AngelEcart) = 90 Then
+            If Dis > 180 And Dis < 270 Then
                 Return True
             End If
         End If
@@ -449,6 +449,7 @@ Public Class CEntity
 
 
         End Try
+        p.Dispose()
 
 
     End Sub
@@ -515,6 +516,8 @@ Public Class CEntity
             End If
         Catch ex As Exception
             Exit Sub
+        Finally
+            p.Dispose()
         End Try
 
     End Sub
@@ -567,17 +570,13 @@ Public Class CEntity
         Dim A As Single
         A = 10000
         If Me._TypeGeo = ModuleStructures.TypeGeo.Droite Then
-            If Me.X < A Then
-                A = Me.X
-            End If
+            A = Me.X
             If Me.X1 < A Then
                 A = Me.X1
             End If
         End If
         If Me._TypeGeo = ModuleStructures.TypeGeo.Arc Or Me._TypeGeo = ModuleStructures.TypeGeo.Cercle Then
-            If Me.X < A Then
-                A = Me.X
-            End If
+            A = Me.X
             If Me.X - Me.RAYON < A Then
                 A = Me.X - Me.RAYON
             End If
@@ -588,17 +587,13 @@ Public Class CEntity
         Dim A As Single
         A = -10000
         If Me._TypeGeo = ModuleStructures.TypeGeo.Droite Then
-            If Me.X > A Then
-                A = Me.X
-            End If
+            A = Me.X
             If Me.X1 > A Then
                 A = Me.X1
             End If
         End If
         If Me._TypeGeo = ModuleStructures.TypeGeo.Arc Or Me._TypeGeo = ModuleStructures.TypeGeo.Cercle Then
-            If Me.X > A Then
-                A = Me.X
-            End If
+            A = Me.X
             If Me.X + Me.RAYON > A Then
                 A = Me.X + Me.RAYON
             End If
@@ -610,17 +605,13 @@ Public Class CEntity
         Dim A As Single
         A = 10000
         If Me._TypeGeo = ModuleStructures.TypeGeo.Droite Then
-            If Me.Y < A Then
-                A = Me.Y
-            End If
+            A = Me.Y
             If Me.Y1 < A Then
                 A = Me.Y1
             End If
         End If
         If Me._TypeGeo = ModuleStructures.TypeGeo.Arc Or Me._TypeGeo = ModuleStructures.TypeGeo.Cercle Then
-            If Me.Y < A Then
-                A = Me.Y
-            End If
+            A = Me.Y
             If Me.Y - Me.RAYON < A Then
                 A = Me.Y - Me.RAYON
             End If
@@ -631,17 +622,13 @@ Public Class CEntity
         Dim A As Single
         A = -10000
         If Me._TypeGeo = ModuleStructures.TypeGeo.Droite Then
-            If Me.Y > A Then
-                A = Me.Y
-            End If
+            A = Me.Y
             If Me.Y1 > A Then
                 A = Me.Y1
             End If
         End If
         If Me._TypeGeo = ModuleStructures.TypeGeo.Arc Or Me._TypeGeo = ModuleStructures.TypeGeo.Cercle Then
-            If Me.Y > A Then
-                A = Me.Y
-            End If
+            A = Me.Y
             If Me.Y + Me.RAYON > A Then
                 A = Me.Y + Me.RAYON
             End If
@@ -856,7 +843,7 @@ Public Class CEntitys
         A = 10000
         For i = 0 To _Entitys.Count - 1
             O = _Entitys(i)
-            If O.MinX(dec) < A Then A = O.MinX(dec)
+            If i = 0 OrElse O.MinX(dec) < A Then A = O.MinX(dec)
         Next i
         Return A
     End Function
@@ -867,7 +854,7 @@ Public Class CEntitys
         A = 10000
         For i = 0 To _Entitys.Count - 1
             O = _Entitys(i)
-            If O.MinY(dec) < A Then A = O.MinY(dec)
+            If i = 0 OrElse O.MinY(dec) < A Then A = O.MinY(dec)
         Next i
         Return A
     End Function
@@ -878,7 +865,7 @@ Public Class CEntitys
         A = -10000
         For i = 0 To _Entitys.Count - 1
             O = _Entitys(i)
-            If O.MaxX(dec) > A Then A = O.MaxX(dec)
+            If i = 0 OrElse O.MaxX(dec) > A Then A = O.MaxX(dec)
         Next i
         Return A
     End Function
@@ -889,7 +876,7 @@ Public Class CEntitys
         A = -10000
         For i = 0 To _Entitys.Count - 1
             O = _Entitys(i)
-            If O.MaxY(dec) > A Then A = O.MaxY(dec)
+            If i = 0 OrElse O.MaxY(dec) > A Then A = O.MaxY(dec)
         Next i
         Return A
     End Function

@@ -325,6 +325,13 @@ Public Class OutilsTests
                FormP.ButtonEffacer.PerformClick()
                Clic(20, 20) : Assert.Equal(1, Nb())
                Clic(0, 20) : Assert.Equal(0, Nb())
+               ' quart d'arc : un clic sur sa corde, loin de l'arc, ne le prend pas ; un clic sur l'arc le prend
+               Neuf()
+               Avec(3, 0, 0, 0, 20, 20, 0)
+               Cadre(10, 10, 10, 10)
+               Assert.Equal(0.0F, fd.tableaudessin(9, 0))
+               Cadre(14.14, 14.14, 14.14, 14.14)
+               Assert.Equal(1.0F, fd.tableaudessin(9, 0))
            End Sub)
     End Sub
 
