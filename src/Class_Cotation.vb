@@ -173,6 +173,7 @@ Public Class CCotation
         If FormP.fd.ModeAffichage = 0 And bBrush.Color = Color.Black Then bBrush.Color = Color.White
 
         g.DrawString(_texte, bArial, bBrush, rectTexte_rot, formatTexteCenter)
+        bArial.Dispose()
         If _isSelect Then
             g.DrawRectangle(Pens.Red, New Rectangle(rectTexte_rot.X, rectTexte_rot.Y, rectTexte_rot.Width, rectTexte_rot.Height))
         ElseIf _isUnder Then
