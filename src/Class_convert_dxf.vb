@@ -21,16 +21,32 @@ Public Class Class_convert_dxf
 
         ' Each layer is imported only once per loaded file. Once "_0" (all layers) is recorded,
         ' later imports add nothing.
-        If calqueliste.IndexOf("_" & NumCalque) = -1 And calqueliste.IndexOf("_0") = -1 Then
-            calqueliste = calqueliste & "_" & NumCalque
-            trouve_lignes()
-            trouve_arc_cercle()
-            trouve_cercle()
-            trouve_polyline()
-            trouve_LWpolyline()
+        If calqueliste.IndexOf("_" & NumCalque & "_") = -1 And calqueliste.IndexOf("_0_") = -1 Then
+            If NumCalque = 0 And calqueliste <> "" Then
+                ' After single layers, "all layers" imports only the layers not yet imported.
+                Dim k As Integer
+                For k = 1 To intcalque
+                    If calqueliste.IndexOf("_" & k & "_") = -1 Then
+                        NumCalque = k
+                        importe_calque()
+                    End If
+                Next
+                NumCalque = 0
+            Else
+                importe_calque()
+            End If
+            calqueliste = calqueliste & "_" & NumCalque & "_"
 
         End If
         FoDe.Refresh()
+    End Sub
+
+    Private Sub importe_calque()
+        trouve_lignes()
+        trouve_arc_cercle()
+        trouve_cercle()
+        trouve_polyline()
+        trouve_LWpolyline()
     End Sub
 
     Dim NumCalque As Integer
@@ -51,6 +67,8 @@ Public Class Class_convert_dxf
 
     Sub ChargeFichier(ByVal fichier As String)
         VideFichier()
+        Lcount = 0
+        calqueliste = ""
         Try
             Dim LaLig As String
             Dim fluxreadtxt As New System.IO.StreamReader(fichier)
@@ -90,7 +108,7 @@ Public Class Class_convert_dxf
             derligne = ligne
             Try
                 ' Entries that were never read are Nothing. They are treated as an empty line.
-                ligne = TableauDXF(i).Replace(".", ",")
+                ligne = TableauDXF(i).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             Catch ex As Exception
                 ligne = ""
             End Try
@@ -132,9 +150,9 @@ Public Class Class_convert_dxf
         While i < Lcount - 1
             derligne = ligne
             ' DXF group codes are right-aligned in three characters. Folding double spaces turns "
-            ' 8" into " 8", which the Case labels below expect. The comma replace lets the
-            ' implicit String to Single conversion parse under a comma-decimal culture.
-            ligne = TableauDXF(i).Replace(".", ",")
+            ' 8" into " 8", which the Case labels below expect. Replacing the period by the
+            ' current decimal separator lets the implicit String to Single conversion parse.
+            ligne = TableauDXF(i).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             ' Each line is paired with the one before it (derligne = group code, ligne = value).
             ' State 1 is the entity name line; it becomes 2 on the next line so the name itself is
@@ -195,7 +213,7 @@ Public Class Class_convert_dxf
         ligne = ""
         While i < Lcount - 1
             derligne = ligne
-            ligne = TableauDXF(i).Replace(".", ",")
+            ligne = TableauDXF(i).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             If officom2 = 1 Then officom2 = 2
 
@@ -254,7 +272,7 @@ Public Class Class_convert_dxf
         ligne = ""
         While i < Lcount - 1
             derligne = ligne
-            ligne = TableauDXF(i).Replace(".", ",")
+            ligne = TableauDXF(i).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             If officom2 = 1 Then officom2 = 2
 
@@ -315,7 +333,7 @@ Public Class Class_convert_dxf
             While i < Lcount
 
                 derligne = ligne
-                ligne = TableauDXF(i).Replace(".", ",")
+                ligne = TableauDXF(i).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
                 ligne = ligne.Replace("  ", " ")
 
@@ -323,7 +341,7 @@ Public Class Class_convert_dxf
                 If officom2 = 2 Then
                     Select Case derligne.ToUpper
                         Case " 8"
-
+                            calque = ligne.ToUpper
                         Case " 10"
                             stockvar(3) = ligne
                             b = b + 1
@@ -400,7 +418,7 @@ Public Class Class_convert_dxf
 
                 ' Trimmed here rather than space-folded, so these Case labels carry no leading
                 ' space.
-                ligne = TableauDXF(i).Trim.Replace(".", ",")
+                ligne = TableauDXF(i).Trim.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
                 If officom2 = 1 Then
                     Select Case derligne.ToUpper
@@ -435,6 +453,7 @@ Public Class Class_convert_dxf
                 ' Other entity names end the collection, so their own 10/20 codes are not taken as
                 ' vertices.
                 If ligne.ToUpper = "ENDSEC" Or ligne.ToUpper = "HATCH" Or ligne.ToUpper = "LINE" Or ligne.ToUpper = "ARC" Then officom2 = 0
+                If derligne = "0" And (ligne.ToUpper = "CIRCLE" Or ligne.ToUpper = "TEXT" Or ligne.ToUpper = "INSERT" Or ligne.ToUpper = "POLYLINE") Then officom2 = 0
 
                 If ligne.ToUpper = "LWPOLYLINE" Then
                     officom2 = 1
