@@ -111,7 +111,7 @@ Public Class CGeo
         End Property
         Property isSelect() As Boolean
             Get
-                isSelect = CInt(_isSelect) * _Zoom
+                Return _isSelect
             End Get
             Set(ByVal Value As Boolean)
                 _isSelect = Value
@@ -352,16 +352,19 @@ Public Class CLumieres
         Dim i As Integer
         Dim tmp As CLumiere
         Dim estTrouve As Boolean = False
+        Dim iTrouve As Integer = -1
         For i = 0 To _Lumieres.Count() - 1
             tmp = CType(_Lumieres.Item(i), CLumiere)
             ' Same segment in the same direction. Values are compared after rounding to 2
             ' decimals, so 1.004 and 1.0 count as equal.
             If Math.Round(Vobj._X1, 2) = Math.Round(tmp._X1, 2) And Math.Round(Vobj._Y1, 2) = Math.Round(tmp._Y1, 2) And Math.Round(Vobj._X2, 2) = Math.Round(tmp._X2, 2) And Math.Round(Vobj._Y2, 2) = Math.Round(tmp._Y2, 2) Then
                 estTrouve = True
+                If iTrouve < 0 Then iTrouve = i
             End If
             ' Same segment drawn the other way, e.g. (0,0)-(5,5) matches (5,5)-(0,0).
             If Math.Round(Vobj._X2, 2) = Math.Round(tmp._X1, 2) And Math.Round(Vobj._Y2, 2) = Math.Round(tmp._Y1, 2) And Math.Round(Vobj._X1, 2) = Math.Round(tmp._X2, 2) And Math.Round(Vobj._Y1, 2) = Math.Round(tmp._Y2, 2) Then
                 estTrouve = True
+                If iTrouve < 0 Then iTrouve = i
             End If
 
         Next
@@ -373,8 +376,8 @@ Public Class CLumieres
         If estTrouve = False Then
             _Lumieres.Add(Vobj)
         Else
-            ' This removes the first stored light whose ID equals the new light's ID.
-            Remove(Vobj.ID)
+            ' This removes the first stored light whose segment matches the new light.
+            _Lumieres.RemoveAt(iTrouve)
         End If
     End Sub
     Sub CopyTo(ByVal array As System.Array, ByVal index As Integer) Implements System.Collections.ICollection.CopyTo
