@@ -20,7 +20,7 @@ Public Class ConvertDxfToLanroVelFao
         ' Loaded layer numbers are recorded as "_N" so a layer is loaded at most once. Once "_0"
         ' (all layers) is recorded, nothing more loads. Each load replaces objetsDXF, so objects
         ' of an earlier layer are no longer held here.
-        If calqueliste.IndexOf("_" & NumCalque) = -1 And calqueliste.IndexOf("_0") = -1 Then
+        If (calqueliste & "_").IndexOf("_" & NumCalque & "_") = -1 And calqueliste.IndexOf("_0") = -1 Then
             calqueliste = calqueliste & "_" & NumCalque
             objetsDXF = New LANROVEL.CBlocDXFs
             trouveLignes()
@@ -58,8 +58,10 @@ Public Class ConvertDxfToLanroVelFao
     End Sub
     Public Sub chargeFichier(ByVal fichier As String)
         videFichier()
+        Lcount = 0
+        calqueliste = ""
+        Dim str As StreamReader = Nothing
         Try
-            Dim str As StreamReader
             str = New StreamReader(fichier)
             Dim ligne As String
 
@@ -75,6 +77,8 @@ Public Class ConvertDxfToLanroVelFao
         Catch ex As Exception
             MsgBox("Une erreur est survenue au cours de l'accès en lecture du fichier de configuration du logiciel." + vbCrLf + vbCrLf + _
                    "Veuillez vérifier l'emplacement : " & fichier, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Errueur lors e l'ouverture du fichier conf...")
+        Finally
+            If str IsNot Nothing Then str.Close()
         End Try
 
     End Sub
@@ -202,6 +206,7 @@ Public Class ConvertDxfToLanroVelFao
                                 stopboucle = 0
                             End If
                         End If
+                        stopboucle = 0
 
                     Case (" 31")
                     Case (" 62") 'couleur en ligne de commande
@@ -356,6 +361,7 @@ Public Class ConvertDxfToLanroVelFao
                     stopboucle = 0
                 End If
                 stopboucle = 1
+                couleurDXF = "0"
             End If
             z += 1
         End While
@@ -416,13 +422,13 @@ Public Class ConvertDxfToLanroVelFao
                 End Select
             End If
 
-            If ligne.ToUpper() = "VERTEX" Then
+            If ligne.ToUpper() = "VERTEX" Or (ligne.ToUpper() = "SEQEND" AndAlso stopboucle = 2) Then
                 If stopboucle = 1 Then
                     stopboucle = 2
                     ptDepart.X = stockvar(3)
                     ptDepart.Y = stockvar(4)
                 ElseIf stopboucle = 2 Then
-                    ' At each VERTEX after the first, stockvar holds the values read since the
+                    ' At each VERTEX after the first, and at SEQEND, stockvar holds the values read since the
                     ' previous VERTEX. A segment joins them to ptDepart, and they then become the
                     ' new ptDepart. No segment is made while ptDepart is still -1, so an earlier
                     ' point at X or Y exactly -1 also yields none.
@@ -446,9 +452,8 @@ Public Class ConvertDxfToLanroVelFao
                 End If
 
             End If
-            ' SEQEND appends the last point to nbpoint, and no segment is made here.
+            ' SEQEND ends the polyline; its last point and segment are made in the VERTEX test above.
             If ligne.ToUpper() = "SEQEND" AndAlso stopboucle = 2 Then
-                nbpoint &= addPointString()
                 stopboucle = 0
 
                 couleurDXF = ligne
@@ -456,8 +461,10 @@ Public Class ConvertDxfToLanroVelFao
             End If
             If ligne.ToUpper() = "POLYLINE" Then
                 stopboucle = 1
-                couleurDXF = ligne
+                couleurDXF = "0"
                 nbpoint = ""
+                stockvar(3) = -1
+                stockvar(4) = -1
             End If
             z += 1
         End While
@@ -472,6 +479,7 @@ Public Class ConvertDxfToLanroVelFao
         Dim compte As Int16
         Dim stopboucle As Int16
         Dim Depart As Boolean
+        Dim fermee As Boolean
         Dim ptDepart As PointF
         Dim ptArrivee As PointF
         Dim CBlocTemp As CBlocDXF
@@ -510,7 +518,7 @@ Public Class ConvertDxfToLanroVelFao
                         ' Each vertex after the first makes a segment back to the previous one,
                         ' held in ptArrivee. ptDepart keeps the first vertex for the closing
                         ' segment. For example, vertices A, B, C give A-B and B-C, then C-A when
-                        ' the run ends.
+                        ' the run ends, if the polyline is closed.
                         If Depart = True Then
                             stockvar(5) = ptArrivee.X
                             stockvar(6) = ptArrivee.Y
@@ -538,6 +546,8 @@ Public Class ConvertDxfToLanroVelFao
                         End If
                         Depart = True
 
+                    Case " 70"
+                        fermee = (CInt(ligne) And 1) = 1
                     Case " 31"
                     Case " 62"
                         couleurDXF = ligne
@@ -546,10 +556,10 @@ Public Class ConvertDxfToLanroVelFao
             End If
             ' This runs before the LWPOLYLINE test below, so a new LWPOLYLINE first closes the
             ' previous one and then restarts the state.
-            If controlEnd(ligne) And stopboucle <> 0 Then
-                ' The closing segment is emitted whenever the run ends, whatever the polyline's
-                ' flags.
-                If controleCalque(calque) AndAlso stopboucle = 1 Then
+            If controlEnd(ligne, ligneprec) And stopboucle <> 0 Then
+                ' The closing segment is emitted when the run ends, if the polyline's closed flag
+                ' is set.
+                If controleCalque(calque) AndAlso stopboucle = 1 AndAlso fermee Then
                     CBlocTemp = New CBlocDXF(1)
                     CBlocTemp.ligneDXF = "LWPOLYLINE : Point FERMETURE : ligneDXF N°" & z
                     CBlocTemp.X = ptDepart.X
@@ -571,6 +581,7 @@ Public Class ConvertDxfToLanroVelFao
                 stockvar(6) = -1
                 stopboucle = 1
                 Depart = False
+                fermee = False
                 nbpoint = ""
 
                 couleurDXF = ""
@@ -630,9 +641,8 @@ Public Class ConvertDxfToLanroVelFao
                     Case (" 73")
                     Case (" 1") 'texte
                         ' Only the code 1 text is stored, and code 3 continuation chunks are not
-                        ' read. The text has already had its points turned into commas and its
-                        ' double spaces collapsed.
-                        CBlocTemp.TEXTE = ligne
+                        ' read. The text is taken from the file line as written.
+                        CBlocTemp.TEXTE = TableauDXF(z)
 
                         ' The box corner comes from the code 41 and code 40 values read earlier.
                         ' For example, X=10, Y=20, 41=5 and 40=2.5 give X1=15, Y1=17.5. These
@@ -652,6 +662,7 @@ Public Class ConvertDxfToLanroVelFao
                                 stopboucle = 0
                             End If
                         End If
+                        stopboucle = 0
 
 
                     Case (" 31")
@@ -743,7 +754,7 @@ Public Class ConvertDxfToLanroVelFao
                     Case Else
                 End Select
             End If
-            If controlEnd(ligne) And stopboucle <> 0 Then
+            If controlEnd(ligne, ligneprec) And stopboucle <> 0 Then
                 stopboucle = 0
                 couleurDXF = ""
             End If
@@ -782,6 +793,7 @@ Public Class ConvertDxfToLanroVelFao
         Dim ligneprec As String
         Dim stopboucle As Int16
         Dim CBlocTemp As CBlocDXF
+        Dim couleurDXF As String = ""
         objetsByBlockDXF = New LANROVEL.CBlocDXFs
 
         CBlocTemp = New CBlocDXF(10)
@@ -816,6 +828,7 @@ Public Class ConvertDxfToLanroVelFao
                         If stopboucle = 2 AndAlso (Trim(stockcalque(NumCalque)) = Trim(calque) Or Trim(stockcalque(NumCalque)).Replace("_", "") = Trim(calque) Or NumCalque = 0) Then
                             CBlocTemp.Block = ligneIdBlock
                             CBlocTemp.ligneDXF = "INSERT : ligneDXF N°" & z
+                            If couleurDXF <> "" Then CBlocTemp.CouleurDXF = couleurDXF
                             objetsDXF.Add(CBlocTemp)
                             ' The INSERT marker itself is added with Block set to the block name.
                             insertAllElementsOfBlocks(ligneIdBlock, CBlocTemp.X, CBlocTemp.Y)
@@ -823,7 +836,7 @@ Public Class ConvertDxfToLanroVelFao
 
                         stopboucle = 0
                     Case (" 62") 'couleur
-                        CBlocTemp.CouleurDXF = ligne.Trim()
+                        couleurDXF = ligne.Trim()
                     Case Else
                 End Select
             End If
@@ -835,6 +848,7 @@ Public Class ConvertDxfToLanroVelFao
                     stopboucle = 0
                 End If
                 calque = ""
+                couleurDXF = ""
                 stopboucle = 1
             End If
             z += 1
@@ -882,7 +896,7 @@ Public Class ConvertDxfToLanroVelFao
     ''' Only these keywords end an LWPOLYLINE or SPLINE run. After any other entity the run stays
     ''' open, and its 10/20 pairs join the run.
     ''' </summary>
-    Private Function controlEnd(ByVal ligne As String) As Boolean
+    Private Function controlEnd(ByVal ligne As String, ByVal ligneprec As String) As Boolean
         Dim tmpcontrolEnd As Boolean = False
         If ligne.ToUpper() = "ENDSEC" Or ligne.ToUpper() = "HATCH" Or ligne.ToUpper() = "LINE" Or ligne.ToUpper() = "ARC" Or ligne.ToUpper() = "CIRCLE" Then
             tmpcontrolEnd = True
@@ -891,6 +905,9 @@ Public Class ConvertDxfToLanroVelFao
             tmpcontrolEnd = True
         End If
         If ligne.ToUpper() = "LWPOLYLINE" Or ligne.ToUpper() = "POLYLINE" Then
+            tmpcontrolEnd = True
+        End If
+        If ligneprec.Trim() = "0" AndAlso (ligne.ToUpper() = "TEXT" Or ligne.ToUpper() = "POINT" Or ligne.ToUpper() = "ELLIPSE" Or ligne.ToUpper() = "SPLINE") Then
             tmpcontrolEnd = True
         End If
         Return tmpcontrolEnd
@@ -906,7 +923,7 @@ Public Class ConvertDxfToLanroVelFao
         Return tmpcontrolecalque
     End Function
     ''' <summary>
-    ''' Copies each object tagged IdBlock, moved by the insertion point only: a member at (2,3)
+    ''' Copies each object tagged IdBlock, INSERT markers aside, moved by the insertion point only: a member at (2,3)
     ''' inserted at (100,50) lands at (102,53). Text, text height and scale are not copied. An empty
     ''' IdBlock copies nothing.
     ''' </summary>
@@ -916,7 +933,7 @@ Public Class ConvertDxfToLanroVelFao
         Dim objetADD As CBlocDXF
         While z <= objetsDXF.Count - 1
             objet = objetsDXF(z)
-            If IdBlock <> "" AndAlso objet.Block = IdBlock Then
+            If IdBlock <> "" AndAlso objet.Block = IdBlock AndAlso objet.TypeGeo <> 10 Then
                 objetADD = New CBlocDXF(objet.TypeGeo)
                 objetADD.X = px + objet.X
                 objetADD.Y = py + objet.Y

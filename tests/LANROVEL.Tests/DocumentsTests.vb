@@ -464,6 +464,17 @@ Public Class DocumentsTests
         s.changeNumCalque(0)
         s.chargeElements()
         Assert.Equal({"1;1;2;3;4;0;0;0", "3;0,5;-2,25;0;0;3;330;90"}, Blocs(s.objetsDXF))
+        ' polylignes à l'ancienne (POLYLINE, VERTEX, SEQEND) : un segment par sommet après le premier,
+        ' jusqu'au dernier, sans lien d'une polyligne à la suivante
+        Dim sommets = Function(xy() As String) xy.SelectMany(Function(v, i) If(i Mod 2 = 0, {"  0", "VERTEX", "  8", "A", " 10", v}, {" 20", v}))
+        f = Ecrit(".dxf", {"  0", "SECTION", "  2", "ENTITIES", "  0", "POLYLINE", "  8", "A"}.Concat(sommets({"0.0", "0.0", "10.0", "0.0", "10.0", "10.0"})) _
+            .Concat({"  0", "SEQEND", "  0", "POLYLINE", "  8", "A"}).Concat(sommets({"20.0", "0.0", "30.0", "0.0"})).Concat({"  0", "SEQEND", "  0", "ENDSEC", "  0", "EOF"}).ToArray())
+        s = New ConvertDxfToLanroVelFao
+        s.chargeFichier(f)
+        s.trouveCalques(New ListBox)
+        s.changeNumCalque(0)
+        s.chargeElements()
+        Assert.Equal({"1;10;0;0;0;0;0;0", "1;10;10;10;0;0;0;0", "1;30;0;20;0;0;0;0"}, Blocs(s.objetsDXF))
         ' SVG : points « x,y » séparés par des espaces ; M et Z ôtés, sans segment de fermeture ;
         ' un chemin avec L est laissé de côté
         Dim svg As String = Ecrit(".svg", "<svg><g><path d=""M1.5,2 4,2 4,6.5 Z"" /><path d=""M0,0 L5,5"" />",
