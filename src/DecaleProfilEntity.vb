@@ -101,7 +101,7 @@ Module DecaleProfilEntity
         Next
         ' The loop is closed only when both the first and last offset entities are lines; a
         ' profile starting or ending on an arc gets no closing trim.
-        If EntPrec IsNot Nothing AndAlso EntFirst IsNot Nothing AndAlso EntPrec.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE And EntFirst.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE Then
+        If EntPrec IsNot Nothing AndAlso EntFirst IsNot Nothing AndAlso EntPrec.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE AndAlso EntFirst.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE Then
             ' verif boucle fermee liee 
             ResolveIntersection(EntFirst, EntPrec)
         End If
@@ -307,10 +307,8 @@ Module DecaleProfilEntity
         End If
         Dim bb As Single = distancerayon(M.X, M.Y, pr.X, pr.Y, 0)
         bb = bb * degrées
-        ' The angle is snapped to a multiple of 5° by truncating toward zero: 47.3° gives 45°, and
-        ' -47.3° gives -45°.
-        bb = Fix(bb / 5)
-        bb = bb * 5
+        ' The angle is kept as computed, so the offset point stays on the perpendicular through
+        ' pr.
         bb = bb * radians
         p2.X = pr.X + (distm * Math.Cos(bb))
         p2.Y = pr.Y + (distm * Math.Sin(bb))
