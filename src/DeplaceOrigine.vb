@@ -40,13 +40,13 @@ Module DeplaceOrigine
 
                 ' Dimension text positions are stored as strings. Val reads a non-numeric string
                 ' as 0, so such a text ends up at the offset itself.
-                lg = CDbl(Val(fd.textcotation(ir, 1)))
+                lg = CDbl(Val(Replace(fd.textcotation(ir, 1), ",", ".")))
                 lg += decx
-                fd.textcotation(ir, 1) = CStr(lg)
+                fd.textcotation(ir, 1) = lg.ToString(System.Globalization.CultureInfo.InvariantCulture)
 
-                lg = CDbl(Val(fd.textcotation(ir, 2)))
+                lg = CDbl(Val(Replace(fd.textcotation(ir, 2), ",", ".")))
                 lg += decy
-                fd.textcotation(ir, 2) = CStr(lg)
+                fd.textcotation(ir, 2) = lg.ToString(System.Globalization.CultureInfo.InvariantCulture)
 
 
             End If
