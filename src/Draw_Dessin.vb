@@ -588,6 +588,8 @@ Module Draw_Dessin
         S_g.FillPie(Mon_pinceau, a_rect, 0, 90)
         S_g.FillPie(Mon_pinceau, a_rect, 180, 90)
         S_g.DrawEllipse(Mon_crayon, a_rect)
+        Mon_crayon.Dispose()
+        Mon_pinceau.Dispose()
 
         ' Resetting smoothing keeps the antialiasing from carrying over to the drawing that
         ' follows.
