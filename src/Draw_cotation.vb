@@ -331,6 +331,7 @@ Module Draw_cotation
                                                     CSng(-1 * (origine.Y - ((ref(2) + sc) * zoom))))
                             End With
                         End If
+                        Font.Dispose()
 
                     End If
                     Dim tblboites(3) As Single
@@ -382,11 +383,14 @@ Module Draw_cotation
                         .TranslateTransform(CSng(-1 * ((ref(1)) * zoom + origine.X)), _
                                             CSng(-1 * (origine.Y - ((ref(2) + sc) * zoom))))
                     End With
+                    Font.Dispose()
                 End If
             Catch ex As Exception
 
             End Try
         End If
+        formatbrush.Dispose()
+        formatbrushtran.Dispose()
     End Sub
 
 
