@@ -106,8 +106,8 @@ Public Class EbaucheTurn
         PointDEP.X = xmax + 2
         PointDEP.Y = ymax + 2
         lignemin = xmin
-        ' This shift is in pixels, |xmin| + 10, and is not scaled by zoom.
-        If xmin < 0 Then origine.X += xmin * -1 + 10
+        ' This shift is in pixels, |xmin| scaled by zoom, plus 10.
+        If xmin < 0 Then origine.X += CSng(xmin * -1 * zoom) + 10
     End Sub
 
 
@@ -151,8 +151,7 @@ Public Class EbaucheTurn
         Try
 
             DESSINEtype(e)
-            Dim poi As New SolidBrush(Color.Blue)
-            Dim pon As Pen = New Pen(Color.Blue)
+            Using poi As New SolidBrush(Color.Blue), pon As Pen = New Pen(Color.Blue)
             ' Marks the start point with a 10-pixel dot and a crosshair 500 pixels long in each
             ' direction.
             e.Graphics.FillEllipse(poi, origine.X + CInt(PointDEP.X * zoom) - 5, origine.Y - CInt(PointDEP.Y * zoom) - 5, 10, 10)
@@ -162,6 +161,7 @@ Public Class EbaucheTurn
 
             e.Graphics.DrawLine(pon, origine.X + CInt(PointDEP.X * zoom), origine.Y - CInt(PointDEP.Y * zoom), origine.X + CInt(PointDEP.X * zoom), origine.Y - CInt(PointDEP.Y * zoom) - 500)
             e.Graphics.DrawLine(pon, origine.X + CInt(PointDEP.X * zoom), origine.Y - CInt(PointDEP.Y * zoom), origine.X + CInt(PointDEP.X * zoom), origine.Y - CInt(PointDEP.Y * zoom) + 500)
+            End Using
         Catch ex As Exception
         End Try
     End Sub
@@ -383,7 +383,7 @@ Public Class EbaucheTurn
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        zoom -= 0.2
+        If zoom > 0.2 Then zoom -= 0.2
         ecran.Refresh()
     End Sub
 
