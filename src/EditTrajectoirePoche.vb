@@ -23,6 +23,7 @@ Public Class EditTrajectoirePoche
     End Sub
 
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
+        Out_CNC_finition(TypeEdit) = TextBoxEdit.Text
 
         pq.Out_CNC_finition(1) = Out_CNC_finition(1)
         pq.Out_CNC_finition(2) = Out_CNC_finition(2)
