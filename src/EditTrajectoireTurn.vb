@@ -29,6 +29,7 @@ Public Class EditTrajectoireTurn
 
         ' Only Save copies the buffer back to the profile; Cancel or closing the window leaves the
         ' profile unchanged.
+        Out_CNC_finition(TypeEdit) = TextBoxEdit.Text
         pq.Out_CNC_finition(1) = Out_CNC_finition(1)
         pq.Out_CNC_finition(2) = Out_CNC_finition(2)
         pq.Out_CNC_finition(3) = Out_CNC_finition(3)
