@@ -15,7 +15,7 @@ Module Enregistrement_2010
         Dim idebug As String = "DEPART SAVE"
         Dim i As Short
         Dim infos, var, Xfichier, geometrie, cotation, textcotation, magOutils, fonctionFao, objet As XmlElement
-        Dim j As Short
+        Dim j As Integer
         Dim k As Integer
         Try
             Dim xmlDoc As XmlDocument = New XmlDocument()
@@ -256,7 +256,7 @@ Module Enregistrement_2010
             j = 0
             ' Val reads column 1 as a number, so an empty or non-numeric value there ends the list
             ' just like a zero.
-            While Val(Fdessin.textcotation(j, 1)) <> 0
+            While Val(Replace(Fdessin.textcotation(j, 1), ",", ".")) <> 0
                 textcotation = xmlDoc.CreateElement("textcotation")
                 While i < 7
                     Dim varName As String = "var" & i
