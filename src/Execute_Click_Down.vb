@@ -658,6 +658,7 @@ Partial Module Execute_Click_Down
 
                     Case 87 'placement biblio entitee
 
+                        FormP.fd.Preserve_Tableau()
                         Dim cptEntitys As Integer = 0
                         ' Each library entity is offset by the click point and rotated around it
                         ' by BiblioAngle. Types other than line, circle and arc are skipped. With
@@ -709,7 +710,6 @@ Partial Module Execute_Click_Down
 
                         Next
 
-                        FormP.fd.Preserve_Tableau()
                     Case 101 'zoom  normal
                         ' The coordinates are recomputed from the cursor, discarding any snapped
                         ' point. New Point rounds the Single values to Integer.
