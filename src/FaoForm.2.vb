@@ -548,6 +548,7 @@ Partial Public Class faoform
         nfic = cheminapply & "\vcsave.txt"
         fflux = System.IO.File.OpenRead(nfic)
         fich = New System.IO.StreamReader(fflux, System.Text.Encoding.ASCII)
+        If fich Is Nothing Then Exit Sub
         fich.BaseStream.Seek(0, IO.SeekOrigin.Begin)
         Do While fich.Peek() > -1
             txt = fich.ReadLine()
