@@ -671,7 +671,7 @@ Inherits System.Windows.Forms.Form
                 us = us & "G3 X" & xp & " Y" & Math.Round(gb + 5 * gravech, 3) & " R" & Math.Round(1 * gravech, 3) & ul
                 us = us & "G3 X" & Math.Round(ga + 2 * gravech, 3) & " Y" & Math.Round(gb + 5 * gravech, 3) & " R" & Math.Round(1 * gravech, 3) & ul
             Case "."
-                gravx = gravx + Fix(2 * gravech) : lgx = lgx + Math.Round(2 * gravech, 1)
+                gravx = gravx + ((2 * gravech)) : lgx = lgx + Math.Round(2 * gravech, 1)
                 ' The dot is made by the plunge alone; the G1 that follows has zero length.
                 us = us & "G0 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round(gb + 2 * gravech, 3) & ul
                 us = us & "G1 Z" & gravprof & ul
@@ -759,9 +759,9 @@ Inherits System.Windows.Forms.Form
                 us = us & "G1 Z" & gravprof & ul
                 us = us & "G1 X" & Math.Round(ga + 2 * gravech, 3) & " Y" & Math.Round(gb + 4 * gravech, 3) & ul
                 us = us & "G1 Z" & 1 & ul
-                us = us & "G0 X" & Math.Round(ga - 0.2, 3) & " Y" & Math.Round(gb + 3 * gravech, 3) & ul
+                us = us & "G0 X" & Math.Round(ga - 0.2 * gravech, 3) & " Y" & Math.Round(gb + 3 * gravech, 3) & ul
                 us = us & "G1 Z" & gravprof & ul
-                us = us & "G1 X" & Math.Round(ga + 1.8, 3) & " Y" & Math.Round(gb + 3 * gravech, 3) & ul
+                us = us & "G1 X" & Math.Round(ga + 1.8 * gravech, 3) & " Y" & Math.Round(gb + 3 * gravech, 3) & ul
                 us = us & "G1 Z" & 1 & ul
                 us = us & "G0 X" & xp & " Y" & Math.Round(gb + 2 * gravech, 3) & ul
                 us = us & "G1 Z" & gravprof & ul
@@ -779,7 +779,7 @@ Inherits System.Windows.Forms.Form
                 us = us & "G2 X" & Math.Round(ga + 2 * gravech, 3) & " Y" & Math.Round(gb + 5 * gravech, 3) & " R" & Math.Round(1 * gravech, 3) & ul
                 us = us & "G1 X" & Math.Round(ga + 2 * gravech, 3) & " Y" & Math.Round(gb + 3.5 * gravech, 3) & ul
                 us = us & "G2 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round((gb + 2.5 * gravech), 3) & " R" & 1.5 * gravech & ul
-                us = us & "G2 X" & Math.Round(ga + 0.2, 3) & " Y" & Math.Round(gb + 4 * gravech, 3) & " R" & Math.Round(1.5 * gravech, 3) & ul
+                us = us & "G2 X" & Math.Round(ga + 0.2 * gravech, 3) & " Y" & Math.Round(gb + 4 * gravech, 3) & " R" & Math.Round(1.5 * gravech, 3) & ul
                 us = us & "G2 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round(gb + 5 * gravech, 3) & " R" & Math.Round(1.5 * gravech, 3) & ul
                 us = us & "G1 X" & Math.Round(ga + 2 * gravech, 3) & " Y" & Math.Round(gb + 5 * gravech, 3) & ul
             Case "("
@@ -798,7 +798,7 @@ Inherits System.Windows.Forms.Form
                 us = us & "G3 X" & xp & " Y" & Math.Round(gb + 6 * gravech, 3) & " R" & Math.Round(1 * gravech, 3) & ul
             Case "µ"
                 gravx = gravx + ((3 * gravech)) : lgx = lgx + Math.Round(3 * gravech, 1)
-                us = us & "G0 X" & xp & " Y0" & ul
+                us = us & "G0 X" & xp & " Y" & Math.Round(gb, 3) & ul
                 us = us & "G1 Z" & gravprof & ul
                 us = us & "G1 X" & Math.Round(ga + 0.5 * gravech, 3) & " Y" & Math.Round(gb + 2 * gravech, 3) & ul
                 us = us & "G1 X" & Math.Round(ga + 0.5 * gravech, 3) & " Y" & Math.Round(gb + 4 * gravech, 3) & ul
@@ -818,10 +818,10 @@ Inherits System.Windows.Forms.Form
                 us = us & "G2 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round(gb + 5.5 * gravech, 3) & " R" & Math.Round(0.5 * gravech, 3) & ul
                 us = us & "G2 X" & xp & " Y" & Math.Round(gb + 5.5 * gravech, 3) & " R" & .5 * gravech & ul
                 us = us & "G1 Z" & 1 & ul
-                us = us & "G0 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round(gb + 0.5, 3) & ul
+                us = us & "G0 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round(gb + 2.5 * gravech, 3) & ul
                 us = us & "G1 Z" & gravprof & ul
-                us = us & "G2 X" & Math.Round(ga + 2 * gravech, 3) & " Y" & Math.Round(gb + 0.5, 3) & " R" & Math.Round(0.5 * gravech, 3) & ul
-                us = us & "G2 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round(gb + 0.5, 3) & " R" & Math.Round(0.5 * gravech, 3) & ul
+                us = us & "G2 X" & Math.Round(ga + 2 * gravech, 3) & " Y" & Math.Round(gb + 2.5 * gravech, 3) & " R" & Math.Round(0.5 * gravech, 3) & ul
+                us = us & "G2 X" & Math.Round(ga + 1 * gravech, 3) & " Y" & Math.Round(gb + 2.5 * gravech, 3) & " R" & Math.Round(0.5 * gravech, 3) & ul
             ' Blank advance only. The lift after the Select still emits a G0 Z1 line for these
             ' characters.
             Case " ", "’"
