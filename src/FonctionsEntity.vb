@@ -113,6 +113,10 @@ Module FonctionsEntity
             X = CX3
             cas = 4
         End If
+        If CX1 = CX2 AndAlso CX3 = CX4 AndAlso CY1 <> CY2 AndAlso CY3 <> CY4 Then
+            X = -0.01F
+            Y = -0.01F
+        End If
         If cas = 0 Then
             A1 = TROUVEAB(CX1, CY1, CX2, CY2, 1)
             A2 = TROUVEAB(CX1, CY1, CX2, CY2, 2)
