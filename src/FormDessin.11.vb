@@ -435,7 +435,7 @@ L1:
 
         'calculer la marge autour de la zone de tracé pour avoir une marge
         '15 ième sur x et y
-        xmax = xmax + xmax / 15 : xmin = xmin - xmin / 15 : ymax = ymax + ymax / 15 : ymin = ymin - ymin / 15
+        xmax = xmax + System.Math.Abs(xmax) / 15 : xmin = xmin - System.Math.Abs(xmin) / 15 : ymax = ymax + System.Math.Abs(ymax) / 15 : ymin = ymin - System.Math.Abs(ymin) / 15
         ' agrandissement zoom automatique max
         Dim agran_zoom_max As Single
         agran_zoom_max = Dessin_image.Width / (xmax - xmin)
