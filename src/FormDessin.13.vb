@@ -63,6 +63,8 @@ Partial Public Class FormDessin
                     tabcalcul(cn, 1) = fichierintersec(1, n)
                     tabcalcul(cn, 2) = fichierintersec(2, n)
                     tabcalcul(cn, 3) = distancerayon(fichierintersec(1, n), fichierintersec(2, n), tabvaleur(3), tabvaleur(4), 0)
+                    ' On an arc that crosses 0, a cut below its start is counted one turn further.
+                    If tabvaleur(6) > tabvaleur(7) And tabcalcul(cn, 3) < tabvaleur(6) Then tabcalcul(cn, 3) = tabcalcul(cn, 3) + 360 * radians
                     tabcalcul(cn, 4) = 1
                     cn = cn + 1
                     nba = nba + 1
@@ -163,8 +165,8 @@ Partial Public Class FormDessin
         tabvariable2(0, 1) = tabvaleur(3)
         tabvariable2(0, 2) = tabvaleur(4)
         tabvariable2(0, 3) = tabvaleur(5)
-        tabvariable2(0, 5) = tabvaleur(7)
-        tabvariable2(0, 4) = tabvariable3(0, 3)
+        tabvariable2(0, 5) = tabvariable3(0, 3)
+        tabvariable2(0, 4) = tabvaleur(6)
         tabvariable2(0, 6) = 1
 
         val1 = tabvariable3(0, 3)
@@ -176,8 +178,8 @@ Partial Public Class FormDessin
                 tabvariable2(cn, 1) = tabvaleur(3)
                 tabvariable2(cn, 2) = tabvaleur(4)
                 tabvariable2(cn, 3) = tabvaleur(5)
-                tabvariable2(cn, 5) = val1
-                tabvariable2(cn, 4) = tabvariable3(cn, 3)
+                tabvariable2(cn, 5) = tabvariable3(cn, 3)
+                tabvariable2(cn, 4) = val1
                 tabvariable2(cn, 6) = 1
                 val1 = tabvariable3(cn, 3)
                 cn = cn + 1
@@ -186,9 +188,15 @@ Partial Public Class FormDessin
         tabvariable2(cn, 1) = tabvaleur(3)
         tabvariable2(cn, 2) = tabvaleur(4)
         tabvariable2(cn, 3) = tabvaleur(5)
-        tabvariable2(cn, 5) = val1
-        tabvariable2(cn, 4) = tabvaleur(6)
+        tabvariable2(cn, 5) = tabvaleur(7)
+        tabvariable2(cn, 4) = val1
         tabvariable2(cn, 6) = 1
+        If tabvaleur(6) > tabvaleur(7) Then
+            For n = 0 To cn
+                If tabvariable2(n, 4) > 360 * radians Then tabvariable2(n, 4) = tabvariable2(n, 4) - 360 * radians
+                If tabvariable2(n, 5) > 360 * radians Then tabvariable2(n, 5) = tabvariable2(n, 5) - 360 * radians
+            Next
+        End If
 
         cn = 0
         re = -1

@@ -353,6 +353,27 @@ Public Class OutilsTests
                FormP.BtnAjust.PerformClick()
                Clic(0, 10)
                Assert.Equal(3.0F, fd.tableaudessin(1, 0))
+               ' arc coupé deux fois : seul le morceau cliqué, entre les deux coupes, disparaît ; de même
+               ' sur un arc qui passe par 0°, coupé de part et d'autre (départ, fin, coupes : verticales
+               ' x = ±5 ou horizontales y = ±5)
+               Dim P = Function(a As Double) New PointF(CSng(10 * Math.Cos(a * Math.PI / 180)), CSng(10 * Math.Sin(a * Math.PI / 180)))
+               Dim pres = Function(a As PointF, b As PointF) Math.Abs(a.X - b.X) < 0.3 And Math.Abs(a.Y - b.Y) < 0.3
+               For Each cas In {({36.87, 143.13, 60, 120, 1}), ({306.87, 53.13, 330, 30, 0})}
+                   Neuf()
+                   Avec(3, 0, 0, P(cas(1)).X, P(cas(1)).Y, P(cas(0)).X, P(cas(0)).Y)
+                   For Each o In {-5, 5}
+                       If cas(4) = 1 Then Avec(1, o, -20, o, 20) Else Avec(1, -20, o, 20, o)
+                   Next
+                   FormP.BtnAjust.PerformClick()
+                   Dim milieu = P((cas(0) + cas(1) + If(cas(1) < cas(0), 360, 0)) / 2)
+                   Clic(milieu.X, milieu.Y)
+                   Assert.Equal(2, Nb(3))
+                   Dim paires = {({P(cas(0)), P(cas(2))}), ({P(cas(3)), P(cas(1))})}
+                   For Each i In Enumerable.Range(0, 6).Where(Function(k) fd.tableaudessin(1, k) = 3)
+                       Dim b = ArcBouts(i)
+                       Assert.Contains(paires, Function(q) (pres(q(0), b(0)) And pres(q(1), b(1))) Or (pres(q(0), b(1)) And pres(q(1), b(0))))
+                   Next
+               Next
            End Sub)
     End Sub
 
