@@ -375,6 +375,7 @@ Partial Public Class FormDessin
                         B = 360 - B
                         A = 360 - A
                         angl1 = agl2L(horzplus - fichierfonction(3, 1), C - fichierfonction(4, 1))
+                        angl1 = angl1 * ModuleStructures.degrées
                         angl1 = Round(angl1, 2)
                         If angl1 <= A And angl1 >= B And A >= B Then cont = 2
                         If A <= B Then
@@ -412,6 +413,7 @@ Partial Public Class FormDessin
                         B = 360 - B
                         A = 360 - A
                         angl1 = agl2L(horzplus - fichierfonction(3, 1), C - fichierfonction(4, 1))
+                        angl1 = angl1 * ModuleStructures.degrées
                         angl1 = Round(angl1, 2)
                         If angl1 <= A And angl1 >= B And A >= B Then cont = 2
                         If A <= B Then
