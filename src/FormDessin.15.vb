@@ -280,6 +280,7 @@ Partial Public Class FormDessin
                     Case Is = 3 ' starte pour arcs
                         MY = tableaudessin(6, I)
                         MX = tableaudessin(7, I)
+                        Z = 0
                         If MY = 0.01F And MX = 270.01F Then Z = 1
                         ' Row 6 is the start angle and row 7 the span, both in degrees. Their sum
                         ' is the end angle, brought under 360 by a single subtraction, so start
@@ -400,7 +401,7 @@ Partial Public Class FormDessin
 
                     Case Is = 3 ' starte pour arcs
                         Dim MY, MX, XD, YD, xtp As Single
-                        Dim Z As Short
+                        Dim Z As Short = 0
                         MY = tableaudessin(6, I)
                         MX = tableaudessin(7, I)
                         If MY = 0.01F And MX = 270.01F Then Z = 1
