@@ -182,7 +182,7 @@ Partial Public Class FormDessin
         Dim ptax, pta, ptbx, ptb As Single
         ' A point then a line, or a line then a point, are both accepted. ptax and pta always hold
         ' the picked point.
-        If cotn(0) = 1 And cotn(1) = 2 And tableaudessin(1, cotfonc(1, 1)) = 1 Then
+        If cotn(0) = 1 AndAlso cotn(1) = 2 AndAlso tableaudessin(1, cotfonc(1, 1)) = 1 Then
             line1.p1.x = tableaudessin(3, cotfonc(1, 1))
             line1.p1.y = tableaudessin(4, cotfonc(1, 1))
             line1.p2.x = tableaudessin(5, cotfonc(1, 1))
@@ -196,7 +196,7 @@ Partial Public Class FormDessin
             ptb = ptp.y
             R = 1
         End If
-        If cotn(1) = 1 And cotn(0) = 2 And tableaudessin(1, cotfonc(0, 1)) = 1 Then
+        If cotn(1) = 1 AndAlso cotn(0) = 2 AndAlso tableaudessin(1, cotfonc(0, 1)) = 1 Then
             line1.p1.x = tableaudessin(3, cotfonc(0, 1))
             line1.p1.y = tableaudessin(4, cotfonc(0, 1))
             line1.p2.x = tableaudessin(5, cotfonc(0, 1))
@@ -272,14 +272,14 @@ Partial Public Class FormDessin
 
         ' A circle or arc (type 2 or 3) paired with a point in either order. The distance is taken
         ' to the centre in rows 3 and 4, so the radius plays no part.
-        If (cotn(0) = 1 And cotn(1) = 2 And tableaudessin(1, cotfonc(1, 1)) = 2) Or (cotn(0) = 1 And cotn(1) = 2 And tableaudessin(1, cotfonc(1, 1)) = 3) Then
+        If (cotn(0) = 1 AndAlso cotn(1) = 2 AndAlso tableaudessin(1, cotfonc(1, 1)) = 2) Or (cotn(0) = 1 AndAlso cotn(1) = 2 AndAlso tableaudessin(1, cotfonc(1, 1)) = 3) Then
             ptax = cotfonc(0, 1)
             pta = cotfonc(0, 2)
             ptbx = tableaudessin(3, cotfonc(1, 1))
             ptb = tableaudessin(4, cotfonc(1, 1))
             R = 1
         End If
-        If (cotn(1) = 1 And cotn(0) = 2 And tableaudessin(1, cotfonc(0, 1)) = 2) Or (cotn(1) = 1 And cotn(0) = 2 And tableaudessin(1, cotfonc(0, 1)) = 3) Then
+        If (cotn(1) = 1 AndAlso cotn(0) = 2 AndAlso tableaudessin(1, cotfonc(0, 1)) = 2) Or (cotn(1) = 1 AndAlso cotn(0) = 2 AndAlso tableaudessin(1, cotfonc(0, 1)) = 3) Then
             ptax = cotfonc(1, 1)
             pta = cotfonc(1, 2)
             ptbx = tableaudessin(3, cotfonc(0, 1))

@@ -606,6 +606,15 @@ Public Class OutilsTests
                fd.MenuItem7.PerformClick()
                Assert.Equal(255.0F, fd.fichiercotation(1, 0))
                fd.end_outil()
+               ' point accroché à x négatif, puis la ligne, puis la position : cote du point à la ligne
+               Neuf()
+               Avec(1, 0, 0, 10, 0)
+               fd.cotn = {1, 2, 3, 3}
+               fd.cotfonc(0, 1) = -5 : fd.cotfonc(0, 2) = 5 : fd.cotfonc(1, 1) = 0
+               fd.cotfonc(2, 1) = -8 : fd.cotfonc(2, 2) = 2 : fd.cotfonc(3, 1) = -8 : fd.cotfonc(3, 2) = 2
+               fd.génèrecotation2pointsent_pointligne()
+               Assert.Equal({2.0F, -5, 5, -5, 0}, {1, 3, 4, 5, 6}.Select(Function(r) fd.fichiercotation(r, 0)))
+               Assert.Equal("5", fd.textcotation(0, 6))
            End Sub)
     End Sub
 
