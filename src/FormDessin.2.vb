@@ -77,7 +77,12 @@ Partial Public Class FormDessin
         Dim hauteEnCours As Integer
 
         Try
+            Dim anciensBlocs(FormP.CNCcontain.Controls.Count - 1) As System.Windows.Forms.Control
+            FormP.CNCcontain.Controls.CopyTo(anciensBlocs, 0)
             FormP.CNCcontain.Controls.Clear()
+            For Each ancienBloc As System.Windows.Forms.Control In anciensBlocs
+                ancienBloc.Dispose()
+            Next
         Catch ex As Exception
             MsgBox("partie clear")
         End Try
