@@ -127,11 +127,11 @@ Partial Public Class FormDessin
             End If
         ElseIf index2 = 1 Then 'A3
             If fichierimprime(4) = 0 Then '0 verticale   1 horizontale
-                casenbx1 = 210
-                casenby2 = -297
-            Else
                 casenbx1 = 297
-                casenby2 = -210
+                casenby2 = -420
+            Else
+                casenbx1 = 420
+                casenby2 = -297
             End If
         End If
         '***************************
@@ -175,11 +175,11 @@ Partial Public Class FormDessin
             End If
         ElseIf index2 = 1 Then 'A3
             If fichierimprime(4) = 0 Then '0 verticale   1 horizontale
-                casenbx1 = 210
-                casenby2 = -297
-            Else
                 casenbx1 = 297
-                casenby2 = -210
+                casenby2 = -420
+            Else
+                casenbx1 = 420
+                casenby2 = -297
             End If
         End If
         '***************************
