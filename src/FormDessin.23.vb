@@ -111,8 +111,10 @@ Partial Public Class FormDessin
         pagl = dist2 * dist2
 
         ' ox is the offset along the line from ac1 to the new centre: sqrt(25 - 9) = 4 in the
-        ' example. If R + r is shorter than |repport - r|, Sqrt gets a negative and returns NaN
-        ' without raising an error, so NaN reaches fichiertangent.
+        ' example. If R + r is shorter than |repport - r|, there is no tangent circle, so the sub
+        ' leaves before storing anything in fichiertangent.
+        If agl - pagl < 0 Then Exit Sub
+
         ox = CSng(System.Math.Sqrt(agl - pagl))
 
         ang1 = CSng(System.Math.Atan(XYCORDO(1, 1) / ox))
