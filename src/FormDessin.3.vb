@@ -335,6 +335,9 @@ Partial Public Class FormDessin
             brush = New SolidBrush(Color.Yellow)
             e.Graphics.DrawRectangle(mypen, RectDeuxPoints)
             e.Graphics.DrawString(textegrav, myFont, brush, myIndicateurPoints)
+            mypen.Dispose()
+            brush.Dispose()
+            myFont.Dispose()
         End If
     End Sub
 #End Region
