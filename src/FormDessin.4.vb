@@ -528,10 +528,12 @@ Partial Public Class FormDessin
 
                     If CheckOpac50.Checked Then
                         ' Black at alpha 160 out of 255 over the same rectangle darkens the image.
-                        e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(160, Color.Black)), _
-                        origine.Left + locationimage.X, _
-                        origine.Top + locationimage.Y - hi, _
-                        CInt(sizeimage.X * zoomimage) * zoom, hi)
+                        Using brOpac As New SolidBrush(Color.FromArgb(160, Color.Black))
+                            e.Graphics.FillRectangle(brOpac, _
+                            origine.Left + locationimage.X, _
+                            origine.Top + locationimage.Y - hi, _
+                            CInt(sizeimage.X * zoomimage) * zoom, hi)
+                        End Using
 
                     End If
                 End If
@@ -561,8 +563,9 @@ Partial Public Class FormDessin
         Dessine_Gravure(e)
 
         If FormP.MenuAfficheXY.Checked Then
-            Dim fontComment As New Font(FontFamily.GenericMonospace, 10, FontStyle.Regular, GraphicsUnit.Pixel)
-            e.Graphics.DrawString(CommentPaint, fontComment, New SolidBrush(Color.Gray), 5, Dessin_image.Height - 60)
+            Using fontComment As New Font(FontFamily.GenericMonospace, 10, FontStyle.Regular, GraphicsUnit.Pixel), brComment As New SolidBrush(Color.Gray)
+                e.Graphics.DrawString(CommentPaint, fontComment, brComment, 5, Dessin_image.Height - 60)
+            End Using
 
         End If
 
