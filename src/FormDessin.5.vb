@@ -487,7 +487,7 @@ suivant:
             DESSINEIntersection(e)
 
         Catch ex As Exception
-            Stop
+            Debug.WriteLine(ex.ToString())
 
         End Try
     End Sub
