@@ -284,7 +284,7 @@ Partial Public Class FormDessin
                                 argu = tableaudessin(6, a) * radians + tableaudessin(7, a) * radians 'SI SENS CONFORME au calcul de l'angle avec une ligne
                                 If argu > 360 * radians Then argu = argu - 360 * radians
                                 code = argu
-                                If Math.Round(distance, 2) = 6.28 Then code = 0
+                                If Math.Round(code, 2) = 6.28 Then code = 0
                                 If code < 0 Then code = 360 * radians + code
                                 If Math.Round(distance, tan) = Math.Round(code, tan) Then
                                     argu = 360 * radians - argu
