@@ -299,7 +299,7 @@ Partial Public Class FormDessin
             Case 20 To 22
                 um = 11.0#
                 upetit = 9.75
-            Case 24 To 27
+            Case 22 To 27
                 um = 12.0#
                 upetit = 10.5
             Case 27 To 30
