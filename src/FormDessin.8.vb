@@ -23,6 +23,8 @@ Partial Public Class FormDessin
 		Dim moitiemajeur, moitieMineur As Single
 		Dim Forme As New System.Drawing.Pen(Color.Blue, 1)
 		Dim remplissage As New SolidBrush(Color.Blue)
+		Forme.Dispose()
+		remplissage.Dispose()
 		
 		Dim pthaut, ptbas As CadPoint
 		Dim coordGaugauche(4) As Single
@@ -212,6 +214,8 @@ Partial Public Class FormDessin
 		Dim moitiemajeur, moitieMineur As Single
 		Dim Forme As New System.Drawing.Pen(Color.Blue, 1)
 		Dim remplissage As New SolidBrush(Color.Blue)
+		Forme.Dispose()
+		remplissage.Dispose()
 		
 		Dim pthaut, ptbas As CadPoint
 		Dim coordGaugauche(4) As Single
@@ -305,6 +309,8 @@ Partial Public Class FormDessin
 		Dim pt1, pt2 As CadPoint
 		Dim Forme As New System.Drawing.Pen(Color.Blue, 1)
 		Dim remplissage As New SolidBrush(Color.Blue)
+		Forme.Dispose()
+		remplissage.Dispose()
 		
 		Dim pthaut, ptbas As CadPoint
 		Dim coordGaugauche(5) As Single
