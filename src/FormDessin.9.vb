@@ -244,6 +244,7 @@ Partial Public Class FormDessin
         XYCORDO(1, 2) = tpointx(4)
         enregistre_type(1, 0, 0)
 
+        pen1.Dispose() : brush1.Dispose()
     End Sub
 
     ''' <summary>
@@ -357,6 +358,7 @@ Partial Public Class FormDessin
         XYCORDO(1, 2) = tpointx(4)
         enregistre_type(1, 0, 0)
 
+        pen1.Dispose() : brush1.Dispose()
     End Sub
 
     ''' <summary>
@@ -712,6 +714,7 @@ Partial Public Class FormDessin
         XYCORDO(2, 1) = tpointx(5)
         enregistre_type(3, 0, 0)
 
+        pen1.Dispose() : brush1.Dispose()
     End Sub
 
     ''' <summary>
