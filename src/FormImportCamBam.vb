@@ -8,12 +8,13 @@ Public Class FormImportCamBam
     Friend objetsDXF As CBlocDXFs
 
     Private Sub BtnOpenDxf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOpenDxf.Click
-        OpenFileXML.ShowDialog()
-        ' objetsDXF is never cleared here, so each file loaded appends to what earlier loads read.
+        If OpenFileXML.ShowDialog() <> DialogResult.OK Then Exit Sub
+        ' objetsDXF is emptied before each file is read, so only the last file loaded is kept.
         If Not OpenFileXML.FileName = "" Then
             Me.Cursor = Cursors.WaitCursor
             Me.Refresh()
             cheminXML = OpenFileXML.FileName
+            objetsDXF = New CBlocDXFs
             loadXML(cheminXML)
 
             Me.Cursor = Cursors.Default
