@@ -5,8 +5,7 @@ Public Class FormImportDxf
     Friend f_dessin As FormDessin
 
     Private Sub BtnOpenDxf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOpenDxf.Click
-        OpenFileDxf.ShowDialog()
-        If OpenFileDxf.FileName <> "" Then
+        If OpenFileDxf.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso OpenFileDxf.FileName <> "" Then
             Me.Cursor = Cursors.WaitCursor
             Me.Refresh()
             chemindxf = OpenFileDxf.FileName
