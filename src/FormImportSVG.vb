@@ -6,16 +6,15 @@ Public Class FormImportSVG
     Friend objetsDXF As CBlocDXFs
 
     Private Sub BtnOpenDxf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOpenDxf.Click
-        OpenFileXML.ShowDialog()
-        If OpenFileXML.FileName <> "" Then
+        If OpenFileXML.ShowDialog() = DialogResult.OK AndAlso OpenFileXML.FileName <> "" Then
             Me.Cursor = Cursors.WaitCursor
             Me.Refresh()
             'recuperer le chemin du fichier xml , g dans une string
             cheminXML = OpenFileXML.FileName
             Me.Cursor = Cursors.WaitCursor
             Me.Refresh()
-            ' Elements are appended to objetsDXF, which is created once on Load, so picking a
-            ' second file adds its elements to those of the first.
+            ' objetsDXF is emptied before each file is read, so only the last file loaded is kept.
+            objetsDXF = New CBlocDXFs
             loadXML(cheminXML)
             Cursor = Cursors.Default
             BtnImportFile.Enabled = True
