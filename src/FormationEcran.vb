@@ -9,7 +9,7 @@ Public Class FormationEcran
     Dim audio(200) As String
     Dim IDTuto As Integer
     Public Sub videtuto()
-        For n = 0 To 199
+        For n = 0 To 200
             texteformation(n) = ""
             imageformation(n) = ""
             audio(n) = ""
@@ -96,7 +96,9 @@ Public Class FormationEcran
         LabelComment.Text = texteformation(IDTuto).Replace("[br]", Chr(13) + Chr(10))
         ' The image is cleared first so that a missing file shows nothing instead of the previous
         ' step's image.
+        Dim ancienneImage As Image = PictureEcran.Image
         PictureEcran.Image = Nothing
+        If ancienneImage IsNot Nothing Then ancienneImage.Dispose()
 
         Try
             PictureEcran.Image = Image.FromFile(Application.StartupPath + "/formationdata/" + imageformation(IDTuto))
