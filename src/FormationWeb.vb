@@ -26,11 +26,11 @@ Public Class FormationWeb
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
-            ' Document or Body is Nothing until a page loads, so the Catch navigates again,
-            ' retrying every two seconds.
+            ' Document or Body is Nothing until a page loads, so the Catch navigates again
+            ' when no load is in progress, retrying every two seconds.
             Dim txtReply As String = WebBrowserRun.Document.Body.InnerHtml
-            ' Any "404" anywhere in the page text hides the browser.
-            If txtReply.IndexOf("404") <> -1 Then
+            ' A "404" in the page title hides the browser.
+            If WebBrowserRun.DocumentTitle.IndexOf("404") <> -1 Then
                 LabelWait.Visible = True
                 WebBrowserRun.Visible = False
             Else
@@ -40,7 +40,9 @@ Public Class FormationWeb
         Catch ex As Exception
             Try
                 ' Errors here are ignored, and the next tick retries.
-                WebBrowserRun.Navigate(New Uri(URL_FORM))
+                If Not WebBrowserRun.IsBusy Then
+                    WebBrowserRun.Navigate(New Uri(URL_FORM))
+                End If
             Catch ex1 As Exception
 
             End Try
