@@ -92,7 +92,12 @@ Partial Public Class FormDessin
             FormP.PanneauIllustration.Visible = False
             fd_cp.Show()
         Else
+            Dim anciensBlocs(FormP.CNCcontain.Controls.Count - 1) As System.Windows.Forms.Control
+            FormP.CNCcontain.Controls.CopyTo(anciensBlocs, 0)
             FormP.CNCcontain.Controls.Clear()
+            For Each ancienBloc As System.Windows.Forms.Control In anciensBlocs
+                ancienBloc.Dispose()
+            Next
             FormP.Panelcnc.Visible = False
             ' Without a valid licence the window closes without the save prompt.
             If licvalid = 0 Then Return
@@ -673,7 +678,7 @@ Partial Public Class FormDessin
             ' stored mouse event.
             If outil = 6 Then
                 XYCORDO(1, 1) = (valeurdirecte)
-                TextBoxCommand.Text = " Erreur de saisie "
+                If typesaisie <> 5 Then TextBoxCommand.Text = " Erreur de saisie " Else TextBoxCommand.Text = ""
                 clickoutil = (2)
                 Call Dessin_image_MouseMove(Dessin_image, etemp)
                 Exit Sub
