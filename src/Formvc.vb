@@ -97,7 +97,7 @@ Public Class Formvc
         'CONSTRUCTION DE LA LIGNE A ECRIRE
         For i = 1 To 36
             ' Empty or non-numeric boxes are written as 0.
-            valeur = Val(casevc(i).Text)
+            valeur = Math.Max(Short.MinValue, Math.Min(Short.MaxValue, Val(casevc(i).Text)))
             valstring = CStr(valeur)
 
             ligne = ligne + valstring

@@ -79,6 +79,12 @@ Public Class FaoPanneauxTests
                vc.c1.Text = "27x"
                vc.Close()
                Assert.Equal("27", File.ReadAllLines(Path.Combine(cheminapply, "vcsave.txt"))(0))
+               ' une valeur trop grande pour la grille est ramenée à 32767, le reste est enregistré
+               vc = New Formvc
+               vc.Show()
+               vc.c1.Text = "99999"
+               vc.Close()
+               Assert.Equal("32767", File.ReadAllLines(Path.Combine(cheminapply, "vcsave.txt"))(0))
                f.Close()
                Assert.Equal(0, CInt(faooutil))
                FichiersLivres()
