@@ -129,6 +129,7 @@ Public Class Genere_prog
 
             Next
         Catch ex As Exception
+            MsgBox(ex.Message)
 
         End Try
 
@@ -229,7 +230,7 @@ Public Class Genere_prog
 
                     Case 4, 11 ' perçage
 
-                        ' Errors in this case are silent, and the text reached so far is still
+                        ' Errors in this case are shown, and the text reached so far is still
                         ' appended.
                         Try
                             stringnewline = TableauOpScript( _
@@ -251,9 +252,8 @@ Public Class Genere_prog
                             Dim nterm As Integer = fordes.MagOutils(fordes.FonctionFao(operation, 20), 5) + 1
                             stringnewline = Replace(stringnewline, "[vc]", VC_table(listeVC.SelectedIndex, nterm).ToString)
 
-
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
                         stringconstruct += stringnewline & entet_text
 
@@ -309,7 +309,7 @@ Public Class Genere_prog
                             stringnewline = Replace(stringnewline, "[val-f]", trouveF(fordes.FonctionFao(operation, 20)).ToString)
                             stringnewline = Replace(stringnewline, "[val-f/2]", trouveF2(fordes.FonctionFao(operation, 20)).ToString)
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
 
                         stringconstruct += stringnewline & entet_text
@@ -332,7 +332,7 @@ Public Class Genere_prog
                             stringnewline = Replace(stringnewline, "[val-f/2]", trouveF2(fordes.FonctionFao(operation, 20)).ToString)
 
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
 
                         stringconstruct += stringnewline & entet_text
@@ -358,7 +358,7 @@ Public Class Genere_prog
                             stringnewline = Replace(stringnewline, "[pas-z]", CInt(fordes.FonctionFao(operation, 4)).ToString)
 
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
 
                         stringconstruct += stringnewline & entet_text
@@ -379,7 +379,7 @@ Public Class Genere_prog
                             stringnewline = Replace(stringnewline, "[pas-z]", CInt(fordes.FonctionFao(operation, 4)).ToString)
 
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
 
                         stringconstruct += stringnewline & entet_text
@@ -412,7 +412,7 @@ Public Class Genere_prog
                             stringnewline = Replace(stringnewline, "[pas-z]", CInt(fordes.FonctionFao(operation, 4)).ToString)
 
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
 
                         stringconstruct += stringnewline & entet_text
@@ -433,7 +433,7 @@ Public Class Genere_prog
                             stringnewline = Replace(stringnewline, "[end-z]", CInt(fordes.FonctionFao(operation, 3)).ToString)
                             stringnewline = Replace(stringnewline, "[pas-z]", CInt(fordes.FonctionFao(operation, 4)).ToString)
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
                         stringconstruct += stringnewline & entet_text
 
@@ -659,7 +659,7 @@ Public Class Genere_prog
 
 
     ''' <summary>
-    ''' Feed = S * trouveval(column 7) * trouveval(column 6). Unlike trouveS, S here is not limited
+    ''' Feed = S * trouveval(column 7) * trouveval(column 6). As in trouveS, S here is limited
     ''' by VitesseMaxBroche. Any error returns 10.
     ''' </summary>
     Private Function trouveF(ByVal numtool As Integer) As Integer
@@ -674,6 +674,9 @@ Public Class Genere_prog
 
             Dim VcTrouve As Double = VC_table(cbvc, nterm)
             Dim Svaleur As Integer = Math.Round(VcTrouve * 318 / (DiametOutil * 2))
+            If Svaleur > CInt(VitesseMaxBroche.Value) Then
+                Svaleur = VitesseMaxBroche.Value
+            End If
 
             Dim valenfoncement As Single
             'trouve la valeur d'enfoncement à partir de son nombre entier
@@ -706,6 +709,9 @@ Public Class Genere_prog
 
             Dim VcTrouve As Double = VC_table(cbvc, nterm)
             Dim Svaleur As Integer = Math.Round(VcTrouve * 318 / (DiametOutil * 2))
+            If Svaleur > CInt(VitesseMaxBroche.Value) Then
+                Svaleur = VitesseMaxBroche.Value
+            End If
 
 
             Dim valenfoncement As Single
@@ -753,7 +759,7 @@ Public Class Genere_prog
 
     Private Sub GoSimulCNC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GoSimulCNC.Click
 
-        ' The button stays disabled on every path. After a launch the dialog closes.
+        ' The button is enabled again when the simulator is not found. After a launch the dialog closes.
         GoSimulCNC.Enabled = False
 
         Dim Adfichier As String = Application.StartupPath
@@ -768,8 +774,9 @@ Public Class Genere_prog
             End If
         End If
 
-        If Adfichier.IndexOf("exe") = -1 Then
+        If System.IO.File.Exists(Adfichier) = False Then
             MsgBox("Le programme n'a pas été trouvé")
+            GoSimulCNC.Enabled = True
             Exit Sub
         End If
 

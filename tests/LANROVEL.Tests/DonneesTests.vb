@@ -113,10 +113,10 @@ Public Class DonneesTests
             Assert.Equal(6360, Appel(g, "trouveS", 1))
             Assert.Equal(636, Appel(g, "trouveF", 1))
             Assert.Equal(318, Appel(g, "trouveF2", 1))
-            ' Aluminium (400) : S plafonné à la vitesse maxi, F calculé sur S non plafonné (12720)
+            ' Aluminium (400) : S plafonné à la vitesse maxi (12720 calculé), F calculé sur S plafonné
             g.listeVC.SelectedIndex = 5
             Assert.Equal(10000, Appel(g, "trouveS", 1))
-            Assert.Equal(1272, Appel(g, "trouveF", 1))
+            Assert.Equal(1000, Appel(g, "trouveF", 1))
         Finally
             InitialisePathUserMod.UserFolder = ancien
         End Try
