@@ -109,6 +109,7 @@ Class ImageToGCode
                     Dim img As Image = System.Drawing.Image.FromFile(fileImage)
                     zoomIB = PanelContain.Height / img.Height
                     zoomIB = zoomIB * 0.9
+                    img.Dispose()
 
                     paintImage()
                 End If
@@ -139,9 +140,8 @@ Class ImageToGCode
                 Dim img As Image = System.Drawing.Image.FromFile(fileImage)
 
 
-                ' Scales the image height to the panel height. When both are equal neither branch
-                ' runs, and zoomIB keeps its earlier value.
-                If PanelContain.Height > img.Height Then
+                ' Scales the image height to the panel height. When both are equal the zoom is 1.
+                If PanelContain.Height >= img.Height Then
 
                     zoomIB = PanelContain.Height / img.Height
 
@@ -152,6 +152,7 @@ Class ImageToGCode
                     zoomIB = PanelContain.Height / img.Height
 
                 End If
+                img.Dispose()
 
                 paintImage()
                 StartTools()
@@ -176,7 +177,8 @@ Class ImageToGCode
             ecran.Width = CInt(img.Width * zoomIB)
             ecran.Height = CInt(img.Height * zoomIB)
 
-            workImage = img.Clone
+            workImage = New Bitmap(img)
+            img.Dispose()
             ecran.Image = workImage
 
             Try
@@ -267,7 +269,7 @@ Class ImageToGCode
         While controlLarge(pta)
             fin = True
             pta.Y = pta.Y + 2
-            If pta.Y > ecran.Height Then
+            If pta.Y > workImage.Height - 1 Then
                 Exit While
             End If
         End While
@@ -280,10 +282,10 @@ Class ImageToGCode
 
         If totalDistance > 15 Then
             tempGeometrieIB = New CGeometrieIB(1)
-            tempGeometrieIB.X = r5(pt1.X)
-            tempGeometrieIB.Y = r5(pt1.Y)
-            tempGeometrieIB.X1 = r5(pt2.X)
-            tempGeometrieIB.Y1 = r5(pt2.Y)
+            tempGeometrieIB.X = r5(pt1.X * zoomIB)
+            tempGeometrieIB.Y = r5(pt1.Y * zoomIB)
+            tempGeometrieIB.X1 = r5(pt2.X * zoomIB)
+            tempGeometrieIB.Y1 = r5(pt2.Y * zoomIB)
 
 
             geometriesIB.Add(tempGeometrieIB)
@@ -328,7 +330,7 @@ Class ImageToGCode
         While controlLarge(pta)
             fin = True
             pta.X = pta.X + 2
-            If pta.X > ecran.Width Then
+            If pta.X > workImage.Width - 1 Then
                 Exit While
             End If
         End While
@@ -341,10 +343,11 @@ Class ImageToGCode
 
         If totalDistance > 15 Then
             tempGeometrieIB = New CGeometrieIB(1)
-            tempGeometrieIB.X = r5(pt1.X)
-            tempGeometrieIB.Y = r5(pt1.Y)
-            tempGeometrieIB.X1 = r5(pt2.X)
-            tempGeometrieIB.Y1 = r5(pt2.Y)
+            tempGeometrieIB.X = r5(pt1.X * zoomIB)
+            tempGeometrieIB.Y = r5(pt1.Y * zoomIB)
+            tempGeometrieIB.X1 = r5(pt2.X * zoomIB)
+            tempGeometrieIB.Y1 = r5(pt2.Y * zoomIB)
+            geometriesIB.Add(tempGeometrieIB)
 
         End If
 
@@ -386,10 +389,16 @@ Class ImageToGCode
         tempGeometrieIB.ZEND = -1
         geometriesIB.Add(tempGeometrieIB)
 
+        ' A run reaching the right border is cut up to the border itself; the probes below stay in
+        ' the image.
+        If ptEnd.X >= workImage.Width Then
+            ptEnd.X = workImage.Width - 1
+        End If
+
         pta.Y = ptEnd.Y
         pta.X = ptEnd.X + 1
 
-        If controlLarge(pta) Then
+        If pta.X < workImage.Width AndAlso controlLarge(pta) Then
             trouveProfilR(pta)
         Else
 
@@ -445,10 +454,14 @@ Class ImageToGCode
         While controlSame(pta, startColor)
             fin = True
             pta.X = pta.X - 1
-            If pta.X > ecran.Width Then
+            If pta.X < 0 Then
                 Exit While
             End If
         End While
+
+        If pta.X < 0 Then
+            pta.X = 0
+        End If
 
         ptEnd.X = pta.X
         ptEnd.Y = pta.Y
@@ -463,7 +476,7 @@ Class ImageToGCode
 
         pta.Y = ptEnd.Y
         pta.X = ptEnd.X - 1
-        If controlLarge(pta) Then
+        If pta.X >= 0 AndAlso controlLarge(pta) Then
             trouveProfilL(pta)
         Else
             pta.Y = ptEnd.Y - 1
@@ -574,18 +587,20 @@ Class ImageToGCode
         Dim img As Image
         Dim gr As Graphics
 
-        img = System.Drawing.Image.FromFile(fileImage).Clone
+        img = System.Drawing.Image.FromFile(fileImage)
 
         workImage = New Bitmap(img.Width, img.Height)
 
         gr = Graphics.FromImage(workImage)
         gr.Clear(Color.White)
         If IO.File.Exists(fileImage) Then
-            gr.DrawImage(System.Drawing.Image.FromFile(fileImage), 0, 0, img.Width, img.Height)
+            gr.DrawImage(img, 0, 0, img.Width, img.Height)
 
             geometriesIB.Paint(gr, New PointF(0, 0), 1.0, Color.White)
 
         End If
+        gr.Dispose()
+        img.Dispose()
 
     End Sub
 
@@ -790,8 +805,8 @@ Class ImageToGCode
                 Dim geom2 As New CGeometrieIB(1)
                 geom2.X = r5(PointA.X)
                 geom2.Y = r5(PointA.Y)
-                geom2.X1 = r5(PtMouseMoveIB.X)
-                geom2.Y1 = r5(PtMouseMoveIB.Y)
+                geom2.X1 = PtMouseMoveIB.X
+                geom2.Y1 = PtMouseMoveIB.Y
                 tempGeometrieIB = geom2
 
             End If
@@ -1025,7 +1040,7 @@ Class ImageToGCode
     Private Sub BtnSaveFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSaveFile.Click
         SaveFileDialog1.Title = "Save as"
         SaveFileDialog1.Filter = "Program ISO(*.iso)|*.iso|File text(*.txt)|*.txt|File NC(*.NC)|*.NC|All files (*.*)|*.*"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Return
 
         If SaveFileDialog1.FileName = "" Then
             Return

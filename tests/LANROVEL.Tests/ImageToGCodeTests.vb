@@ -91,6 +91,20 @@ Public Class ImageToGCodeTests
                Assert.Contains(bw, Function(v) v.Item4.EndsWith("(R)") And Math.Abs(v.Item1 - 46 * s) < 0.01 And Math.Abs(v.Item2 - (48 - 7) * s) < 0.01 And v.Item3 = 1)
                f.Close()
 
+               ' rectangles contre les bords gauche et droit de l'image : chaque rangée est coupée jusqu'au bord
+               f = Ouvre(Sub(g)
+                             g.FillRectangle(Brushes.Black, 0, 12, 12, 20)
+                             g.FillRectangle(Brushes.Black, 52, 12, 12, 20)
+                         End Sub, "bords.png")
+               Appel(f.Tool1, "OnClick", EventArgs.Empty)
+               Clic(f, 4, 40)
+               AttendFin(f)
+               Dim bords = Enregistre(f, "bords.nc").Where(Function(v) v.Item3 = -2 And Not v.Item4.Contains("(D)")).ToList()
+               Assert.Equal(0, bords.Min(Function(v) v.Item1), 2)
+               Assert.Equal(64 * s, bords.Max(Function(v) v.Item1), 2)
+               Assert.Equal(20, bords.Select(Function(v) v.Item2).Distinct().Count())
+               f.Close()
+
                ' Profil tracé à la main : trois clics (écran = image au zoom 1), deux segments coupés
                f = Ouvre(Sub(g) g.FillRectangle(Brushes.Black, 16, 12, 24, 20), "main.png")
                Appel(f, "ProfilManuel_Click", Nothing, EventArgs.Empty)
