@@ -20,11 +20,11 @@ Public Class Imports_dxf
     End Sub
 
     Private Sub BtnOpenDxf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOpenDxf.Click
-        OpenFileDxf.ShowDialog()
-        If OpenFileDxf.FileName <> "" Then
+        If OpenFileDxf.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso OpenFileDxf.FileName <> "" Then
             chemindxf = OpenFileDxf.FileName
             Label1.Text = chemindxf
             s.ChargeFichier(chemindxf)
+            CalqueHisto = ""
             ' Import is allowed only once a file has been loaded.
             etape = 1
         End If
