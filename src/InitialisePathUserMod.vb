@@ -126,9 +126,12 @@ Module InitialisePathUserMod
             ' Assignment, not append: only the errors of the latest call are kept.
             Messages = ex.Message + vbCrLf
             Try
-                FileOpen(1, sFile, OpenMode.Input)
-                PrintLine(1, texte)
-                FileClose(1)
+                FileOpen(1, sFile, OpenMode.Output)
+                Try
+                    PrintLine(1, texte)
+                Finally
+                    FileClose(1)
+                End Try
             Catch ee As Exception
                 Messages = Messages + ee.Message + vbCrLf
             End Try
@@ -151,12 +154,12 @@ Module InitialisePathUserMod
                 ' "x.txt".
                 dfile = Mid(sEntry, Len(Folder) + 1)
                 dfile = Replace(dfile, "\", "")
-                ' Any name containing ".exe" is not copied as a file and goes to the folder branch
-                ' instead.
+                ' Any name containing ".exe" is not copied as a file, and is not created as a
+                ' folder either.
                 If File.Exists(sEntry) And Not (dfile.IndexOf(".exe") <> -1) Then
                     Dim file As String = dfile
                     CopieFileExecute(sEntry, FolderDest + "\" + dfile, press)
-                Else
+                ElseIf Directory.Exists(sEntry) Then
                     If Not Directory.Exists(FolderDest + "\" + dfile) Then
                         Directory.CreateDirectory(FolderDest + "\" + dfile)
                     End If
