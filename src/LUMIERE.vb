@@ -44,6 +44,7 @@ Public Class Lumiere
         ' The stored depths must lie within ±200, the controls' range, or assigning them throws.
         depprof.Value = ForDes.FonctionFao(IDbloc, 2)
         finprof.Value = ForDes.FonctionFao(IDbloc, 3)
+        If ForDes.FonctionFao(IDbloc, 4) <> 0 Then Profpasses.Value = ForDes.FonctionFao(IDbloc, 4)
         ' Keeps the start depth above the final depth so the pass loop goes down.
         If finprof.Value >= depprof.Value Then
             depprof.Value = finprof.Value + 2
@@ -163,7 +164,7 @@ Public Class Lumiere
         coordparrallele1.Y = lum._Y2 + lum._RAYON * Math.Sin(angele + decalage)
         temp += "G3 X" & Math.Round(coordparrallele1.X, precision) & " Y" & Math.Round(coordparrallele1.Y, precision) & " R" & lum._RAYON & sl
 
-        temp += "G1 X" & Math.Round(entree.X, precision) & " Y" & Math.Round(entree.Y, 2) & sl
+        temp += "G1 X" & Math.Round(entree.X, precision) & " Y" & Math.Round(entree.Y, precision) & sl
         temp += "G1 G40 X" & Math.Round(lum._X1, precision) & " Y" & Math.Round(lum._Y1, precision) & sl
 
         Return temp
@@ -380,8 +381,8 @@ Public Class Lumiere
             If mylumiere.X1 + mylumiere.RAYON + Origine.X > MaxX Then MaxX = mylumiere.X1 + mylumiere.RAYON + Origine.X
             If mylumiere.X2 + mylumiere.RAYON + Origine.X > MaxX Then MaxX = mylumiere.X2 + mylumiere.RAYON + Origine.X
 
-            If mylumiere.Y1 + mylumiere.RAYON + Origine.Y > MaxY Then MaxY = mylumiere.Y1 + mylumiere.RAYON + Origine.Y
-            If mylumiere.Y2 + mylumiere.RAYON + Origine.Y > MaxY Then MaxY = mylumiere.Y2 + mylumiere.RAYON + Origine.Y
+            If Origine.Y - (mylumiere.Y1 - mylumiere.RAYON) > MaxY Then MaxY = Origine.Y - (mylumiere.Y1 - mylumiere.RAYON)
+            If Origine.Y - (mylumiere.Y2 - mylumiere.RAYON) > MaxY Then MaxY = Origine.Y - (mylumiere.Y2 - mylumiere.RAYON)
         Next
 
 

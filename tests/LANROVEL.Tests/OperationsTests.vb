@@ -319,10 +319,17 @@ Public Class OperationsTests
                Assert.Same(f, BlocCncLumiere)
                Clic(20, 5)
                Assert.Equal(1, f.Lumieres.Count)
-               f.depprof.Value = 0 : f.finprof.Value = -2
+               f.depprof.Value = 0 : f.finprof.Value = -2 : f.Profpasses.Value = 0.5D
                Valide(f)
                Assert.NotEqual("", fd.FonctionFaoString(l, 1))
                Assert.Contains("G1", fd.FonctionFaoString(l, 0))
+               ' rouverte, l'opération garde sa profondeur de passe
+               GetType(BlocCnc).GetMethod("edit_Click", Inst).Invoke(New BlocCnc(fd, l), {Nothing, EventArgs.Empty})
+               Pompe()
+               f = Application.OpenForms.OfType(Of Lumiere)().Last()
+               Assert.Equal(0.5D, f.Profpasses.Value)
+               Valide(f)
+               Assert.Equal(0.5F, fd.FonctionFao(l, 4))
                Efface(l)
            End Sub)
     End Sub
