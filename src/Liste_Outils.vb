@@ -32,6 +32,9 @@ Public Class Liste_outils
         Dim Ypas As Integer
 
         ' Old slots are cleared so each reload rebuilds all twenty from the current list.
+        While PanelTool.Controls.Count > 0
+            PanelTool.Controls(0).Dispose()
+        End While
         PanelTool.Controls.Clear()
 
         While Compt < 20
@@ -54,7 +57,7 @@ Public Class Liste_outils
     End Sub
 
     Private Sub EnregistrerCeFichierToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnregistrerCeFichierToolStripMenuItem.Click
-        SaveListTool.ShowDialog()
+        If SaveListTool.ShowDialog() <> DialogResult.OK Then Exit Sub
         If SaveListTool.FileName = "" Then Exit Sub
         SauvegardeFichierXmlTool(SaveListTool.FileName, MyFormdessin)
     End Sub
