@@ -166,7 +166,8 @@ Module ModuleFAO
                                     End If
 
                                     recupmilieu = Entitetemp.ExtremMilieu
-                                    profilindex = profilindex + 1
+                                    profilPoint(profilindex).X = fd.pointfaoactuel.X : profilPoint(profilindex).Y = fd.pointfaoactuel.Y : profilindex = profilindex + 1
+                                    fd.pointfaoactuel.X = Entitetemp.ExtremMilieu.X : fd.pointfaoactuel.Y = Entitetemp.ExtremMilieu.Y
                                 End If
 
                                 ''coordonnée de fin d arc si c'est un arc et point milieu de l arc si cest ungap extremite 2
@@ -205,7 +206,8 @@ Module ModuleFAO
                                     End If
 
                                     recupmilieu = Entitetemp.ExtremMilieu
-                                    profilindex = profilindex + 1
+                                    profilPoint(profilindex).X = fd.pointfaoactuel.X : profilPoint(profilindex).Y = fd.pointfaoactuel.Y : profilindex = profilindex + 1
+                                    fd.pointfaoactuel.X = Entitetemp.ExtremMilieu.X : fd.pointfaoactuel.Y = Entitetemp.ExtremMilieu.Y
                                 End If
                                 If Not IsTurn Then
                                     profilString(profilindex) = codeG & "X" & Math.Round(Entitetemp.Extrem1.X, milieu1) & " Y" & Math.Round(Entitetemp.Extrem1.Y, milieu1) & Entitetemp.RAYON_R_OR_IJ(fd.ModeInterpolation, recupmilieu)
