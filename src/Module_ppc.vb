@@ -139,7 +139,7 @@ Module Module_ppc
 
     Public Function ActionFromName(ByVal ActionName As String) As Integer
         Dim i As Integer
-        For i = 0 To 99
+        For i = 0 To 100
             If ActionsName(i) = ActionName Then
                 Return ActionsId(i)
             End If
@@ -149,8 +149,8 @@ Module Module_ppc
 
     Public Function NameFromAction(ByVal IDAction As Integer) As String
         Dim i As Integer
-        For i = 0 To 99
-            If ActionsId(i) = IDAction Then
+        For i = 0 To 100
+            If ActionsName(i) IsNot Nothing AndAlso ActionsId(i) = IDAction Then
                 ' Drops the "--- " prefix for display only. ActionFromName compares against the
                 ' stored name, prefix included.
                 Return ActionsName(i).Replace("--- ", "")
