@@ -319,10 +319,10 @@ Module Modulefonction1
         If cX1 = CX2 AndAlso CX3 = CX4 Then droitesparralèle = 1 : Exit Function
         If cy1 = CY2 AndAlso CY3 = CY4 Then droitesparralèle = 1 : Exit Function
         If cegal = 0 Then
-            A = TROUVEAB(cX1, cy1, CX2, CY2, 1)
-            d = TROUVEAB(cX1, cy1, CX2, CY2, 2)
-            A1 = TROUVEAB(CX3, CY3, CX4, CY4, 1)
-            d1 = TROUVEAB(CX3, CY3, CX4, CY4, 2)
+            A = TROUVEAB(cX1, cy1, CX2, (CY2), 1)
+            d = TROUVEAB(cX1, cy1, CX2, (CY2), 2)
+            A1 = TROUVEAB(CX3, CY3, CX4, (CY4), 1)
+            d1 = TROUVEAB(CX3, CY3, CX4, (CY4), 2)
             ' Slopes that match to 2 decimals count as parallel.
             If Math.Round(A, 2) = Math.Round(A1, 2) Then droitesparralèle = 1 : Exit Function
             droitesparralèle = 0
