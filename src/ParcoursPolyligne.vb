@@ -73,10 +73,11 @@ Public Class ParcoursPolyligne
         CheckedPolyligne.Items.Clear()
         Dim iPoly, nPoly As Integer
         ' The scan stops at the first entry of type 0. Type 5 entries are polylines. IndexRef maps
-        ' list position to drawing index and has slots 0 to 500.
+        ' list position to drawing index and grows when more slots are needed.
         While ForDes.tableaudessin(1, iPoly) <> 0
             Select Case ForDes.tableaudessin(1, iPoly)
                 Case 5
+                    If nPoly > UBound(IndexRef) Then ReDim Preserve IndexRef(nPoly * 2)
                     IndexRef(nPoly) = iPoly
                     CheckedPolyligne.Items.Add("Polyligne " & nPoly)
                     nPoly += 1
@@ -110,10 +111,9 @@ Public Class ParcoursPolyligne
                 Return Trim(final)
             End If
             i += 1
-            ' The last character is never examined. Text with no line break before it, including
-            ' empty or one-character text, returns "error".
-            If i >= [long] Then
-                Return "error"
+            ' Text with no line break returns the whole text, trimmed.
+            If i > [long] Then
+                Return Trim(final)
             End If
         End While
         Return Trim(final)
