@@ -87,7 +87,7 @@ Public Class Percage
     'Sert à obtenir la premiere ligne d'un bloc d'ordre de cnc
     Private Function PremiereLigne(ByVal s As String) As String
 
-        ' Empty text, or text with no line break before its last character, gives "error";
+        ' Empty text gives "error";
         ' otherwise the first line, trimmed.
         Dim i As Integer = 1
         Dim l As Integer = s.Length
@@ -107,9 +107,10 @@ Public Class Percage
 
             i = i + 1
 
-            If i >= l Then
+            If i > l Then
 
-                Return "error"
+                If l = 0 Then Return "error"
+                Return Trim(x)
 
             End If
 

@@ -110,6 +110,13 @@ Public Class OperationsTests
                    Assert.Equal(-3.0F, fd.FonctionFao(l, 3))
                    Efface(l)
                Next
+               ' points tapés sur une seule ligne, sans retour : cette ligne est le premier point
+               Dim l1 As Integer
+               Dim f1 As Percage = CType(Ouvre(1, l1), Percage)
+               f1.PZonePoint.Text = fonctionRenvoieXY(10, 5).Trim
+               Valide(f1)
+               Assert.Equal(fonctionRenvoieXY(10, 5).Trim, fd.FonctionFaoString(l1, 1))
+               Efface(l1)
            End Sub)
     End Sub
 
