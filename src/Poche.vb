@@ -133,8 +133,8 @@ Public Class Poche
     Public Sub changetool(ByVal tid As Integer)
         toolID = tid
         Infosoutil1.chargeinfos(toolID, ForDes)
-        ' Column 2 of the tool magazine gives the radius. Setting it schedules a clearing
-        ' recompute.
+        ' Column 2 of the tool magazine gives the radius. Setting it schedules a recompute of the
+        ' intermediate offset and the clearing path.
         RayonOutil.Value = CDec(ForDes.MagOutils(toolID, 2))
     End Sub
 
@@ -223,6 +223,9 @@ Public Class Poche
         ' Changes made before TimerStart fires, such as values loaded from the drawing, do not
         ' trigger a recompute.
         If STARTFORM = True Then
+            ProfilSemiDec = LANROVEL.DecaleProfilEntity.DecaleCProfilEntity(ProfilEnt.PStart, ProfilEnt, CSng(EpaisseurSemiFinition.Value + 2 + RayonOutil.Value))
+            RecentreProfil()
+            Out_CNC_finition(2) = ProfilSemiDec.TransformeToProfil(True)
             CreateEvidement()
             ecran.Refresh()
 
@@ -231,8 +234,8 @@ Public Class Poche
     End Sub
 
     ''' <summary>
-    ''' An allowance change rebuilds every offset, while a radius change only rebuilds the clearing
-    ''' path.
+    ''' An allowance change rebuilds every offset, while a radius change rebuilds the intermediate
+    ''' offset and the clearing path.
     ''' </summary>
     Private Sub EpaisseurSemiFinition_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EpaisseurSemiFinition.ValueChanged
         RecalculAll.Enabled = True
