@@ -476,11 +476,10 @@ Public Class PocheQuelconque
                 tableaudessin_calcul(5, ind) = val(5)
                 tableaudessin_calcul(6, ind) = val(6)
 
-                ' Line midpoint, kept in rows 7 and 8. The sum is rounded to a whole number before
-                ' halving, so the result is a multiple of 0.5. Example: ends 3.4 and 6.3 give
-                ' Round(9.7) / 2 = 5.
-                tableaudessin_calcul(7, ind) = (Math.Round(tableaudessin_calcul(3, ind) + tableaudessin_calcul(5, ind))) / 2
-                tableaudessin_calcul(8, ind) = (Math.Round(tableaudessin_calcul(4, ind) + tableaudessin_calcul(6, ind))) / 2
+                ' Line midpoint, kept in rows 7 and 8. The sum is halved without rounding. Example:
+                ' ends 3.4 and 6.3 give 9.7 / 2 = 4.85.
+                tableaudessin_calcul(7, ind) = (tableaudessin_calcul(3, ind) + tableaudessin_calcul(5, ind)) / 2
+                tableaudessin_calcul(8, ind) = (tableaudessin_calcul(4, ind) + tableaudessin_calcul(6, ind)) / 2
 
                 tableaudessin_calcul(10, ind) = 0
                 tableaudessin_calcul(19, ind) = typ
@@ -739,7 +738,7 @@ Public Class PocheQuelconque
                         sansdec2 = angled2
                         If Math.Round(sansdec2, 2) = 6.28 Then sansdec2 = 0
                         sansdec = angled
-                        If Math.Round(sansdec2, 2) = 6.28 Then sansdec = 0
+                        If Math.Round(sansdec, 2) = 6.28 Then sansdec = 0
                         If sansdec < 0 Then
                             sansdec = (360.0# * radians) + sansdec
                         End If
@@ -752,7 +751,7 @@ Public Class PocheQuelconque
                         angled = tableaudessin(6, i) * radians + tableaudessin(7, i) * radians
                         If angled > 360.0# * radians Then angled = angled - (360 * radians)
                         sansdec = angled
-                        If Math.Round(sansdec2, 2) = 6.28 Then sansdec = 0
+                        If Math.Round(sansdec, 2) = 6.28 Then sansdec = 0
                         If sansdec < 0 Then
                             sansdec = (360.0# * radians) + sansdec
                         End If
@@ -1603,7 +1602,7 @@ Public Class PocheQuelconque
         Dim np As PointF
         trouve_full_collide_90 = False
 
-        Dim angs As Integer
+        Dim angs As Single
         angs = angles * radians
         np.X = (p.X + rayon * 1.2 * Math.Cos(angs))
         np.Y = (p.Y + rayon * 1.2 * Math.Sin(angs))
@@ -1854,8 +1853,8 @@ Public Class PocheQuelconque
 
     ''' <summary>
     ''' Returns G2 when p matches the arc's first point and G3 when it matches the second (to 1
-    ''' decimal), in both cases only for a positive sweep in tableaudessin row 7. Any other case
-    ''' returns the text "Error", which then goes into the G-code line.
+    ''' decimal), for a positive sweep in tableaudessin_calcul row 7; otherwise the two are swapped.
+    ''' When p matches neither point it returns the text "Error", which then goes into the G-code line.
     ''' </summary>
     Function trouve_G2_G3(ByVal idelement As Integer, ByVal p As PointF) As String
         Dim PtsEnt() As PointF
@@ -1864,7 +1863,7 @@ Public Class PocheQuelconque
 
         PtsEnt = Trouve_points_entités(idelement)
 
-        If tableaudessin(7, idelement) > 0 Then
+        If tableaudessin_calcul(7, idelement) > 0 Then
             sens = 1
         Else
             sens = 2
@@ -1882,6 +1881,12 @@ Public Class PocheQuelconque
         End If
         If tipoint = 2 And sens = 1 Then
             trouve_G2_G3 = "G3"
+        End If
+        If tipoint = 1 And sens = 2 Then
+            trouve_G2_G3 = "G3"
+        End If
+        If tipoint = 2 And sens = 2 Then
+            trouve_G2_G3 = "G2"
         End If
     End Function
 
@@ -1983,7 +1988,7 @@ Public Class PocheQuelconque
     End Function
     ''' <summary>
     ''' Centre taken from the midpoints in rows 7 and 8: a vertical line gives Y and a horizontal
-    ''' one gives X. Those are multiples of 0.5, so the centre is too.
+    ''' one gives X. The centre keeps the precision of those midpoints.
     ''' </summary>
     Function Centre_Rectangle() As PointF
         Dim centre As PointF
@@ -2182,7 +2187,6 @@ Public Class PocheQuelconque
         vpx = distancerayon(x3, y3, P.X, P.Y, 0)
 
         vpx = vpx * degrées
-        vpx = Fix((vpx / 5)) * 5
         vpx = vpx * radians
         vpy = P.X + dpp2 * Math.Cos(vpx)
         vpx = P.Y + dpp2 * Math.Sin(vpx)
