@@ -81,13 +81,13 @@ Public Class Pross_Processeur
                 retour &= "[tool-num]"
             Case 7 'gravure
                 retour = "[profil]" & at
-                retour &= "[tool-num]"
+                retour &= "[tool-num]" & at
                 retour &= "[start-z]" & at
                 retour &= "[end-z]" & at
                 retour &= "[pas-z]" & at
             Case 8 '3d profil
                 retour = "[profil]" & at
-                retour &= "[tool-num]"
+                retour &= "[tool-num]" & at
                 retour &= "[start-z]" & at
                 retour &= "[end-z]" & at
                 retour &= "[pas-z]" & at
@@ -107,7 +107,7 @@ Public Class Pross_Processeur
                 retour &= "[pas-z]" & at
             Case 21  ' Ware japonnaise
                 retour = "[profil]" & at
-                retour &= "[tool-num]"
+                retour &= "[tool-num]" & at
                 retour &= "[start-z]" & at
                 retour &= "[end-z]" & at
                 retour &= "[pas-z]" & at
@@ -133,10 +133,9 @@ Public Class Pross_Processeur
     End Function
 
     Private Sub EnregistrerCeFichierDeConfigurationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnregistrerCeFichierDeConfigurationToolStripMenuItem.Click
-        enr = False
         SaveListProc.InitialDirectory = UserFolder & "\config cnc"
-        SaveListProc.ShowDialog()
-        If SaveListProc.FileName <> "" Then
+        If SaveListProc.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso SaveListProc.FileName <> "" Then
+            enr = False
             PathFile.Text = SaveListProc.FileName
             ' The button shares its position with PathFile. The path label is right-aligned so the
             ' path stays readable next to the button.
@@ -149,8 +148,7 @@ Public Class Pross_Processeur
 
     Private Sub OuvrirUnFichierToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OuvrirUnFichierToolStripMenuItem.Click
         OpenFileProc.InitialDirectory = UserFolder & "\config cnc"
-        OpenFileProc.ShowDialog()
-        If OpenFileProc.FileName <> "" Then
+        If OpenFileProc.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso OpenFileProc.FileName <> "" Then
             PathFile.Text = OpenFileProc.FileName
             BtnSave.Visible = True
             OuvrirFichierXmlProc(OpenFileProc.FileName, Me)
@@ -170,8 +168,7 @@ Public Class Pross_Processeur
             Dim retour As DialogResult = MessageBox.Show(Me, "Attention vous n'avez pas enregistrer les modifications de la machine ! Voulez vous enregistrer ?", "Attention", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
             If retour = Windows.Forms.DialogResult.Yes Then
                 SaveListProc.InitialDirectory = System.Windows.Forms.Application.StartupPath & "\config cnc\milling"
-                SaveListProc.ShowDialog()
-                If SaveListProc.FileName <> "" Then
+                If SaveListProc.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso SaveListProc.FileName <> "" Then
                     SauvegardeFichierXmlProc(SaveListProc.FileName, Me)
                     fgp.Lister_configs()
                 End If
