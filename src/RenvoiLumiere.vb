@@ -30,7 +30,7 @@ Module RenvoiLumiere
         While angle < 360
             ir = lance_rayon(p, angle, fd)
             If ir <> -1 Then ' Accrostches a un point
-                If histo.IndexOf(ir.ToString & ";") <> -1 Then
+                If (";" & histo).IndexOf(";" & ir.ToString & ";") <> -1 Then
                 Else
                     histo &= ir.ToString & ";"
                     If fd.tableaudessin(1, ir) = 1 Then ' Intersection de 2 lignes
@@ -59,7 +59,7 @@ Module RenvoiLumiere
                     ' entities the rays never reach can still be counted.
                     tmp = trouve_correspondance_entitee_Rapide(ir, fd, histo)
                     If tmp <> -1 Then ' Accrostches a un point
-                        If histo.IndexOf(tmp.ToString & ";") <> -1 Then
+                        If (";" & histo).IndexOf(";" & tmp.ToString & ";") <> -1 Then
                         Else
                             histo &= tmp.ToString & ";"
 
@@ -89,7 +89,7 @@ Module RenvoiLumiere
                         ' On prends une autre sur la lignes
 
                         tmp = trouve_correspondance_entitee_Rapide(tmp, fd, histo)
-                        If tmp <> -1 AndAlso histo.IndexOf(tmp.ToString & ";") = -1 Then
+                        If tmp <> -1 AndAlso (";" & histo).IndexOf(";" & tmp.ToString & ";") = -1 Then
                             histo &= tmp.ToString & ";"
 
 
@@ -113,7 +113,7 @@ Module RenvoiLumiere
                             End If
 
                             tmp = trouve_correspondance_entitee_Rapide(tmp, fd, histo)
-                            If tmp <> -1 AndAlso histo.IndexOf(tmp.ToString & ";") = -1 Then
+                            If tmp <> -1 AndAlso (";" & histo).IndexOf(";" & tmp.ToString & ";") = -1 Then
                                 histo &= tmp.ToString & ";"
 
 
@@ -333,11 +333,11 @@ Module RenvoiLumiere
             Case 1
                 ' Ligne
                 correspondance = Fao_Trouve_Entitee_Rapide(fd.tableaudessin(3, ta), fd.tableaudessin(4, ta), CShort(ta), fd)
-                If correspondance <> -1 And histo.IndexOf(correspondance.ToString & ";") = -1 Then
+                If correspondance <> -1 And (";" & histo).IndexOf(";" & correspondance.ToString & ";") = -1 Then
                     Return correspondance
                 End If
                 correspondance = Fao_Trouve_Entitee_Rapide(fd.tableaudessin(5, ta), fd.tableaudessin(6, ta), CShort(ta), fd)
-                If correspondance <> -1 And histo.IndexOf(correspondance.ToString & ";") = -1 Then
+                If correspondance <> -1 And (";" & histo).IndexOf(";" & correspondance.ToString & ";") = -1 Then
                     Return correspondance
                 End If
 
@@ -373,7 +373,7 @@ Module RenvoiLumiere
                 p1.Y = py
 
                 correspondance = Fao_Trouve_Entitee_Rapide(p1.X, p1.Y, CShort(ta), fd)
-                If correspondance <> -1 And histo.IndexOf(correspondance.ToString & ";") = -1 Then
+                If correspondance <> -1 And (";" & histo).IndexOf(";" & correspondance.ToString & ";") = -1 Then
                     Return correspondance
 
                 End If
@@ -386,7 +386,7 @@ Module RenvoiLumiere
                 p2.Y = py
 
                 correspondance = Fao_Trouve_Entitee_Rapide(p2.X, p2.Y, CShort(ta), fd)
-                If correspondance <> -1 And histo.IndexOf(correspondance.ToString & ";") = -1 Then
+                If correspondance <> -1 And (";" & histo).IndexOf(";" & correspondance.ToString & ";") = -1 Then
                     Return correspondance
                 End If
 
