@@ -197,7 +197,7 @@ Module RenvoiProfil
                         ' A mirrored angle of about 6.28 is a full turn and is treated as 0.
                         If Math.Round(sxD, 2) = 6.28 Then sxD = 0
                         syD = syy
-                        If Math.Round(sxD, 2) = 6.28 Then syD = 0
+                        If Math.Round(syD, 2) = 6.28 Then syD = 0
                         If syD < 0 Then syD = (360 * radians) + syD
                         ' Angles are compared in whole radians, so 0.6 and 1.4 both round to 1 and
                         ' count as the same end.
@@ -211,7 +211,7 @@ Module RenvoiProfil
                         syy = fd.tableaudessin(6, i) * radians + fd.tableaudessin(7, i) * radians
                         If syy > (360 * radians) Then syy = syy - (360 * radians)
                         syD = syy
-                        If Math.Round(sxD, 2) = 6.28 Then syD = 0
+                        If Math.Round(syD, 2) = 6.28 Then syD = 0
                         If syD < 0 Then syD = (360 * radians) + syD
                         If Math.Round(sxD, pas) = Math.Round(syD, pas) Then
                             syy = (360 * radians) - syy
