@@ -62,7 +62,7 @@ Module RenvoiTProfilEntity
                 If EntiteTemp <> -1 Then
                     If strHisto.IndexOf(";" & EntiteTemp.ToString & ";") = -1 Then 'Savoir si elle est deja dans lhistorique
                         strHisto = strHisto & EntiteTemp.ToString & ";"
-                        If fd.tableaudessin(1, EntitePrincipale) = 1 Or fd.tableaudessin(1, EntitePrincipale) = 3 Then
+                        If fd.tableaudessin(1, EntiteTemp) = 1 Or fd.tableaudessin(1, EntiteTemp) = 3 Then
                             AddCopieEntite(Element, EntiteTemp, fd)
                         End If
                     End If
