@@ -126,7 +126,7 @@ Public Class Surfacage
                 Return Trim(sdtrs)
             End If
             aa += 1
-            If aa >= ba Then Return "error"
+            If aa > ba Then Exit Do
         Loop
         Return Trim(sdtrs)
     End Function
