@@ -420,6 +420,7 @@ Public Class TournageProfilEbauche
         ND.SortByProfilTurn()
 
         For i As Integer = 0 To ND.Entitys.Count - 1
+            If i >= ND.Entitys.Count Then Exit For
             c = ND.Entitys(i)
             If c.TypeGeo = 1 Then
                 If c.Y = c.Y1 Then
@@ -457,6 +458,8 @@ Public Class TournageProfilEbauche
                         c.RAYON = rayonorigineorigine - dec
                     Else
                         ND.Entitys.Remove(c.ID)
+                        i -= 1
+                        Continue For
                     End If
                 End If
             End If

@@ -493,5 +493,15 @@ Public Class OperationsTests
             Assert.Equal(attendu, eb.TableauPasseX2(t).X, 2)
         Next
         Assert.StartsWith("G0 Z70 X36" & vbCrLf & "G1 Z0" & vbCrLf, eb.Out_CNC_finition(1))
+        ' décalage de 1 : un arc de rayon 0,8 disparaît, les droites de part et d'autre restent
+        Dim fd2 As FormDessin = Dessin()
+        Entite(fd2, 0, 1, 60, 10, 40, 10)
+        Entite(fd2, 1, 3, 39.2, 10, 0.8, 0, 90)
+        Entite(fd2, 2, 1, 39.2, 9.2, 0, 9.2)
+        Dim W2 As CProfilEntity = trouveTProfilEntity(0, fd2)
+        Assert.Equal(3, W2.Entitys.Count)
+        eb.EpaissLimit = New NumericUpDown
+        Dim D As CProfilEntity = GetType(TournageProfilEbauche).GetMethod("CalculInitialProfilDec", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(eb, {New PointF(70, 20), 0.0F, 60.0F, W2.Entitys.MinY(0), W2.Entitys.MaxY(0), W2, 1.0F, True})
+        Assert.Equal({1, 1}, Enumerable.Range(0, D.Entitys.Count).Select(Function(i) CInt(D.Entitys(i).TypeGeo)))
     End Sub
 End Class
