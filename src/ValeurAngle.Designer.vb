@@ -55,7 +55,7 @@ Partial Class ValeurAngle
         Me.Deg.Enabled = False
         Me.Deg.Location = New System.Drawing.Point(58, 28)
         Me.Deg.Maximum = New Decimal(New Integer() {360, 0, 0, 0})
-        Me.Deg.Minimum = New Decimal(New Integer() {260, 0, 0, -2147483648})
+        Me.Deg.Minimum = New Decimal(New Integer() {360, 0, 0, -2147483648})
         Me.Deg.Name = "Deg"
         Me.Deg.Size = New System.Drawing.Size(52, 20)
         Me.Deg.TabIndex = 1

@@ -75,6 +75,9 @@ Public Class ValeurAngle
         If TotDegrees > 360 Then
             TotDegrees = 360
         End If
+        If TotDegrees < -360 Then
+            TotDegrees = -360
+        End If
         ' This raises AngleNumerique_ValueChanged, which does nothing while degree is unchecked.
         AngleNumerique.Value = TotDegrees
     End Sub
