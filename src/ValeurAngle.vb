@@ -42,16 +42,15 @@ Public Class ValeurAngle
         ' Setting a field outside its Minimum..Maximum throws, and the empty Catch then skips the
         ' assignments after it.
         Try
-            ' Fix truncates toward zero, so a negative angle gives negative parts and seconds are
-            ' cut, not rounded. Example: 12.5125 gives 12, Fix(30.75)=30, Fix(45)=45.
+            ' The angle is rounded to whole seconds, then split with truncating division, so a
+            ' negative angle gives negative parts. Example: 12.5125 gives 45045 s, so 12, 30, 45.
             Dim Deg, Min, Sec As Integer
-            Deg = Fix(AngleNumerique.Value)
-            Dim res As Double = AngleNumerique.Value - Deg
+            Dim res As Long = CLng(Math.Round(AngleNumerique.Value * 3600))
+            Deg = CInt(res \ 3600)
             ' convert rest into minutes
-            Min = Fix(res * 60)
-            res = res * 60 - Min
+            Min = CInt((res Mod 3600) \ 60)
             ' the remaining gives the seconds
-            Sec = Fix(res * 60)
+            Sec = CInt(res Mod 60)
             Me.Deg.Value = Deg
             Me.Min.Value = Min
             Me.Sec.Value = Sec
@@ -124,7 +123,7 @@ Public Class ValeurAngle
     Private Sub AngleNumerique_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles AngleNumerique.ValueChanged
         If degree.Checked = True Then
             CalculToMin()
-            CalculToRadians()
+            AngleRadians.Value = AngleNumerique.Value * radians
         End If
     End Sub
 
