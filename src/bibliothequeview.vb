@@ -38,6 +38,9 @@ Public Class bibliothequeview
         ComboType.SelectedIndex = 0
     End Sub
     Friend Sub LoadBiblio()
+        For j As Integer = PanelControls.Controls.Count - 1 To 0 Step -1
+            PanelControls.Controls(j).Dispose()
+        Next
         PanelControls.Controls.Clear()
         Dim decal As Integer = 0
         Dim i As Integer
@@ -62,6 +65,8 @@ Public Class bibliothequeview
                 If System.IO.File.Exists(UserFolder + "\biblio_data\" & item.id & ".adf") Then
                     PanelControls.Controls.Add(vgp)
                     decal += vgp.Height + 2
+                Else
+                    vgp.Dispose()
                 End If
             End If
         Next
