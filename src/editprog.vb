@@ -37,7 +37,7 @@ Public Class editprog
         ' the change stays even if the save is cancelled.
         progtxt.Text = UCase(progtxt.Text)
         progtxt.Text = Replace(progtxt.Text, ",", ".")
-        ' Any error from the dialog or the write jumps to erreur and ends without a message.
+        ' Any error from the dialog or the write jumps to erreur, which closes the file and shows a message.
         On Error GoTo erreur
         SaveFileDialog1.Filter = "Programmes ISO(*.iso)|*.iso"
         SaveFileDialog1.Title = "Enregistrer sous"
@@ -52,7 +52,10 @@ Public Class editprog
         FileOpen(1, nom, OpenMode.Output)
         PrintLine(1, Prog)
         FileClose(1)
+        Exit Sub
 erreur:
+        FileClose(1)
+        MessageBox.Show("Erreur lors de l'enregistrement : " & Err.Description)
     End Sub
 
     Private Sub enregtxte()
@@ -75,7 +78,10 @@ erreur:
         FileOpen(1, nom, OpenMode.Output)
         PrintLine(1, Prog)
         FileClose(1)
+        Exit Sub
 erreur:
+        FileClose(1)
+        MessageBox.Show("Erreur lors de l'enregistrement : " & Err.Description)
     End Sub
 
     Private Sub isoenreg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles isoenreg.Click
@@ -127,7 +133,7 @@ erreur:
     Private Sub numauto()
         Dim n As Short
         Dim textlen As Long
-        Dim debut, i As Short
+        Dim debut, i As Integer
         Dim numb, ldn As String
         Dim origtext As String
 
@@ -144,8 +150,8 @@ erreur:
         While Not debut = -1
             n = n + 1
             numb = n
-            ' Numbers above 9999 stay unpadded. n and debut are Short, so more than 32767 lines or
-            ' characters raise an overflow.
+            ' Numbers above 9999 stay unpadded. n is Short, so more than 32767 lines raise an
+            ' overflow.
             Select Case numb.Length
                 Case 0
                     numb = "0000"
@@ -177,7 +183,7 @@ erreur:
     Private Sub Virgulesauto()
         Dim n As Short
         Dim textlen As Long
-        Dim debut, i As Short
+        Dim debut, i As Integer
         Dim ldn As String
         Dim origtext As String
 

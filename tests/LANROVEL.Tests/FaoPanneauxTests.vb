@@ -71,6 +71,10 @@ Public Class FaoPanneauxTests
                Assert.StartsWith("%" & Year(Now), ed.progtxt.Text)
                Assert.EndsWith(vbCrLf & "M2", ed.progtxt.Text)
                Assert.Contains("G81 Z-2 ER3", ed.progtxt.Text)
+               ' numérotation (routine derrière la porte) d'un programme de plus de 32767 caractères
+               ed.progtxt.Text = String.Join(vbCrLf, Enumerable.Repeat("G1 X10.000 Y20.000", 3000))
+               GetType(editprog).GetMethod("numauto", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ed, Nothing)
+               Assert.Equal("N3000 G1 X10.000 Y20.000", ed.progtxt.Text.Split({vbCrLf}, StringSplitOptions.None).Last())
                ed.Close()
                ' grille des vitesses : une case modifiée est enregistrée dans vcsave.txt à la fermeture
                Dim vc As New Formvc
