@@ -914,9 +914,8 @@ Partial Public Class gravure
                 prog = prog & "G3 X" & Math.Round(posx + (2 * gravech), 3) & " Y" & Math.Round(posy + (5 * gravech), 3) & " R" & Math.Round(1 * gravech, 3) & finl
 
             Case "."
-                ' Fix drops the fraction. With gravech = 1.75, gravx gains 3 here while lgx gains
-                ' 3.5.
-                gravx += Fix(2 * gravech)
+                ' gravx and lgx use the same expression, so they advance by the same amount.
+                gravx += Math.Round(2 * gravech, 1)
                 lgx += Math.Round(2 * gravech, 1)
                 prog = prog & "G0 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (2 * gravech), 3) & finl
                 prog = prog & "G1 Z" & gravprof & finl
@@ -1030,9 +1029,9 @@ Partial Public Class gravure
                 prog = prog & "G1 Z" & gravprof & finl
                 prog = prog & "G1 X" & Math.Round(posx + (2 * gravech), 3) & " Y" & Math.Round(posy + (4 * gravech), 3) & finl
                 prog = prog & "G1 Z1" & finl
-                prog = prog & "G0 X" & Math.Round(posx - 0.2, 3) & " Y" & Math.Round(posy + (3 * gravech), 3) & finl
+                prog = prog & "G0 X" & Math.Round(posx - (0.2 * gravech), 3) & " Y" & Math.Round(posy + (3 * gravech), 3) & finl
                 prog = prog & "G1 Z" & gravprof & finl
-                prog = prog & "G1 X" & Math.Round(posx + 1.8, 3) & " Y" & Math.Round(posy + (3 * gravech), 3) & finl
+                prog = prog & "G1 X" & Math.Round(posx + (1.8 * gravech), 3) & " Y" & Math.Round(posy + (3 * gravech), 3) & finl
                 prog = prog & "G1 Z1" & finl
                 prog = prog & "G0 X" & tgx & " Y" & Math.Round(posy + (2 * gravech), 3) & finl
                 prog = prog & "G1 Z" & gravprof & finl
@@ -1056,7 +1055,7 @@ Partial Public Class gravure
 
                 prog = prog & "G1 X" & Math.Round(posx + (2 * gravech), 3) & " Y" & Math.Round(posy + (3.5 * gravech), 3) & finl
                 prog = prog & "G2 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (2.5 * gravech), 3) & " R" & (1.5 * gravech) & finl
-                prog = prog & "G2 X" & Math.Round(posx + (0.2), 3) & " Y" & Math.Round(posy + (4 * gravech), 3) & " R" & Math.Round(1.5 * gravech, 3) & finl
+                prog = prog & "G2 X" & Math.Round(posx + (0.2 * gravech), 3) & " Y" & Math.Round(posy + (4 * gravech), 3) & " R" & Math.Round(1.5 * gravech, 3) & finl
 
                 prog = prog & "G2 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (5 * gravech), 3) & " R" & Math.Round(1.5 * gravech, 3) & finl
 
@@ -1114,10 +1113,10 @@ Partial Public Class gravure
                 prog = prog & "G2 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (5.5 * gravech), 3) & " R" & Math.Round(0.5 * gravech, 3) & finl
                 prog = prog & "G2 X" & tgx & " Y" & Math.Round(posy + (5.5 * gravech), 3) & " R" & (0.5 * gravech) & finl
                 prog = prog & "G1 Z1" & finl
-                prog = prog & "G0 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (0.5), 3) & finl
+                prog = prog & "G0 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (2.5 * gravech), 3) & finl
                 prog = prog & "G1 Z" & gravprof & finl
-                prog = prog & "G2 X" & Math.Round(posx + (2 * gravech), 3) & " Y" & Math.Round(posy + (0.5), 3) & " R" & Math.Round(0.5 * gravech, 3) & finl
-                prog = prog & "G2 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (0.5), 3) & " R" & Math.Round(0.5 * gravech, 3) & finl
+                prog = prog & "G2 X" & Math.Round(posx + (2 * gravech), 3) & " Y" & Math.Round(posy + (2.5 * gravech), 3) & " R" & Math.Round(0.5 * gravech, 3) & finl
+                prog = prog & "G2 X" & Math.Round(posx + (1 * gravech), 3) & " Y" & Math.Round(posy + (2.5 * gravech), 3) & " R" & Math.Round(0.5 * gravech, 3) & finl
 
             ' The space and the typographic apostrophe only advance by a capital's width. Nothing
             ' is cut, but the closing retract is still emitted.
