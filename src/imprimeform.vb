@@ -169,14 +169,17 @@ Partial Public Class imprimeform
     End Sub
 
     Private Sub impok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles impok.Click
-        On Error Resume Next
-        Donnees_Imprime_Registed()
-        ' Closing raises imprimeform_Closed, which also resets outil. The print then runs with
-        ' carréimp at 0.
-        Me.Close()
-        des.carréimp = 0
-        des.imprimedoc()
-        des.Dessin_image.Refresh()
+        Try
+            Donnees_Imprime_Registed()
+            ' Closing raises imprimeform_Closed, which also resets outil. The print then runs with
+            ' carréimp at 0.
+            Me.Close()
+            des.carréimp = 0
+            des.imprimedoc()
+            des.Dessin_image.Refresh()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
 
     End Sub
 
