@@ -424,8 +424,8 @@ Module Ouvrir_2010
             End Try
 
             Dim nombre As Integer = -1
-            ' A Short starts at 0, so the free-row scan starts at row 0.
-            Dim i As Short
+            ' i starts at 0, so the free-row scan starts at row 0.
+            Dim i As Integer
             Dim noeuds2, _
               noeuds1, _
               noeuds3 As Xml.XmlNodeList
