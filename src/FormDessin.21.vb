@@ -344,7 +344,7 @@ Partial Public Class FormDessin
         intervalle = sizevariable
 
 
-        If cotn(0) = 1 And cotn(1) = 2 And tableaudessin(1, cotfonc(1, 1)) = 1 Then
+        If cotn(0) = 1 AndAlso cotn(1) = 2 AndAlso tableaudessin(1, cotfonc(1, 1)) = 1 Then
 
             ligne.p1.X = tableaudessin(3, cotfonc(1, 1))
             ligne.p1.Y = tableaudessin(4, cotfonc(1, 1))
@@ -366,7 +366,7 @@ Partial Public Class FormDessin
         End If
 
         ' The line was picked first and the point second. pt1 to pt4 use the same layout as above.
-        If cotn(1) = 1 And cotn(0) = 2 And tableaudessin(1, cotfonc(0, 1)) = 1 Then
+        If cotn(1) = 1 AndAlso cotn(0) = 2 AndAlso tableaudessin(1, cotfonc(0, 1)) = 1 Then
 
 
             ligne.p1.X = tableaudessin(3, cotfonc(0, 1))
@@ -596,8 +596,8 @@ Partial Public Class FormDessin
 
         ' And binds tighter than Or, so either entity type is accepted when the point was picked
         ' first.
-        If cotn(0) = 1 And cotn(1) = 2 And tableaudessin(1, cotfonc(1, 1)) = 2 Or
-        cotn(0) = 1 And cotn(1) = 2 And tableaudessin(1, cotfonc(1, 1)) = 3 Then
+        If cotn(0) = 1 AndAlso cotn(1) = 2 AndAlso tableaudessin(1, cotfonc(1, 1)) = 2 Or
+        cotn(0) = 1 AndAlso cotn(1) = 2 AndAlso tableaudessin(1, cotfonc(1, 1)) = 3 Then
 
             'remember
             pt1 = cotfonc(0, 1) 'p2x
@@ -607,8 +607,8 @@ Partial Public Class FormDessin
             I = 1
         End If
 
-        If cotn(1) = 1 And cotn(0) = 2 And tableaudessin(1, cotfonc(0, 1)) = 2 Or
-        cotn(1) = 1 And cotn(0) = 2 And tableaudessin(1, cotfonc(0, 1)) = 3 Then
+        If cotn(1) = 1 AndAlso cotn(0) = 2 AndAlso tableaudessin(1, cotfonc(0, 1)) = 2 Or
+        cotn(1) = 1 AndAlso cotn(0) = 2 AndAlso tableaudessin(1, cotfonc(0, 1)) = 3 Then
 
             'remember
             pt1 = cotfonc(1, 1) 'p2x
