@@ -219,7 +219,7 @@ Public Class import_dxf
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Openimage.ShowDialog()
+        If Openimage.ShowDialog() <> DialogResult.OK Then Exit Sub
         lecturefichierdxf(Openimage.FileName)
     End Sub
 
