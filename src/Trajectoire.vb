@@ -33,8 +33,8 @@ Public Class Trajectoire
 
     ''' <summary>
     ''' Returns the first line of the profile with every "G1" removed and the result trimmed, e.g.
-    ''' "G1 X10 Y5" then CR LF then more lines gives "X10 Y5". Returns "error" when no CR or LF
-    ''' appears before the last character, which includes empty or single-line text.
+    ''' "G1 X10 Y5" then CR LF then more lines gives "X10 Y5". Returns "error" for empty text;
+    ''' single-line text is returned whole.
     ''' </summary>
     Private Function PremiereLigne(ByVal s As String) As String
         Dim pointeur As Integer = 1
@@ -48,8 +48,9 @@ Public Class Trajectoire
                 Return Trim(res)
             End If
             pointeur = pointeur + 1
-            If pointeur >= cpos Then
-                Return "error"
+            If pointeur > cpos Then
+                If cpos = 0 Then Return "error"
+                Return Trim(res.Replace("G1", ""))
             End If
         End While
         Return Trim(res)
