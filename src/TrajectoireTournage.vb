@@ -26,8 +26,7 @@ Public Class TrajectoireTournage
     End Sub
     ''' <summary>
     ''' Returns the first line with every "G1" removed and trimmed: "G1 X10 Z5" &amp; vbCrLf &amp;
-    ''' "G1 X12" gives "X10 Z5". Text with no line break before its last character, empty text
-    ''' included, gives "error".
+    ''' "G1 X12" gives "X10 Z5". Single-line text is returned whole; empty text gives "error".
     ''' </summary>
     Private Function PremiereLigne(ByVal s As String) As String
         Dim i, l As Integer
@@ -44,7 +43,7 @@ Public Class TrajectoireTournage
                 Return Trim(aligne)
             End If
             i = i + 1
-            If i >= l Then Return "error"
+            If i > l Then Return If(l = 0, "error", Trim(aligne.Replace("G1", "")))
         End While
         Return Trim(aligne)
     End Function
