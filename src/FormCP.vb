@@ -812,6 +812,7 @@ Public Class FormCP
                 Try
                     FileCopy(fd.FileName, VdestINFO)
                 Catch ex2 As Exception
+                    AquerirIMG = ""
                 End Try
             End Try
         End If
@@ -855,6 +856,7 @@ Public Class FormCP
             Dim InfoImage As Image = Image.FromFile(pathing)
             Dim LargeurI As Integer = InfoImage.Width
             Dim HauteurI As Integer = InfoImage.Height
+            InfoImage.Dispose()
             Dim var As Single = 1
             If HauteurI > HauteurZone Then
                 ''''Redimensionner
