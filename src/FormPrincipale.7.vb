@@ -71,8 +71,10 @@ Partial Public Class FormPrincipale
         ' An empty path leaves the current background file and size untouched.
         If k <> "" Then
             fd.fileimage = k
-            fd.sizeimage.X = System.Drawing.Image.FromFile(k.Replace("\", "/")).Width
-            fd.sizeimage.Y = System.Drawing.Image.FromFile(k.Replace("\", "/")).Height
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile(k.Replace("\", "/"))
+                fd.sizeimage.X = img.Width
+                fd.sizeimage.Y = img.Height
+            End Using
         End If
     End Sub
 End Class
