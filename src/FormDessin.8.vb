@@ -21,10 +21,6 @@ Partial Public Class FormDessin
 		Dim agl As Single
 		Dim pt1, pt2 As CadPoint
 		Dim moitiemajeur, moitieMineur As Single
-		Dim Forme As New System.Drawing.Pen(Color.Blue, 1)
-		Dim remplissage As New SolidBrush(Color.Blue)
-		Forme.Dispose()
-		remplissage.Dispose()
 		
 		Dim pthaut, ptbas As CadPoint
 		Dim coordGaugauche(4) As Single
@@ -212,10 +208,6 @@ Partial Public Class FormDessin
 		Dim anglove As Single
 		Dim pt1, pt2 As CadPoint
 		Dim moitiemajeur, moitieMineur As Single
-		Dim Forme As New System.Drawing.Pen(Color.Blue, 1)
-		Dim remplissage As New SolidBrush(Color.Blue)
-		Forme.Dispose()
-		remplissage.Dispose()
 		
 		Dim pthaut, ptbas As CadPoint
 		Dim coordGaugauche(4) As Single
@@ -307,10 +299,6 @@ Partial Public Class FormDessin
 	Private Sub dessinetete2(ByVal x1 As Single, ByVal y1 As Single, ByVal m As Single)
 		Dim Agl, Xaxe, Yaxe, anglove, xi, yi As Single
 		Dim pt1, pt2 As CadPoint
-		Dim Forme As New System.Drawing.Pen(Color.Blue, 1)
-		Dim remplissage As New SolidBrush(Color.Blue)
-		Forme.Dispose()
-		remplissage.Dispose()
 		
 		Dim pthaut, ptbas As CadPoint
 		Dim coordGaugauche(5) As Single

@@ -18,8 +18,6 @@ Partial Public Class FormDessin
         Dim agl As Single
         Dim MVc, VC As CadPoint
         Dim MX2, MY2 As Single
-        Dim pen1 As New System.Drawing.Pen(Color.Blue, 1)
-        Dim brush1 As New System.Drawing.SolidBrush(Color.Blue)
         Dim PT As CadPoint
         Dim newPT As CadPoint
         Dim tpointx() As Single
@@ -244,7 +242,6 @@ Partial Public Class FormDessin
         XYCORDO(1, 2) = tpointx(4)
         enregistre_type(1, 0, 0)
 
-        pen1.Dispose() : brush1.Dispose()
     End Sub
 
     ''' <summary>
@@ -256,8 +253,6 @@ Partial Public Class FormDessin
         Dim agl As Single
         Dim MVc, VC As CadPoint
         Dim MX2, MY2 As Single
-        Dim pen1 As New System.Drawing.Pen(Color.Blue, 1)
-        Dim brush1 As New System.Drawing.SolidBrush(Color.Blue)
         Dim PT As CadPoint
         Dim newPT As CadPoint
         Dim tpointx() As Single
@@ -358,7 +353,6 @@ Partial Public Class FormDessin
         XYCORDO(1, 2) = tpointx(4)
         enregistre_type(1, 0, 0)
 
-        pen1.Dispose() : brush1.Dispose()
     End Sub
 
     ''' <summary>
@@ -370,8 +364,6 @@ Partial Public Class FormDessin
         Dim VC As CadPoint
         Dim MVc() As Single
         Dim MX2, MY2 As Single
-        Dim pen1 As New System.Drawing.Pen(Color.Blue, 1)
-        Dim brush1 As New System.Drawing.SolidBrush(Color.Blue)
         Dim PT As CadPoint
         Dim newPT As CadPoint
         Dim tpointx() As Single
@@ -714,7 +706,6 @@ Partial Public Class FormDessin
         XYCORDO(2, 1) = tpointx(5)
         enregistre_type(3, 0, 0)
 
-        pen1.Dispose() : brush1.Dispose()
     End Sub
 
     ''' <summary>
