@@ -25,9 +25,6 @@ Module CP_Ouvrir
         Dim itemXmlou As Xml.XmlNode
         Dim itemxml As Xml.XmlNode
         For Each itemXmlou In listxml
-            If itemXmlou.Name = "id_cp" Then
-                coll.id_cp = itemXmlou.InnerText
-            End If
             For Each itemxml In itemXmlou.ChildNodes
                 ' ID_STR opens a new object, and the fields that follow fill it until FinObj adds
                 ' it. A field that appears before any ID_STR goes into the object created above
