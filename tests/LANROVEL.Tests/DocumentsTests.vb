@@ -36,7 +36,7 @@ Public Class DocumentsTests
         Return l
     End Function
 
-    ' Un nouveau dessin (F1) : calque "percages", ligne, cercle, arc, cote, texte, opération, outil, notes.
+    ' Un nouveau dessin : calque "percages", ligne, cercle, arc, cote, texte, opération, outil, notes.
     Private Shared Function NouveauDessin() As FormDessin
         Dim fp = Programme.Fp()
         fp.NEWdessin()
@@ -73,14 +73,14 @@ Public Class DocumentsTests
                Dim avant As List(Of String) = Lignes(fd)
                Assert.Equal(3, avant.Count)
                Dim f As String = Fichier(".adf")
-               ' F5 : enregistrer sous (après le dialogue) = récents + SauvegardeFichierXml
+               ' enregistrer sous (après le dialogue) = récents + SauvegardeFichierXml
                Save_recent.ajoutrecent(f)
                Enregistrement_2010.SauvegardeFichierXml(f, fd, False)
                ' les récents montrent le nom du fichier, même d'un chemin à « / »
                Appelle(fp, "recentFilesLoad")
                Assert.EndsWith("[..]" & Path.GetFileName(f), fp.MenuRecent1.Text)
                fd.Close()
-               ' F3 : Fichier > Récents > 1
+               ' Fichier > Récents > 1
                Appelle(fp, "ChargeRecent", 0)
                Dim lu As FormDessin = fp.fd
                Assert.Equal("", String.Join("/", Programme.Messages))
@@ -101,7 +101,7 @@ Public Class DocumentsTests
                Assert.Equal("Notes A", lu.commentairesA)
                Assert.Equal("Notes B", lu.commentairesB)
                lu.Close()
-               ' F2 : Fichier > Ouvrir puis Annuler : le dernier fichier choisi n'est pas rouvert
+               ' Fichier > Ouvrir puis Annuler : le dernier fichier choisi n'est pas rouvert
                fp.C_OUVRIR.FileName = f
                Dim annule As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
                AddHandler annule.Tick, Sub()
@@ -123,14 +123,14 @@ Public Class DocumentsTests
                fd.enregistre_type(Ent(1, 0, 0, 10, 0))
                Dim t As New CTexte
                t.ID = "T1" : t.Texte = "A" : fd.Textes.Add(t)
-               ' F6 : l'outil garde l'état (E<n>.ang) avant de modifier ; le retour le recharge
+               ' l'outil garde l'état (E<n>.ang) avant de modifier ; le retour le recharge
                fd.Preserve_Tableau()
                fd.enregistre_type(Ent(2, 5, 5, 2, 0))
                Assert.Equal(2, Lignes(fd).Count)
                fp.retourdessin.PerformClick()
                Assert.Equal({"1;0;0;0;10;0;5"}, Lignes(fd).ToArray())
                Assert.Equal(1, fd.Textes.Count)
-               ' F7 : notes du dessin
+               ' notes du dessin
                fp.CommentairesEdit.PerformClick()
                Dim ed As Edit_Comments = Application.OpenForms.OfType(Of Edit_Comments).Single()
                ed.CommentsA.Text = "Ebavurer" : ed.CommentsB.Text = "Tremper"

@@ -463,7 +463,7 @@ Public Class OperationsTests
 
     <Fact>
     Public Sub TournageProfilEtPassesEbauche()
-        ' profil de tournage cliqué dans le dessin (F1 : l'arc passait par le ConvertToEntity vide)
+        ' profil de tournage cliqué dans le dessin
         Dim fd As FormDessin = Dessin()
         Entite(fd, 0, 1, 60, 10, 40, 10)
         Entite(fd, 1, 3, 35, 10, 5, 0, 90)     'arc (40,10) -> (35,5) par le bas
