@@ -66,6 +66,18 @@ Partial Public Class FormDessin
 
     End Function
 
+    ''' <summary>
+    ''' Empties the CNC panel and disposes the operation blocks it held.
+    ''' </summary>
+    Friend Sub videBlocsCnc()
+        Dim anciensBlocs(FormP.CNCcontain.Controls.Count - 1) As Control
+        FormP.CNCcontain.Controls.CopyTo(anciensBlocs, 0)
+        FormP.CNCcontain.Controls.Clear()
+        For Each ancienBloc As Control In anciensBlocs
+            ancienBloc.Dispose()
+        Next
+    End Sub
+
     Friend Sub afficheActions()
 
         FormP.fd = Me
@@ -77,12 +89,7 @@ Partial Public Class FormDessin
         Dim hauteEnCours As Integer
 
         Try
-            Dim anciensBlocs(FormP.CNCcontain.Controls.Count - 1) As System.Windows.Forms.Control
-            FormP.CNCcontain.Controls.CopyTo(anciensBlocs, 0)
-            FormP.CNCcontain.Controls.Clear()
-            For Each ancienBloc As System.Windows.Forms.Control In anciensBlocs
-                ancienBloc.Dispose()
-            Next
+            videBlocsCnc()
         Catch ex As Exception
             MsgBox("partie clear")
         End Try

@@ -506,12 +506,7 @@ Partial Public Class FormPrincipale
                     OuvrirFichierXml(RecentFichier(i, 0), fdc)
                     ' The CNC panel is emptied, and it is rebuilt only when FonctionFao(0, 0) is
                     ' not zero.
-                    Dim anciensBlocs(CNCcontain.Controls.Count - 1) As System.Windows.Forms.Control
-                    CNCcontain.Controls.CopyTo(anciensBlocs, 0)
-                    CNCcontain.Controls.Clear()
-                    For Each ancienBloc As System.Windows.Forms.Control In anciensBlocs
-                        ancienBloc.Dispose()
-                    Next
+                    fdc.videBlocsCnc()
                     If fdc.FonctionFao(0, 0) <> 0 Then
                         fdc.afficheActions()
                     End If

@@ -92,12 +92,7 @@ Partial Public Class FormDessin
             FormP.PanneauIllustration.Visible = False
             fd_cp.Show()
         Else
-            Dim anciensBlocs(FormP.CNCcontain.Controls.Count - 1) As System.Windows.Forms.Control
-            FormP.CNCcontain.Controls.CopyTo(anciensBlocs, 0)
-            FormP.CNCcontain.Controls.Clear()
-            For Each ancienBloc As System.Windows.Forms.Control In anciensBlocs
-                ancienBloc.Dispose()
-            Next
+            videBlocsCnc()
             FormP.Panelcnc.Visible = False
             ' Without a valid licence the window closes without the save prompt.
             If licvalid = 0 Then Return
