@@ -102,7 +102,7 @@ Public Class ConvertDxfToLanroVelFao
             ligneprec = ligne
             Try
                 ' A Nothing entry gives "" here rather than raising.
-                ligne = TableauDXF(z).Replace(".", ",")
+                ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             Catch mye As Exception
                 ligne = ""
             End Try
@@ -158,9 +158,9 @@ Public Class ConvertDxfToLanroVelFao
         ' reads it.
         While (z < (Lcount - 1))
             ligneprec = ligne
-            ' Points become commas so CSng parses numbers under a culture whose decimal separator
-            ' is a comma. Every line is changed, text values included.
-            ligne = TableauDXF(z).Replace(".", ",")
+            ' Points become the current decimal separator so CSng parses numbers under any
+            ' culture. Every line is changed, text values included.
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ' DXF alternates a group-code line and its value line, and ligneprec holds the code.
             ' Codes are right-justified in three characters, so collapsing double spaces turns "
             ' 8" into " 8" and leaves " 10" alone. Those are the forms the Case labels use.
@@ -244,7 +244,7 @@ Public Class ConvertDxfToLanroVelFao
 
         While (z < (Lcount - 1))
             ligneprec = ligne
-            ligne = TableauDXF(z).Replace(".", ",")
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             traiteBlocks(ligne, z)
             If stopboucle = 1 Then
@@ -320,7 +320,7 @@ Public Class ConvertDxfToLanroVelFao
 
         While (z < (Lcount - 1))
             ligneprec = ligne
-            ligne = TableauDXF(z).Replace(".", ",")
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             traiteBlocks(ligne, z)
             If stopboucle = 1 Then
@@ -392,7 +392,7 @@ Public Class ConvertDxfToLanroVelFao
         ptDepart = New PointF(-1, -1)
         While (z < (Lcount - 1))
             ligneprec = ligne
-            ligne = TableauDXF(z).Replace(".", ",")
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             traiteBlocks(ligne, z)
             ' The state only reaches 2 at the first VERTEX, so the POLYLINE header's own values
@@ -499,7 +499,7 @@ Public Class ConvertDxfToLanroVelFao
         While (z < (Lcount - 1))
 
             ligneprec = ligne
-            ligne = TableauDXF(z).Replace(".", ",")
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             traiteBlocks(ligne, z)
             ' For LWPOLYLINE, 1 is the reading state and there is no 2.
@@ -612,7 +612,7 @@ Public Class ConvertDxfToLanroVelFao
 
         While (z < (Lcount - 1))
             ligneprec = ligne
-            ligne = TableauDXF(z).Replace(".", ",")
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             traiteBlocks(ligne, z)
             If stopboucle = 1 Then
@@ -711,7 +711,7 @@ Public Class ConvertDxfToLanroVelFao
         While (z < (Lcount - 1))
 
             ligneprec = ligne
-            ligne = TableauDXF(z).Replace(".", ",")
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             traiteBlocks(ligne, z)
             If stopboucle = 1 Then 'passage a l'action
@@ -803,7 +803,7 @@ Public Class ConvertDxfToLanroVelFao
 
         While (z < (Lcount - 1))
             ligneprec = ligne
-            ligne = TableauDXF(z).Replace(".", ",")
+            ligne = TableauDXF(z).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             ligne = ligne.Replace("  ", " ")
             traiteBlocks(ligne, z)
             If stopboucle = 1 Then
@@ -871,7 +871,7 @@ Public Class ConvertDxfToLanroVelFao
         While (a < (Lcount - 1))
             ligneprec = ligne
             Try
-                ligne = TableauDXF(a).Replace(".", ",")
+                ligne = TableauDXF(a).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             Catch mye As Exception
                 ligne = ""
             End Try

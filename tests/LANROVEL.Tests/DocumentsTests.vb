@@ -1,3 +1,4 @@
+Imports System.Globalization
 Imports System.IO
 Imports System.Reflection
 
@@ -463,6 +464,19 @@ Public Class DocumentsTests
         s.trouveCalques(New ListBox)
         s.changeNumCalque(0)
         s.chargeElements()
+        Assert.Equal({"1;1;2;3;4;0;0;0", "3;0,5;-2,25;0;0;3;330;90"}, Blocs(s.objetsDXF))
+        ' le même fichier lu sous une culture à point
+        Dim fr As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+        Try
+            s = New ConvertDxfToLanroVelFao
+            s.chargeFichier(f)
+            s.trouveCalques(New ListBox)
+            s.changeNumCalque(0)
+            s.chargeElements()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = fr
+        End Try
         Assert.Equal({"1;1;2;3;4;0;0;0", "3;0,5;-2,25;0;0;3;330;90"}, Blocs(s.objetsDXF))
         ' polylignes à l'ancienne (POLYLINE, VERTEX, SEQEND) : un segment par sommet après le premier,
         ' jusqu'au dernier, sans lien d'une polyligne à la suivante
