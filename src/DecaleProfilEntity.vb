@@ -100,8 +100,8 @@ Module DecaleProfilEntity
             End If
         Next
         ' The loop is closed only when both the first and last offset entities are lines; a
-        ' profile starting or ending on an arc gets no closing trim.
-        If EntPrec IsNot Nothing AndAlso EntFirst IsNot Nothing AndAlso EntPrec.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE AndAlso EntFirst.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE Then
+        ' profile starting or ending on an arc, or of a single line, gets no closing trim.
+        If EntPrec IsNot Nothing AndAlso EntFirst IsNot Nothing AndAlso EntPrec IsNot EntFirst AndAlso EntPrec.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE AndAlso EntFirst.TypeGeo = LANROVEL.Cmd_PrimitiveGraphique.cmdLINE Then
             ' verif boucle fermee liee 
             ResolveIntersection(EntFirst, EntPrec)
         End If

@@ -202,6 +202,14 @@ Public Class OperationsTests
                Assert.StartsWith("G1 X", fd.FonctionFaoString(l, 8))   'évidement
                Assert.NotEqual("", fd.FonctionFaoString(l, 9))
                Efface(l)
+               ' clic sous une ligne seule : sa parallèle garde des bouts finis
+               Array.Clear(fd.tableaudessin, 0, fd.tableaudessin.Length)
+               Entite(fd, 0, 1, 0, 50, 40, 50)
+               f = CType(Ouvre(20, l), Poche)
+               Clic(10, 40)
+               Assert.Equal("G1 X0 Y49,5" & vbCrLf & "G1 X40 Y49,5" & vbCrLf, f.Out_CNC_finition(4))
+               f.Close()
+               Efface(l)
            End Sub)
     End Sub
 
