@@ -473,7 +473,9 @@ Public Class FormCP
         ' Any error, such as pasting before anything was copied, is ignored.
         On Error Resume Next
 
-        Me.GridCp.Rows.Add(str_row)
+        ' The pasted row gets an empty hidden ID, so MiseAJour stores it as a line of its own.
+        Me.GridCp.Item(0, Me.GridCp.Rows.Add(str_row)).Value = ""
+        MiseAJour()
     End Sub
     '''''IMPRESSION
 

@@ -375,6 +375,12 @@ Public Class DocumentsTests
                cp.GridCp.Rows.Add() : cp.GridCp.Rows.Add()
                cp.GridCp.Item(1, 0).Value = "10" : cp.GridCp.Item(2, 0).Value = "Surfaçage" : cp.GridCp.Item(3, 0).Value = "120"
                cp.GridCp.Item(1, 1).Value = "20" : cp.GridCp.Item(2, 1).Value = "Perçage D8"
+               ' clic droit sur la première ligne, Copier, Coller, puis l'original est modifié
+               Clique(cp.GridCp, 2, 0, MouseButtons.Right)
+               cp.ContextMenuRow.Close()
+               cp.CopierToolStripMenuItem.PerformClick()
+               cp.CollerToolStripMenuItem.PerformClick()
+               cp.GridCp.Item(2, 0).Value = "Surfaçage ébauche"
                cp.AjoutPhase.PerformClick()
                cp.pha_nom.Text = "PHASE N°200" : cp.pha_piece.Text = "Bride"
                cp.BtnAjout.PerformClick()
@@ -431,7 +437,7 @@ Public Class DocumentsTests
                Assert.NotSame(cp, lu)
                Assert.Equal({"PHASE N°100", "PHASE N°200"}, lu.ComboPhases.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray())
                Assert.Equal("S235", lu.pha_matiere.Text)
-               Assert.Equal({"Surfaçage", "Perçage D8"}, lu.GridCp.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
+               Assert.Equal({"Surfaçage ébauche", "Perçage D8", "Surfaçage"}, lu.GridCp.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
                Assert.NotNull(lu.Img_Phase.Image)
                lu.ComboPhases.SelectedIndex = 1
                Assert.Equal("Ebavurage", CStr(lu.GridCp.Item(2, 0).Value))
