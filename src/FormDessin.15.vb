@@ -451,6 +451,13 @@ Partial Public Class FormDessin
                         End If
 
                         enregistre_type(3, 0, 0)
+                    Case Is = 6
+                        pointintersect.X = tableaudessin(3, I)
+                        pointintersect.Y = tableaudessin(4, I)
+                        mirrorpoint(axe, pointintersect, pointresultat)
+                        XYCORDO(0, 1) = pointresultat.X
+                        XYCORDO(0, 2) = pointresultat.Y
+                        enregistre_type(6, 0, 0)
                 End Select
             End If
 

@@ -449,14 +449,16 @@ Public Class OutilsTests
                Clic(0, 0) : Clic(0, -10)
                Assert.Equal(4, Nb())
                Proche({5, 0, 15, 0}, Seg(2))
-               ' miroir de la ligne et de l'arc d'origine par l'axe des Y : copies symétriques
+               ' miroir de la ligne, de l'arc et d'un point d'origine par l'axe des Y : copies symétriques
                Neuf()
+               Avec(14, 5, 5)
                LigneEtArc()
                FormP.BtnMirror.PerformClick()
                Clic(0, -10) : Clic(0, 10)
-               Assert.Equal(4, Nb())
-               Proche({-10, 0, 0, 0}, Seg(2))
-               MemesPoints(arc.Select(Function(p) New PointF(-p.X, p.Y)), ArcBouts(3))
+               Assert.Equal(6, Nb())
+               Proche({-5, 5}, Ent(3).Skip(2).Take(2).ToArray())
+               Proche({-10, 0, 0, 0}, Seg(4))
+               MemesPoints(arc.Select(Function(p) New PointF(-p.X, p.Y)), ArcBouts(5))
                ' axe oblique y = x
                Neuf()
                LigneEtArc()
