@@ -504,7 +504,9 @@ Public Class FormCP
         ' that reaches the table is painted over.
         If actualPhase.IMAGENAME <> "" Then
             Dim ImgName As String = InitialisePathUserMod.UserFolder & "\TempCp\" & name_folder & "\" & actualPhase.IMAGENAME
-            g.DrawImage(Image.FromFile(ImgName.Replace("\", "/")), New Point(10, 250))
+            Using img As Image = Image.FromFile(ImgName.Replace("\", "/"))
+                g.DrawImage(img, New Point(10, 250))
+            End Using
         End If
 
         Dim CadreExt As New Rectangle(10, 10, 805, 1150)
@@ -870,7 +872,8 @@ Public Class FormCP
             End If
 
             Img_Phase.Visible = True
-            Img_Phase.Image = Image.FromFile(pathing)
+            ' Read from a copy in memory, so the file stays free to be deleted or replaced.
+            Img_Phase.Image = Image.FromStream(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(pathing)))
         Else
             Img_Phase.BackColor = Color.Beige
             Img_Phase.Width = 100
