@@ -923,7 +923,8 @@ Public Class FormCP
     End Sub
 
     Private Sub OuvrirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OuvrirToolStripMenuItem.Click
-        OpenCP("")
+        ' The main window's Fichier > Ouvrir asks for the file and opens it in a new window.
+        FormP.FichierOpen()
     End Sub
 
     Private Sub ChargerIllustrationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChargerIllustrationToolStripMenuItem.Click

@@ -447,6 +447,17 @@ Public Class DocumentsTests
                Dim a = Apercu(lu.PrintCP)
                Assert.Equal(1, a.Item1)
                Assert.True(a.Item2 > 200, "page vide")
+               ' Ouvrir du menu de la fiche : le fichier choisi s'ouvre dans une nouvelle fiche
+               fp.C_OUVRIR.FileName = f
+               Dim choisi As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+               AddHandler choisi.Tick, Sub()
+                                           choisi.Stop()
+                                           Application.OpenForms.Cast(Of Form).Single(Function(o) o.Text = "Ouvrir un fichier").AcceptButton.PerformClick()
+                                       End Sub
+               lu.OuvrirToolStripMenuItem.PerformClick()
+               Assert.NotSame(lu, fp.fd_cp)
+               Assert.Equal("S235", fp.fd_cp.pha_matiere.Text)
+               fp.fd_cp.Close()
                cp.Close() : lu.Close()
                fp.type_fd = 0
                fp.affecteFormChild()
