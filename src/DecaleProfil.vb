@@ -68,14 +68,11 @@ Module DecaleProfil
         End If
         Yngl = distancerayon(x3, y3, p.X, p.Y, 0)
         Yngl = Yngl * degrées
-        ' The angle in degrees is truncated to a multiple of 5 before going back to radians. Fix
-        ' truncates toward zero, so 47.3 becomes 45 and -12 becomes -10.
-        Yngl = Fix(Yngl / 5) * 5
         Yngl = Yngl * radians
         X = p.X + dep1 * Math.Cos(Yngl)
         Y = p.Y + dep1 * Math.Sin(Yngl)
-        ' The parallel is built through the point found by moving dep1 from p along that rounded
-        ' angle.
+        ' The parallel is built through the point found by moving dep1 from p along that angle,
+        ' the perpendicular, so it lies at dec from the line.
         parral_ligne(x1, y1, x2, y2, X, Y, lignetemp)
         ligne2.P1.X = lignetemp.P1.X
         ligne2.P1.Y = lignetemp.P1.Y
