@@ -72,8 +72,7 @@ Module InitialisePathUserMod
         If Not Directory.Exists(sFolderPreserve) Then
             Directory.CreateDirectory(sFolderPreserve)
         End If
-        ' False keeps existing top-level files, but subfolders are still copied with press set to
-        ' True.
+        ' False keeps existing files, in subfolders too.
         CopieRepertoire(Application.StartupPath + "\Preserve", sFolderPreserve, False)
 
         sFolderApp = sFolderSetting + "\config cnc"
@@ -163,8 +162,8 @@ Module InitialisePathUserMod
                     If Not Directory.Exists(FolderDest + "\" + dfile) Then
                         Directory.CreateDirectory(FolderDest + "\" + dfile)
                     End If
-                    ' Subfolders always use True, whatever the caller passed.
-                    CopieRepertoire(sEntry, FolderDest + "\" + dfile, True)
+                    ' Subfolders keep the caller's choice of replacing changed files.
+                    CopieRepertoire(sEntry, FolderDest + "\" + dfile, press)
                 End If
             Next
         Catch exp As Exception
